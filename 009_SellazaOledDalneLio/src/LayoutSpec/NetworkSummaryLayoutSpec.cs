@@ -1,0 +1,58 @@
+using Sellaza.OledDalneLio.Constants;
+
+// ReSharper disable once CheckNamespace
+namespace Sellaza.OledDalneLio.LayoutSpec
+{
+    /// <summary>
+    /// Network summary page layout specification class
+    /// </summary>
+    internal class NetworkSummaryLayoutSpec : LayoutSpec
+    {
+        /// <summary>
+        /// Summary label width
+        /// </summary>
+        public int NetworkSummaryLabelWidth { get; private set; }
+
+        /// <summary>
+        /// Summary value label width
+        /// </summary>
+        public int NetworkSummaryValueLabelWidth { get; private set; }
+
+        /// <summary>
+        /// Summary button width
+        /// </summary>
+        public int NetworkSummaryButtonWidth { get; private set; }
+
+        /// <summary>
+        /// Summary button height
+        /// </summary>
+        public int NetworkSummaryButtonHeight { get; private set; }
+
+        /// <summary>
+        /// constructor
+        /// </summary>
+        /// <param name="screenMode">256*jobNumber or 200*jobNumber</param>
+        public NetworkSummaryLayoutSpec(int screenMode)
+            : base(screenMode)
+        {
+            // Mode 2 selects the 256-wide sizes; any other mode uses the 200-wide table.
+            if (screenMode == 2)
+            {
+                NetworkSummaryLabelWidth = Screen256X64.NetworkSummaryLabelWidth;
+                NetworkSummaryValueLabelWidth = Screen256X64.NetworkSummaryValueLabelWidth;
+                NetworkSummaryButtonWidth = Screen256X64.NetworkSummaryButtonWidth;
+                NetworkSummaryButtonHeight = Screen256X64.NetworkSummaryButtonHeight;
+            }
+            else
+            {
+                // On the 200-wide screen the summary label width is taken from the pattern label
+                // width, not from a network summary constant, so changing the pattern label width
+                // also moves this label.
+                NetworkSummaryLabelWidth = Screen200X64.PatternLabelWidth;
+                NetworkSummaryValueLabelWidth = Screen200X64.NetworkSummaryValueLabelWidth;
+                NetworkSummaryButtonWidth = Screen200X64.NetworkSummaryButtonWidth;
+                NetworkSummaryButtonHeight = Screen200X64.NetworkSummaryButtonHeight;
+            }
+        }
+    }
+}

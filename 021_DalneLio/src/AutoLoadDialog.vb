@@ -1,0 +1,46 @@
+Public Class AutoLoadDialog
+
+    Private Sub AutoLoadDialog_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        cbxEnabled.Checked = AutoLoadEnabled
+        txtSourceDir.Text = AutoLoadSourceFolder
+        txtTargetDir.Text = AutoLoadDestinationFolder
+        cbxMode.Text = AutoLoadMode
+    End Sub
+    Private Sub btnApply_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnApply.Click
+        SaveMode()
+    End Sub
+    Private Sub SaveMode()
+        Try
+            AutoLoadEnabled = cbxEnabled.Checked
+            AutoLoadSourceFolder = txtSourceDir.Text
+            AutoLoadDestinationFolder = txtTargetDir.Text
+            AutoLoadMode = cbxMode.Text
+            ' The module fields are set before writing, so if the write fails they stay changed in
+            ' memory; the error is swallowed.
+            WriteAutoStartConfig()
+        Catch
+        End Try
+    End Sub
+    Private Sub btnOk_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOk.Click
+        SaveMode()
+        Me.Close()
+    End Sub
+
+    Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
+        ' Edits live only in the controls, so closing here leaves the module values unchanged.
+        Me.Close()
+    End Sub
+
+    Private Sub btnSourceDir_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSourceDir.Click
+        ' Both fields share one browser, so it opens at the last picked folder.
+        If FolderBrowserDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
+            txtSourceDir.Text = FolderBrowserDialog1.SelectedPath
+        End If
+    End Sub
+
+    Private Sub btnTargetDir_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnTargetDir.Click
+        If FolderBrowserDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
+            txtTargetDir.Text = FolderBrowserDialog1.SelectedPath
+        End IF
+    End Sub
+End Class
