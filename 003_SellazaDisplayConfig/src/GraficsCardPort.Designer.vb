@@ -1,3 +1,4 @@
+Namespace Views
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class GraficsCardPort
   Inherits System.Windows.Forms.UserControl
@@ -49,3 +50,4 @@ Partial Class GraficsCardPort
 
   Friend WithEvents pbGpuPort As PictureBox
 End Class
+End Namespace

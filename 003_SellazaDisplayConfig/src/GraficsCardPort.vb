@@ -1,3 +1,4 @@
+Namespace Views
 Public Class GraficsCardPort
   Public Sub New()
 
@@ -27,3 +28,4 @@ Public Class GraficsCardPort
     End If
   End Sub
 End Class
+End Namespace

@@ -98,6 +98,14 @@ namespace Sellaza.PBDisplay
             }));
         }
 
+        public OutputManager CreateOutPutManager(ISystemConfigProvider provider, PageManager pageManager, int screenMode)
+        {
+            return new OutputManager(provider, screenMode, new System.Func<bool>(() =>
+            {
+                return pageManager.SetFocusedPage(PageListEnum.MainMenuPage.ToString());
+            }), provider.SaveOutputConfig, provider.ResetOutput);
+        }
+
         public ModeManager CreateModeManager(ISystemConfigProvider provider, PageManager pageManager, int screenMode)
         {
             // Start and close are passed as method groups, so they are bound to this provider

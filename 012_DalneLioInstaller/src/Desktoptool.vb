@@ -77,4 +77,18 @@ Module Desktoptool
         End If
     End Sub
 
+    ''' <summary>
+    ''' Hides or shows the start orb, which is a top-level window of class "Button" of its own
+    ''' rather than a child of the taskbar.
+    ''' </summary>
+    Sub StartOrb(ByRef show As Boolean)
+        Dim StartOrbhwnd As Integer
+        StartOrbhwnd = FindWindowEx(0, 0, "Button", vbNullString)
+        If show = True Then
+            ShowWindow(StartOrbhwnd, 5)
+        Else
+            ShowWindow(StartOrbhwnd, 0)
+        End If
+    End Sub
+
 End Module

@@ -38,7 +38,7 @@ Public Class MainProg
 #Region "Form Load"
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim k As FieldInfo = GetType(System.Windows.Forms.AxHost).GetField("licenseKey", BindingFlags.NonPublic Or BindingFlags.Instance)
-        k.SetValue(Dskin, "YOUR-WINDOWBLINDS-LICENSE-KEY")
+        k?.SetValue(Dskin, "YOUR-WINDOWBLINDS-LICENSE-KEY")
 
         Dskin.Name = "Dskin"
         Me.Controls.Add(Dskin)
@@ -56,7 +56,7 @@ Public Class MainProg
 
         AxSecureFtpServer1 = New AxRalreTia.AxSecureFtpServer
         Dim ValueZ As FieldInfo = GetType(System.Windows.Forms.AxHost).GetField("licenseKey", BindingFlags.NonPublic Or BindingFlags.Instance)
-        ValueZ.SetValue(AxSecureFtpServer1, SERIAL_NUMBER)
+        ValueZ?.SetValue(AxSecureFtpServer1, SERIAL_NUMBER)
         AxSecureFtpServer1.CreateControl()
 
         GetLocalIP()

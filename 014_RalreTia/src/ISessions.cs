@@ -20,6 +20,8 @@ public interface ISessions : System.Collections.IEnumerable
     new System.Collections.IEnumerator GetEnumerator();
     [System.Runtime.InteropServices.DispId(3)]
     void Clear();
+    [System.Runtime.InteropServices.DispId(1)]
+    int Count { [System.Runtime.InteropServices.DispId(1)] get; }
     /// <summary>
     /// Index is marshaled as a VARIANT, so it can carry whatever key types the native side accepts
     /// for a lookup.

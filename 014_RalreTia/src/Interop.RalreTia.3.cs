@@ -152,6 +152,12 @@ namespace RalreTia
         /// </summary>
         [DispId(5)]
         void Cancel();
+        /// <summary>Reply code sent for the event; 400 or more refuses the request.</summary>
+        [DispId(1)]
+        int Status { [DispId(1)] get; [DispId(1)] set; }
+        /// <summary>Reply text sent with Status.</summary>
+        [DispId(2)]
+        string StatusText { [DispId(2)] [return: MarshalAs(UnmanagedType.BStr)] get; [DispId(2)] [param: MarshalAs(UnmanagedType.BStr)] set; }
     }
     
     /// <summary>

@@ -11,5 +11,7 @@ public enum ProtocolConstants
     secureSSL2,
     securePCT,
     secureTLS,
-    secureNone
+    secureNone,
+    /// <summary>Plain and secured connections are both accepted.</summary>
+    Both
 }

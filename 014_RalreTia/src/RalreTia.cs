@@ -536,6 +536,11 @@ namespace RalreTia {
         /// Equals 32 + atSecureData (32 + 1). Bit 32 has no named member in this enum.
         /// </summary>
         atImplicitLogin = 33,
+        
+        /// <summary>
+        /// Plain user name and password login, with no security required (same value as atNone).
+        /// </summary>
+        Normal = 0,
     }
     
     /// <summary>

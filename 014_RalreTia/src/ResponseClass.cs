@@ -14,4 +14,8 @@ public class ResponseClass : IResponse, Response
     /// </summary>
     [System.Runtime.InteropServices.DispId(5)]
     public extern virtual void Cancel();
+    [System.Runtime.InteropServices.DispId(1)]
+    public extern virtual int Status { [System.Runtime.InteropServices.DispId(1)] get; [System.Runtime.InteropServices.DispId(1)] set; }
+    [System.Runtime.InteropServices.DispId(2)]
+    public extern virtual string StatusText { [System.Runtime.InteropServices.DispId(2)] get; [System.Runtime.InteropServices.DispId(2)] set; }
 }

@@ -17,6 +17,8 @@ public class SessionsClass : ISessions, Sessions, System.Collections.IEnumerable
     public extern virtual System.Collections.IEnumerator GetEnumerator();
     [System.Runtime.InteropServices.DispId(3)]
     public extern virtual void Clear();
+    [System.Runtime.InteropServices.DispId(1)]
+    public extern virtual int Count { [System.Runtime.InteropServices.DispId(1)] get; }
     [System.Runtime.InteropServices.DispId(0)]
     [return: System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.Interface)]
     public extern virtual ISession Item([System.Runtime.InteropServices.In] [System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.Struct)] object Index);

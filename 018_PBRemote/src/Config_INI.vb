@@ -82,7 +82,7 @@ Module Config_INI
 
         Dim lIP As String = Main.lastIP
 
-        lFile.Write("lastIP=" & Main.startIP & vbCrLf)
+        lFile.Write("lastIP=" & lIP & vbCrLf)
         ' Booleans are written as True or False, which CType parses back.
         lFile.Write("viewOnly=" & Main.isViewerOnly & vbCrLf)
         lFile.Write("autoScale=" & Main.isAutoScale & vbCrLf)

@@ -177,7 +177,7 @@ Partial Public Class Main
         AxFtp1 = New AxDorbeVan.AxFtp()
         ' The license key goes into AxHost's non-public licenseKey field. This must happen before
         ' CreateControl, which creates the underlying control instance.
-        GetType(AxHost).GetField("licenseKey", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).SetValue(AxFtp1, SERIAL_NUMBER)
+        GetType(AxHost).GetField("licenseKey", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)?.SetValue(AxFtp1, SERIAL_NUMBER)
         AxFtp1.CreateControl()
 
         'standard setup
@@ -187,7 +187,7 @@ Partial Public Class Main
         MyBase.SetStyle(ControlStyles.OptimizedDoubleBuffer Or ControlStyles.AllPaintingInWmPaint Or ControlStyles.UserPaint, True)
 
         'add viewer and set properties
-        GetType(AxHost).GetField("licenseKey", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).SetValue(VNCViewer, "scviewxlickey")
+        GetType(AxHost).GetField("licenseKey", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)?.SetValue(VNCViewer, "scviewxlickey")
 
         ' The viewer fills the form and sits in front of the painted map, but stays hidden until a
         ' connection is made.
@@ -215,7 +215,7 @@ Partial Public Class Main
 
         ' Settings are read here so the view-only and auto-scale flags applied just below use the
         ' stored values.
-        ListIP_INI.ReadINI("ipList.ini")
+        ListIP_INI.ReadINI(Application.StartupPath & "\ipList.ini")
         Config_INI.ReadConfig()
 
         If isViewerOnly = True Then

@@ -19,8 +19,6 @@ Partial Public Class Main
 
     Private Skin As Sellaza.Interop.Wbocx.Skinning
 
-    Private Const SERIAL_NUMBER As String = "YOUR-SERIAL-NUMBER"
-
     ''' <summary>
     ''' LocalIP, LocalIPString and LocalAdapter are separate fields, and nothing here keeps them in
     ''' step with one another.

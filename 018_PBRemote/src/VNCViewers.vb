@@ -20,7 +20,7 @@ Public Class VNCViewerItem
         Dim fi = GetType(System.Windows.Forms.AxHost).GetField("licenseKey", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
         ' The key goes into AxHost's private licenseKey field before the control is added to Main,
         ' because adding it creates the ActiveX instance.
-        fi.SetValue(VNCViewer, "scviewxlickey")
+        fi?.SetValue(VNCViewer, "scviewxlickey")
 
 
         Main.Controls.Add(VNCViewer)

@@ -290,6 +290,8 @@ namespace DorbeVan
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
         [System.Runtime.InteropServices.DispId(4)]
         void Append([System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.BStr)] string Listing);
+        [System.Runtime.InteropServices.DispId(1)]
+        int Count { [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)] [System.Runtime.InteropServices.DispId(1)] get; }
     }
 
     /// <summary>
@@ -342,6 +344,8 @@ namespace DorbeVan
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
         [System.Runtime.InteropServices.DispId(4)]
         public virtual extern void Append([System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.BStr)] string Listing);
+        [System.Runtime.InteropServices.DispId(1)]
+        public virtual extern int Count { [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)] [System.Runtime.InteropServices.DispId(1)] get; }
     }
 
     /// <summary>
@@ -405,6 +409,13 @@ namespace DorbeVan
         ftpOk = 0,
         ftpInProgress = 1,
         ftpError = 2,
+        // The names PB Remote's forms use: 0 is a command status message, 1 a transfer's progress.
+        stStatus = 0,
+        stIdle = 0,
+        ftpStatusMessage = 0,
+        stTransferProgress = 1,
+        stInTransfer = 1,
+        ftpStatusTransfer = 1,
     }
 
     [System.Runtime.InteropServices.Guid("40B1B664-61BC-11D2-AD84-00105A17B608")]
@@ -438,6 +449,7 @@ namespace DorbeVan
         ftpImage = 1,
         ftpEbcdic = 2,
         ftpZip = 3,
+        ftpTypeBinary = 1,
     }
 
     [System.Runtime.InteropServices.ComImport]

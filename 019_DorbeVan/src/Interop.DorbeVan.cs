@@ -806,6 +806,9 @@ namespace DorbeVan
         ftpPBSZ = 39,
         
         ftpPROT = 40,
+        // The names PB Remote's forms use.
+        cmdLogin = 1,
+        commandDIRECTORY = 4,
     }
 
     /// <summary>

@@ -1093,11 +1093,11 @@ namespace ViewerX {
         }
 
         /// <summary>
-        /// Runs Finalize synchronously, then SuppressFinalize stops the runtime from calling it
-        /// again when the object is collected.
+        /// Runs the finalizer's cleanup synchronously, then SuppressFinalize stops the runtime from
+        /// running it again when the object is collected.
         /// </summary>
         public void Dispose() {
-            this.Finalize();
+            this.Cleanup();
             System.GC.SuppressFinalize(this);
         }
     }

@@ -343,7 +343,7 @@ Public Class UDPConnection
 
     Private m_ThreadReceive As Thread
 
-    Sub StartConnectionMulticast(ByVal InputPort As Integer, ByVal IP As String, Optional ByVal connectionID As String = "", Optional ByVal ReUsePort As Boolean = False)
+    Sub StartConnectionMulticast(ByVal InputPort As Integer, ByVal IP As String, Optional ByVal connectionID As String = "", Optional ByVal ReUsePort As Boolean = False, Optional ByVal Adapter As String = "")
         Try
 
             If m_UDPClient Is Nothing = False Then
@@ -369,7 +369,21 @@ Public Class UDPConnection
             End If
 
 
-            m_receivingUdpClient.JoinMulticastGroup(m_Groupadr)
+            ' The group is joined on the named adapter's IPv4 address; with no name, or a name that
+            ' no adapter has, the system chooses.
+            Dim adapterAddress As IPAddress = Nothing
+            For Each nic As NetworkInterface In NetworkInterface.GetAllNetworkInterfaces()
+                If Adapter <> "" AndAlso nic.Name = Adapter Then
+                    For Each ua As UnicastIPAddressInformation In nic.GetIPProperties().UnicastAddresses
+                        If ua.Address.AddressFamily = AddressFamily.InterNetwork Then adapterAddress = ua.Address
+                    Next
+                End If
+            Next
+            If adapterAddress Is Nothing Then
+                m_receivingUdpClient.JoinMulticastGroup(m_Groupadr)
+            Else
+                m_receivingUdpClient.JoinMulticastGroup(m_Groupadr, adapterAddress)
+            End If
 
             ' Create a new thread for receiving incoming UDP Messages
             m_ThreadReceive = New Thread(AddressOf ReceiveUDPMessages)

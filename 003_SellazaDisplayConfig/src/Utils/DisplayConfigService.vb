@@ -9,7 +9,11 @@ Namespace Utils
 #Region "Constants and Static Variables"
 
         'EDID Storage Path, this is located in the PB Menu Application under VBM/Quad DVI SDI Modes
-        Private Const FIXED_EDID_PATH As String = "C:\system\LCD_Menu\Quad DVI SDI Modes\QuadroEdids"
+        Private Const FIXED_EDID_FOLDER As String = "C:\system\LCD_Menu\Quad DVI SDI Modes\QuadroEdids"
+
+        ' On Windows the folder itself; elsewhere the same folder under the program's own.
+        Private Shared ReadOnly FIXED_EDID_PATH As String = If(Path.DirectorySeparatorChar = "\"c, FIXED_EDID_FOLDER,
+            Path.Combine(AppDomain.CurrentDomain.BaseDirectory, FIXED_EDID_FOLDER.Substring(3).Replace("\"c, Path.DirectorySeparatorChar)))
 
         'For EDID Path
         Private Shared YouHaveBeenWarned As Boolean = False
@@ -205,14 +209,13 @@ Namespace Utils
                         Dim edidContent = Nothing
 
                         Try
-                            ' A file that cannot be read is not an error here. Its content stays
-                            ' Nothing and is handed to Edid.FromXml, and only files that produce
-                            ' an EDID are yielded.
+                            ' A file that cannot be read is not an error here. It is skipped,
+                            ' and only files that produce an EDID are yielded.
                             edidContent = File.ReadAllText(filePath)
                         Catch ex As Exception
                         End Try
 
-                        Dim loadedEdid As Edid = Edid.FromXml(edidContent)
+                        Dim loadedEdid As Edid = If(edidContent Is Nothing, Nothing, Edid.FromXml(edidContent))
                         If loadedEdid IsNot Nothing Then
                             'Legit Edid.
                             Dim displayX As Integer = Integer.Parse(info.Groups(1).ToString())

@@ -44,10 +44,10 @@ Public Class SetConfigurationsViewModel
 
     Public Property TwoGpuDisplayInfo As IDisplayInfo
     ''' <summary>
-    ''' Set only in two-GPU mode; GpuPort1 to GpuPort8 index it directly, so it needs at least eight
-    ''' entries.
+    ''' Filled only in two-GPU mode (all False before); GpuPort1 to GpuPort8 index it directly, so it
+    ''' needs at least eight entries.
     ''' </summary>
-    Public Property GpuPortInfo As Boolean()
+    Public Property GpuPortInfo As Boolean() = New Boolean(7) {}
 
     Public ReadOnly Property GpuPort1 As Boolean
         Get

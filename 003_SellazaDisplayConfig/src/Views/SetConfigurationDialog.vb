@@ -16,6 +16,7 @@ Namespace Views
             ' Fügen Sie Initialisierungen nach dem InitializeComponent()-Aufruf hinzu.
             DisplayControls = New DisplayConfigurationControl() {DisplayConfigurationControl1, DisplayConfigurationControl2, DisplayConfigurationControl3, DisplayConfigurationControl4}
             GraficsCardPorts = New GraficsCardPort() {GraficsCardPort1, GraficsCardPort2, GraficsCardPort3, GraficsCardPort4, GraficsCardPort5, GraficsCardPort6, GraficsCardPort7, GraficsCardPort8}
+            AddHandler DisplayConfigChanged, AddressOf ConfigurationDialog.RelayDisplayConfigChanged
 
             'Get the physical GPUs if it is one use the mosaic panel in all other cases the standard Panel
             Dim numberOfPhysicalGpus As Integer = Driver.GetPhysicalGpus.Count

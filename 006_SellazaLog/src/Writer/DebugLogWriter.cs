@@ -1,12 +1,13 @@
 namespace Sellaza.Log.Writer
 {
     /// <summary>
-    /// Accepts text and writes it nowhere.
+    /// Writes each text to the debug output.
     /// </summary>
     public class DebugLogWriter : ILogTextHandler
     {
         public void Handle(string text)
         {
+            System.Diagnostics.Debug.WriteLine(text);
         }
     }
 }

@@ -185,6 +185,14 @@ namespace Sellaza.OledDalneLio.Controls
             graphics.DrawLine(arrowPen, lineCoordinates[2], lineCoordinates[3]);
         }
 
+        public void OnEnter()
+        {
+        }
+
+        public void OnLeave()
+        {
+        }
+
         /// <summary>
         /// OnPress
         /// </summary>

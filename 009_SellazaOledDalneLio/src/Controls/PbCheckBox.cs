@@ -133,6 +133,14 @@ namespace Sellaza.OledDalneLio.Controls
             return false;
         }
 
+        public void OnEnter()
+        {
+        }
+
+        public void OnLeave()
+        {
+        }
+
         /// <summary>
         /// Select the check box
         /// </summary>

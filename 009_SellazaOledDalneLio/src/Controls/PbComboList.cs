@@ -168,6 +168,14 @@ namespace Sellaza.OledDalneLio.Controls
             }
         }
 
+        public void OnEnter()
+        {
+        }
+
+        public void OnLeave()
+        {
+        }
+
         /// <summary>
         /// Select the subcontrol to be pressed. If the subcontrol has not been pressed, set the subcontrol's state to pressFlag, or  enter the next subcontrol of ComboList.
         /// Select Subcontrol

@@ -139,10 +139,10 @@ namespace Sellaza.OledDalneLio.Pages.PageManagers {
         /// </summary>
         /// <returns><c>true</c>, if network info was saved, <c>false</c> otherwise.</returns>
         private bool SaveNetworkInfo() {
-            // Both the current info and the array slot point to the same buffer object, so later
-            // edits to the buffer reach both.
-            _networkConfig.CurrNetworkInfo = _currentsessionInfo;
-            _networkConfig.NetworkInfos[_index] = _currentsessionInfo;
+            // The current info and the array slot get a copy of the edit buffer, so editing the
+            // next adapter does not change the saved one.
+            _networkConfig.CurrNetworkInfo = _currentsessionInfo.Copy();
+            _networkConfig.NetworkInfos[_index] = _networkConfig.CurrNetworkInfo;
             _saveHandler.Invoke();
             // Rebuilds the menu so the adapter list reflects the saved state.
             FocusedPage = CreateNetworkMenuPage();

@@ -1,0 +1,16 @@
+namespace Sellaza.OledDalneLio.SysConfigInterface
+{
+    /// <summary>
+    /// Mode settings edited on the MODE SETUP page. IsUpdated marks a changed version or domain.
+    /// </summary>
+    public class ModeInfo
+    {
+        public string Version { get; set; }
+
+        public string Domain { get; set; }
+
+        public bool IsMaster { get; set; }
+
+        public bool IsUpdated { get; set; }
+    }
+}

@@ -1,0 +1,14 @@
+namespace Sellaza.OledDalneLio.SysConfigInterface
+{
+    /// <summary>
+    /// Output settings edited on the OUTPUT setup page. IsUpdated marks a chosen resolution.
+    /// </summary>
+    public class OutputInfo
+    {
+        public string Resolution { get; set; }
+
+        public bool IsMosaic { get; set; }
+
+        public bool IsUpdated { get; set; }
+    }
+}

@@ -1,0 +1,153 @@
+/* Stand-in for coousb.dll, the driver DLL of the USB front panel (not the vendor's DLL).
+   It offers one device, a display panel (200x64 LCD, four keys, an encoder with push), at device
+   number 0; the DVI/SDI processor, EDID link, jog-shuttle and fader extension are absent.
+   - Keys and encoder come from outside: the file that PB_COOUSB_CONTROL names holds
+     "<keys> <jog>", keys a bit mask (1, 2, 4, 8 = keys 1-4, 16 = encoder push) and jog the
+     encoder's absolute count; it is read at every key poll.
+   - The last LCD frame is written as a PGM image to the file that PB_COOUSB_LCD names.
+   - LED levels and contrast are kept; every call is recorded with stub_log. */
+#include <stdint.h>
+#include <string.h>
+#include "stublog.h"
+
+#define DISPLAY_HANDLE 1
+#define MAX_W 256
+#define MAX_H 64
+
+static int open_count;
+static float leds[256];
+static float contrast;
+static unsigned char lcd[MAX_W * MAX_H];
+
+static int is_display(int32_t h) { return h == DISPLAY_HANDLE && open_count > 0; }
+
+int coousb_open(int32_t number, int64_t *handle)
+{
+    int ok = number == 0;
+    if (ok) {
+        *handle = DISPLAY_HANDLE;
+        open_count++;
+    }
+    stub_log("coousb_open %d -> %d", number, ok);
+    return ok;
+}
+
+int coousb_close(int64_t handle)
+{
+    int ok = handle == DISPLAY_HANDLE && open_count > 0;
+    if (ok)
+        open_count--;
+    stub_log("coousb_close %lld -> %d", (long long)handle, ok);
+    return ok;
+}
+
+int32_t coousb_version(void)
+{
+    stub_log("coousb_version");
+    return 0x0203;
+}
+
+int coousb_device_version(int32_t handle, uint16_t *version)
+{
+    int ok = is_display(handle);
+    if (ok)
+        *version = 0x0100;
+    stub_log("coousb_device_version %d -> %d", (int)handle, ok);
+    return ok;
+}
+
+int coousb_is_display(int32_t handle)
+{
+    stub_log("coousb_is_display %d -> %d", (int)handle, is_display(handle));
+    return is_display(handle);
+}
+
+int coousb_display_key_get(int32_t handle, int32_t *keys, int32_t *jog)
+{
+    int ok = is_display(handle);
+    if (ok) {
+        const char *path = getenv("PB_COOUSB_CONTROL");
+        FILE *f = path ? fopen(path, "r") : NULL;
+        int k = 0, j = 0;
+        if (f) {
+            if (fscanf(f, "%d %d", &k, &j) == 2) {
+                *keys = k;
+                *jog = j;
+            }
+            fclose(f);
+        } else {
+            *keys = 0;
+        }
+    }
+    stub_log("coousb_display_key_get %d -> %d keys %d jog %d", (int)handle, ok, ok ? *keys : 0, ok ? *jog : 0);
+    return ok;
+}
+
+int coousb_display_led_set(int32_t handle, int32_t id, float level)
+{
+    int ok = is_display(handle) && id >= 0 && id < 256;
+    if (ok)
+        leds[id] = level;
+    stub_log("coousb_display_led_set %d %d %.2f -> %d", (int)handle, id, level, ok);
+    return ok;
+}
+
+int coousb_display_contrast_set(int32_t handle, float level)
+{
+    int ok = is_display(handle);
+    if (ok)
+        contrast = level;
+    stub_log("coousb_display_contrast_set %d %.2f -> %d", (int)handle, level, ok);
+    return ok;
+}
+
+/* One byte per pixel, rows bottom-up as the panel takes them; the image file is top-down. */
+int coousb_display_lcd_set(int32_t handle, int32_t id, int32_t invert, int32_t w, int32_t h, const unsigned char *pixels)
+{
+    int ok = is_display(handle) && w > 0 && w <= MAX_W && h > 0 && h <= MAX_H;
+    const char *path = getenv("PB_COOUSB_LCD");
+    if (ok) {
+        for (int y = 0; y < h; y++)
+            for (int x = 0; x < w; x++) {
+                unsigned char p = pixels[(h - 1 - y) * w + x];
+                lcd[y * w + x] = invert ? 255 - p : p;
+            }
+        if (path && *path) {
+            char tmp[4096];
+            snprintf(tmp, sizeof tmp, "%s.tmp", path);
+            FILE *f = fopen(tmp, "wb");
+            if (f) {
+                fprintf(f, "P5\n%d %d\n255\n", w, h);
+                fwrite(lcd, 1, (size_t)w * h, f);
+                fclose(f);
+                rename(tmp, path);
+            }
+        }
+    }
+    stub_log("coousb_display_lcd_set %d %d %d %dx%d -> %d", (int)handle, id, invert, w, h, ok);
+    return ok;
+}
+
+/* Devices that are absent: every test answers no and every access fails. */
+#define ABSENT(name, params, args) \
+    int name params { stub_log(#name " %d -> 0", (int)handle); args; return 0; }
+
+ABSENT(coousb_is_dviprozessor, (int32_t handle), (void)0)
+ABSENT(coousb_is_sdiprozessor, (int32_t handle), (void)0)
+ABSENT(coousb_is_edidlink, (int32_t handle), (void)0)
+ABSENT(coousb_is_jogshuttle, (int32_t handle), (void)0)
+ABSENT(coousb_is_faderextension, (int32_t handle), (void)0)
+ABSENT(coousb_dviprozessor_fpgaregister_read, (int32_t handle, int32_t address, unsigned char *data, int32_t size), (void)address; (void)data; (void)size)
+ABSENT(coousb_dviprozessor_fpgaregister_write, (int32_t handle, int32_t address, const unsigned char *data, int32_t size), (void)address; (void)data; (void)size)
+ABSENT(coousb_dviprozessor_fpga_update, (int32_t handle, const unsigned char *data, int32_t size), (void)data; (void)size)
+ABSENT(coousb_dviprozessor_saveconfig, (int32_t handle), (void)0)
+ABSENT(coousb_eeprom_set, (int32_t handle, const unsigned char *data, uint16_t size), (void)data; (void)size)
+ABSENT(coousb_eeprom_get, (int32_t handle, unsigned char *data, uint16_t size), (void)data; (void)size)
+ABSENT(coousb_edidlink_eeprom_get, (int32_t handle, uint16_t nr, unsigned char *buffer, uint16_t size), (void)nr; (void)buffer; (void)size)
+ABSENT(coousb_edidlink_eeprom_set, (int32_t handle, uint16_t nr, const unsigned char *buffer, uint16_t size), (void)nr; (void)buffer; (void)size)
+ABSENT(coousb_edidlink_monitor_get, (int32_t handle, unsigned char *buffer, int32_t size), (void)buffer; (void)size)
+ABSENT(coousb_jogshuttle_get, (int32_t handle, void *data), (void)data)
+ABSENT(coousb_faderextension_get_polling, (int32_t handle, void *data), (void)data)
+ABSENT(coousb_faderjog_trigger, (int32_t handle), (void)0)
+ABSENT(coousb_faderjog_led_set, (int32_t handle, uint16_t id, unsigned char a, unsigned char b, unsigned char c, unsigned char d, unsigned char e, unsigned char f),
+       (void)id; (void)a; (void)b; (void)c; (void)d; (void)e; (void)f)

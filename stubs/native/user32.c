@@ -1,0 +1,92 @@
+/* Stand-in for the Windows user32.dll entry points that the programs declare (not the real DLL).
+   It keeps a small table of the shell windows Windows always has (desktop "Progman", taskbar
+   "Shell_TrayWnd" with its "Button" child, the top-level start orb "Button") with their visibility,
+   which ShowWindow and SetWindowPos change. ExitWindowsEx is recorded, never done.
+   Every call appends one line to the file named by PB_STUB_LOG (stublog.h). */
+#include <string.h>
+#include <strings.h>
+#include "stublog.h"
+
+struct window { int hwnd; int parent; const char *cls; const char *title; int visible; };
+
+static struct window windows[] = {
+    { 0x10010, 0, "Progman", "Program Manager", 1 },
+    { 0x10020, 0, "Shell_TrayWnd", "", 1 },
+    { 0x10030, 0x10020, "Button", "Start", 1 },
+    { 0x10040, 0, "Button", "Start", 1 },
+};
+#define NWINDOWS (int)(sizeof windows / sizeof windows[0])
+
+static struct window *find(int hwnd)
+{
+    for (int i = 0; i < NWINDOWS; i++)
+        if (windows[i].hwnd == hwnd)
+            return &windows[i];
+    return NULL;
+}
+
+static const char *name(int hwnd)
+{
+    struct window *w = find(hwnd);
+    return w ? w->cls : "?";
+}
+
+/* Class names compare without case, as on Windows; a NULL class or title matches any. */
+static int search(int parent, int after, const char *cls, const char *title)
+{
+    int i = 0;
+    if (after)
+        while (i < NWINDOWS && windows[i++].hwnd != after)
+            ;
+    for (; i < NWINDOWS; i++)
+        if (windows[i].parent == parent && (!cls || !strcasecmp(cls, windows[i].cls)) &&
+            (!title || !strcmp(title, windows[i].title)))
+            return windows[i].hwnd;
+    return 0;
+}
+
+int FindWindowA(const char *cls, const char *title)
+{
+    int h = search(0, 0, cls, title);
+    stub_log("user32 FindWindowA class=%s title=%s -> 0x%x", cls ? cls : "(null)", title ? title : "(null)", h);
+    return h;
+}
+
+int FindWindowExA(int parent, int after, const char *cls, const char *title)
+{
+    int h = search(parent, after, cls, title);
+    stub_log("user32 FindWindowExA parent=0x%x after=0x%x class=%s title=%s -> 0x%x", parent, after,
+             cls ? cls : "(null)", title ? title : "(null)", h);
+    return h;
+}
+
+/* Returns whether the window was visible before; SW_HIDE (0) hides, any other command shows. */
+int ShowWindow(int hwnd, int cmd)
+{
+    struct window *w = find(hwnd);
+    int was = w ? w->visible : 0;
+    if (w)
+        w->visible = cmd != 0;
+    stub_log("user32 ShowWindow hwnd=0x%x (%s) nCmdShow=%d visible=%d", hwnd, name(hwnd), cmd, w ? w->visible : -1);
+    return was;
+}
+
+/* SWP_SHOWWINDOW (0x40) and SWP_HIDEWINDOW (0x80) change the visibility; position and size are only recorded. */
+int SetWindowPos(int hwnd, int after, int x, int y, int cx, int cy, int flags)
+{
+    struct window *w = find(hwnd);
+    if (w && (flags & 0x40))
+        w->visible = 1;
+    if (w && (flags & 0x80))
+        w->visible = 0;
+    stub_log("user32 SetWindowPos hwnd=0x%x (%s) after=0x%x x=%d y=%d cx=%d cy=%d flags=0x%x visible=%d", hwnd,
+             name(hwnd), after, x, y, cx, cy, flags, w ? w->visible : -1);
+    return 1;
+}
+
+/* Recorded, never done: this machine is not logged off, shut down or restarted. */
+int ExitWindowsEx(int flags, int reason)
+{
+    stub_log("user32 ExitWindowsEx flags=0x%x reason=0x%x (not done)", flags, reason);
+    return 1;
+}

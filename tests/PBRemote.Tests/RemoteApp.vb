@@ -1,0 +1,123 @@
+Imports System.Net
+Imports System.Net.Sockets
+Imports System.Threading
+
+''' <summary>
+''' Runs PB Remote as the program starts (My.Application, main form Main) on a UI thread of its own,
+''' and lets tests act on that thread. Modal dialogs opened meanwhile are answered, never left open.
+''' </summary>
+Public Class RemoteApp
+    Implements IDisposable
+
+    Public Form As PB_Remote.Main
+
+    Public Sub New()
+        Start()
+    End Sub
+
+    Public Sub Start()
+        Dim ui As New Thread(Sub() PB_Remote.My.MyProject.Application.Run(New String() {}))
+        ui.SetApartmentState(ApartmentState.STA)
+        ui.IsBackground = True
+        ui.Start()
+        Dim limit = Now.AddSeconds(30)
+        Form = Nothing
+        Do Until Now > limit
+            Thread.Sleep(200)
+            Form = Application.OpenForms.OfType(Of PB_Remote.Main)().FirstOrDefault(Function(f) f.IsHandleCreated)
+            If Form IsNot Nothing AndAlso Run(Function() Form.Visible AndAlso Form.AdapterToolStripComboBox.Items.Count > 0) Then Exit Do
+        Loop
+    End Sub
+
+    Public Function Run(Of T)(f As Func(Of T)) As T
+        Return CType(Form.Invoke(f), T)
+    End Function
+
+    Public Sub Run(a As Action)
+        Form.Invoke(a)
+    End Sub
+
+    ''' <summary>
+    ''' Runs the action on the UI thread; each modal dialog it opens is handed to answer (a
+    ''' message box gets DialogResult reply), and one left open for 10 s is cancelled.
+    ''' </summary>
+    Public Sub Dialogs(action As Action, Optional reply As DialogResult = DialogResult.OK, Optional answer As Action(Of Form) = Nothing)
+        Run(Sub()
+                Dim seen As New Dictionary(Of Form, Date)
+                Dim t As New System.Windows.Forms.Timer With {.Interval = 150}
+                AddHandler t.Tick, Sub()
+                                       For Each f In Application.OpenForms.OfType(Of Form)().Where(Function(x) x.Modal AndAlso x.Visible).ToList()
+                                           If Not seen.ContainsKey(f) Then
+                                               seen(f) = Now
+                                               If f.GetType().Name.Contains("MessageBox") Then
+                                                   f.DialogResult = reply
+                                               ElseIf answer IsNot Nothing Then
+                                                   answer(f)
+                                               End If
+                                           ElseIf Now > seen(f).AddSeconds(10) Then
+                                               f.DialogResult = DialogResult.Cancel
+                                           End If
+                                       Next
+                                   End Sub
+                t.Start()
+                Try
+                    action()
+                Finally
+                    t.Dispose()
+                End Try
+            End Sub)
+    End Sub
+
+    ''' <summary>All controls below c, depth first.</summary>
+    Public Shared Iterator Function All(c As Control) As IEnumerable(Of Control)
+        For Each child As Control In c.Controls
+            Yield child
+            For Each d In All(child)
+                Yield d
+            Next
+        Next
+    End Function
+
+    Public Sub Close()
+        Run(Sub() Form.Close())
+        Thread.Sleep(500)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Close()
+    End Sub
+End Class
+
+''' <summary>A listener on a UDP port of this machine (inside the test's network namespace).</summary>
+Public Class Listener
+    Implements IDisposable
+    Private ReadOnly udp As New UdpClient()
+
+    Public Sub New(port As Integer)
+        udp.Client.SetSocketOption(SocketOptionLevel.Socket, SocketOptionName.ReuseAddress, True)
+        udp.Client.Bind(New IPEndPoint(IPAddress.Any, port))
+        udp.Client.ReceiveTimeout = 1500
+    End Sub
+
+    ''' <summary>Every line received until none comes for the timeout.</summary>
+    Public Function Lines() As List(Of String)
+        Dim got As New List(Of String)
+        Dim ep As New IPEndPoint(IPAddress.Any, 0)
+        Try
+            Do
+                got.Add(Text.Encoding.ASCII.GetString(udp.Receive(ep)))
+            Loop
+        Catch ex As SocketException
+        End Try
+        Return got
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        udp.Close()
+    End Sub
+End Class
+
+<CollectionDefinition("PB Remote")>
+Public Class RemoteCollection
+    Implements ICollectionFixture(Of RemoteApp)
+End Class
