@@ -4,12 +4,15 @@ namespace Sellaza.Job {
     /// <summary>
     /// Start does nothing if already started; Restart always replaces the current run.
     /// </summary>
-    public interface IWorker<T> where T : IJob {
+    public interface IWorker {
         Task Start();
         Task Restart();
         Task Stop();
-        T Job { get; set; }
 
         bool IsStarted { get; }
+    }
+
+    public interface IWorker<T> : IWorker where T : IJob {
+        T Job { get; set; }
     }
 }

@@ -3,6 +3,7 @@ using System.Threading;
 using System.Threading.Tasks;
 using Sellaza.Job.Impl;
 using Sellaza.Job.Impl.Job;
+using WorkerState = Sellaza.Job.Impl.WorkerState;
 
 namespace Sellaza.Job
 {

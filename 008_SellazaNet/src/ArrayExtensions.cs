@@ -11,6 +11,8 @@ namespace Sellaza.Net
     {
         public static float AsNetworkFloat(this byte[] bytes, int startIndex)
         {
+            if (BitConverter.IsLittleEndian)
+                return BitConverter.ToSingle(bytes.Skip(startIndex).Take(4).Reverse().ToArray(), 0);
             return BitConverter.ToSingle(bytes, startIndex);
         }
         public static float AsNetworkFloat(this byte[] bytes, int startIndex, ref int incrementByBytesRead)
@@ -20,6 +22,8 @@ namespace Sellaza.Net
         }
         public static double AsNetworkDouble(this byte[] bytes, int startIndex)
         {
+            if (BitConverter.IsLittleEndian)
+                return BitConverter.ToDouble(bytes.Skip(startIndex).Take(8).Reverse().ToArray(), 0);
             return BitConverter.ToDouble(bytes, startIndex);
         }
         public static double AsNetworkDouble(this byte[] bytes, int startIndex, ref int incrementByBytesRead)

@@ -12,8 +12,8 @@ Module Desktoptool
         ByVal lpWindowName As String) As Integer
     Private Declare Function FindWindowEx Lib "user32" Alias _
      "FindWindowExA" (ByVal hWnd1 As Integer, ByVal _
-     hWnd2 As Integer, ByVal lpsz1 As String, ByVal _
-     lpsz2 As String) As Integer
+     hWnd2 As Integer, <MarshalAs(UnmanagedType.LPStr)> ByVal lpsz1 As String, _
+     <MarshalAs(UnmanagedType.LPStr)> ByVal lpsz2 As String) As Integer
 
 #Region "Declarations"
     Private Declare Function SetWindowPos _

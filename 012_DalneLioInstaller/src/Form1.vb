@@ -99,6 +99,13 @@ Public Class Form1
             ' ProcessName has no ".exe" extension and the comparison is exact and case-sensitive.
             For Each proc02 As Process In Process.GetProcesses
 
+                ' Mono reads a process name only when it is asked for; a process that has ended since the
+                ' list was taken has none any more and is skipped.
+                Try
+                    proc02.ProcessName.ToString()
+                Catch ex As InvalidOperationException
+                    Continue For
+                End Try
 
                 If proc02.ProcessName = "DalneLio" Then
                     proc02.Kill()
@@ -135,6 +142,13 @@ Public Class Form1
 
         For Each proc01 As Process In Process.GetProcesses
 
+            ' Mono reads a process name only when it is asked for; a process that has ended since the
+            ' list was taken has none any more and is skipped.
+            Try
+                proc01.ProcessName.ToString()
+            Catch ex As InvalidOperationException
+                Continue For
+            End Try
 
             If proc01.ProcessName = "DalneLio" Then
 

@@ -281,10 +281,7 @@ Public Class FTPUpload
                             Dim path As String = ""
 
                             Dim fileName As String = partstr(partstr.Length - 1)
-                            For i As Integer = 0 To partstr.Length - 2
-                                path = path & partstr(i)
-                            Next
-                            path = path & "\"
+                            path = String.Join("\", partstr, 0, partstr.Length - 1) & "\"
 
                             AxFtp1.List(path)
                             For Each item As DorbeVan.ListEntry In AxFtp1.Listing

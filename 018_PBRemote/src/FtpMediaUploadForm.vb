@@ -263,13 +263,10 @@ Public Class FtpMediaUploadForm
                                 Dim file As String
                                 Dim mediapath As String = ""
                                 file = path(path.Length - 1)
-                                ' Joins the directory segments without separators. For example,
-                                ' "Clips\a.mov" lists "Clips\", and the file is deleted only if
-                                ' the listing contains "a.mov".
-                                For i As Integer = 0 To path.Length - 2
-                                    mediapath = mediapath & path(i)
-                                Next
-                                mediapath = mediapath & "\"
+                                ' Joins the directory segments. For example, "A\Clips\a.mov" lists
+                                ' "A\Clips\", and the file is deleted only if the listing contains
+                                ' "a.mov".
+                                mediapath = String.Join("\", path, 0, path.Length - 1) & "\"
                                 AxFtp1.List(mediapath)
                                 For Each entry As DorbeVan.ListEntry In AxFtp1.Listing
                                     If entry.Type = "d" Then

@@ -25,6 +25,8 @@ Public Class VNCViewerItem
 
         Main.Controls.Add(VNCViewer)
         VNCViewer.Name = iName
+        VNCViewer.Location = New Point(iX, iY)
+        VNCViewer.Size = New Size(iWidth, iHeight)
         VNCViewer.Enabled = True
         VNCViewer.Visible = False
 

@@ -81,7 +81,7 @@ Public Class MainProg
         Icon = My.Resources.LCDMenu                         ' set icon
         Dim m_field As FieldInfo
         m_field = GetType(System.Windows.Forms.AxHost).GetField("licenseKey", BindingFlags.Instance Or BindingFlags.NonPublic)
-        m_field.SetValue(DSkin1, "Copyright (c) 2000 Stardock.Net, Inc {YOUR_WBOCX_LICENSE_KEY} ")
+        m_field?.SetValue(DSkin1, "Copyright (c) 2000 Stardock.Net, Inc {YOUR_WBOCX_LICENSE_KEY} ")
         Me.Controls.Add(Me.DSkin1)
         Me.DSkin1.Enabled = True
 

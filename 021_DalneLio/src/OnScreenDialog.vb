@@ -12,13 +12,13 @@ Public Class OnScreenDialog
     Public DragEnabled As Boolean
     Public ButtonHighlightCol As Color
     Public ButtonDefaultCol As Color
-    Public es As EDIDLinkDialog
-    Public qs As QuadSetupDialog
-    Dim nd As NetworkDialog
-    Dim tmd As TaskManagerDialog
+    Public es As New EDIDLinkDialog
+    Public qs As New QuadSetupDialog
+    Dim nd As New NetworkDialog
+    Dim tmd As New TaskManagerDialog
     Dim bitOem As Bitmap
-    Public sd As ServiceDialog
-    Dim td As ToolsDialog
+    Public sd As New ServiceDialog
+    Dim td As New ToolsDialog
     ''' <summary>
     ''' Cursor position inside the form at the last mouse press, used to keep that point under the
     ''' cursor while dragging.

@@ -18,7 +18,7 @@ Public Class ServiceDialog
     ''' ends that loop, so later matches stay alive. The three sleeps block this UI thread for about
     ''' three seconds.
     ''' </summary>
-    Private Sub btnReset_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnReset.Click
+    Friend Sub btnReset_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnReset.Click
         Try
             Process.Start(Application.StartupPath + "\PB VNC Server.exe", "close")
         Catch ex As Exception

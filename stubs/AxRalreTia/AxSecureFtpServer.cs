@@ -278,13 +278,14 @@ namespace AxRalreTia
                     try { Reply(421, "Idle time exceeded, closing control connection."); } catch (Exception) { }
                 }
                 catch (Exception) { }
-                Close();
+                // The session still counts while SessionEnd runs; it leaves the list before the socket closes.
                 try
                 {
                     if (server.EndEvent) server.OnUi(() => { if (server.SessionEnd != null) server.SessionEnd(server, new _ISecureFtpServerEvents_SessionEndEvent(this)); });
                 }
                 catch (Exception) { }
                 server.sessions.Remove(Id);
+                Close();
             }
 
             private void Reply(int code, string text) { writer.WriteLine(code.ToString(CultureInfo.InvariantCulture) + " " + text); }

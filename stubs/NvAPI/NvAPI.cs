@@ -1,6 +1,7 @@
 // Stand-in for the NVIDIA driver interface (NvAPI, nvapi.dll) that 004_part calls: a simulated
 // device, not the driver. One GPU with four outputs, each with a monitor (its own EDID and mode list)
-// and a place for a forced EDID; outputs 1-3 start active side by side at 1920x1080@60, output 4 off.
+// and a place for a forced EDID; outputs 1-3 start active side by side at 1920x1080@60, output 4 (a
+// 4K monitor) off.
 // A forced EDID replaces the monitor's EDID and modes (and lets an output run without a monitor);
 // the desktop arrangement and a Mosaic grid are kept in memory for the life of the process.
 using System;
@@ -33,12 +34,14 @@ public static unsafe class Module1
         gpu->unused = 1;
         NvDisplayMode[] hd = { Mode(1920, 1080, 60000), Mode(1920, 1080, 59940), Mode(1920, 1080, 50000), Mode(1280, 720, 60000) };
         NvDisplayMode[] uhd = { Mode(3840, 2160, 30000), Mode(1920, 1080, 60000), Mode(1280, 720, 60000) };
+        int[] locations = { 1, 0, 3, 2 }; // the driver does not list its outputs in connector order
         for (int i = 0; i < outputs.Length; i++)
         {
-            NvDisplayMode[] modes = i < 3 ? hd : uhd;
-            outputs[i] = new Output { Id = (uint)(0x100 + i), Location = i, Connected = true, MonitorModes = modes, Monitor = MakeEdid(modes[0], i) };
-            if (i < 3)
-                outputs[i].Path = new NvDisplayPath { displayId = outputs[i].Id, x = 1920 * i, width = 1920, height = 1080, refresh1k = 60000, primary = i == 0 ? 1 : 0 };
+            int location = locations[i];
+            NvDisplayMode[] modes = location < 3 ? hd : uhd;
+            outputs[i] = new Output { Id = (uint)(0x100 + i), Location = location, Connected = true, MonitorModes = modes, Monitor = MakeEdid(modes[0], i) };
+            if (location < 3)
+                outputs[i].Path = new NvDisplayPath { displayId = outputs[i].Id, x = 1920 * location, width = 1920, height = 1080, refresh1k = 60000, primary = location == 0 ? 1 : 0 };
         }
     }
 

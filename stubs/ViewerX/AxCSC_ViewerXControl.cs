@@ -27,7 +27,6 @@ namespace AxViewerX
     using System.IO;
     using System.Net.Sockets;
     using System.Security.Cryptography;
-    using System.Text;
     using System.Threading;
     using System.Windows.Forms;
     using ViewerX;
@@ -442,7 +441,7 @@ namespace AxViewerX
             {
                 des.Mode = CipherMode.ECB;
                 des.Padding = PaddingMode.None;
-                using (ICryptoTransform t = des.CreateEncryptor(key, null))
+                using (ICryptoTransform t = des.CreateEncryptor(key, new byte[8]))
                 {
                     return t.TransformFinalBlock(challenge, 0, 16);
                 }

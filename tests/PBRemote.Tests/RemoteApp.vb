@@ -12,6 +12,9 @@ Public Class RemoteApp
     Public Form As PB_Remote.Main
 
     Public Sub New()
+        ' Each run starts without the lists and settings an earlier run kept.
+        IO.File.Delete(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "ipList.ini"))
+        IO.File.Delete("config.ini")
         Start()
     End Sub
 
@@ -68,6 +71,14 @@ Public Class RemoteApp
             End Sub)
     End Sub
 
+    ''' <summary>Answers a file dialog with the path, as typed into its file name box.</summary>
+    Public Shared Function FileAnswer(path As String) As Action(Of Form)
+        Return Sub(f)
+                   All(f).OfType(Of ComboBox)().First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso Not c.Text.Contains("*.")).Text = path
+                   All(f).OfType(Of Button)().First(Function(b) b.Text = "Save" OrElse b.Text = "Open").PerformClick()
+               End Sub
+    End Function
+
     ''' <summary>All controls below c, depth first.</summary>
     Public Shared Iterator Function All(c As Control) As IEnumerable(Of Control)
         For Each child As Control In c.Controls
@@ -77,6 +88,11 @@ Public Class RemoteApp
             Next
         Next
     End Function
+
+    ''' <summary>Raises a mouse or key event of the main form, as the window does.</summary>
+    Public Sub Raise(name As String, e As EventArgs)
+        GetType(Control).GetMethod(name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(Form, {e})
+    End Sub
 
     Public Sub Close()
         Run(Sub() Form.Close())
@@ -96,7 +112,7 @@ Public Class Listener
     Public Sub New(port As Integer)
         udp.Client.SetSocketOption(SocketOptionLevel.Socket, SocketOptionName.ReuseAddress, True)
         udp.Client.Bind(New IPEndPoint(IPAddress.Any, port))
-        udp.Client.ReceiveTimeout = 1500
+        udp.Client.ReceiveTimeout = 300
     End Sub
 
     ''' <summary>Every line received until none comes for the timeout.</summary>

@@ -31,9 +31,12 @@ Namespace Models
         End Property
 
         Private _selectedConfiguration As DisplayConfiguration
+        ''' <summary>
+        ''' Until one is chosen, the first entry of the list shown (the current mode, else offline).
+        ''' </summary>
         Public Property SelectedConfiguration As DisplayConfiguration Implements IDisplayInfo.SelectedConfiguration
             Get
-                Return _selectedConfiguration
+                Return If(_selectedConfiguration, AvailableConfigurations.FirstOrDefault())
             End Get
             Set(value As DisplayConfiguration)
                 _selectedConfiguration = value
@@ -50,8 +53,14 @@ Namespace Models
                 _fixEdid = value
                 OnPropertyChanged("FixEdid")
                 OnPropertyChanged("AvailableConfigurations")
+                RaiseEvent AvailableConfigurationsChanged(Me, EventArgs.Empty)
             End Set
         End Property
+
+        ''' <summary>
+        ''' The form of change notice that Mono's bindings follow (they ignore PropertyChanged).
+        ''' </summary>
+        Public Event AvailableConfigurationsChanged As EventHandler
 
         Public ReadOnly Property AvailableConfigurations As DisplayConfiguration() Implements IDisplayInfo.AvailableConfigurations
             Get

@@ -38,7 +38,7 @@ Public Class AddCustomEdidDialog
                             ' with one GPU, Id is shown as it is.
                             Dim customName As String = If(Driver.GetPhysicalGpus().Count() > 1, String.Format("Output {0} on {1} ({2})", (currentDisplay.Id + 1), physicalGpu.GetName(), physicalGpuIndex), String.Format("Output {0}", currentDisplay.Id))
 
-                            Dim config As New Models.DisplayConfiguration(sourceConfig.Width, sourceConfig.Height, arrangedGroup.RefreshRate1K \ 10 / 100, customName:=customName)
+                            Dim config As New Models.DisplayConfiguration(sourceConfig.Width, sourceConfig.Height, (arrangedGroup.RefreshRate1K \ 10) / 100, customName:=customName)
                             config.EdidString = displayEdid.MakeCoo().ToHex()
                             lbxSource.Items.Add(config)
 

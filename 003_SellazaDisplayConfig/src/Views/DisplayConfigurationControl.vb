@@ -70,6 +70,13 @@ Namespace Views
             End If
         End Sub
 
+        ''' <summary>
+        ''' Mono's bindings write SelectedItem back only on a change event, which ComboBox lacks.
+        ''' </summary>
+        Private Sub cbProfile_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cbProfile.SelectedIndexChanged
+            cbProfile.DataBindings("SelectedItem")?.WriteValue()
+        End Sub
+
         Private Sub SetAllowInteraction(ByVal allowInteraction As Boolean)
             If Not allowInteraction Then
                 imgStatus.Image = My.Resources.Resources.display_nc

@@ -122,7 +122,19 @@ Namespace Views
             ' bindings into controls.
             Me.Invoke(Sub()
                           _viewModel.Reload()
+                          ReadBindings()
                       End Sub)
+        End Sub
+
+        ''' <summary>
+        ''' Mono's bindings do not follow PropertyChanged, so they read the view model again.
+        ''' </summary>
+        Private Sub ReadBindings()
+            For Each c As Control In DisplayControls.Cast(Of Control)().Concat(GraficsCardPorts).Concat(New Control() {cboxMosaic, TwoGpuDisplayControl})
+                For Each b As Binding In c.DataBindings
+                    b.ReadValue()
+                Next
+            Next
         End Sub
 
         Private Sub bApply_Click(sender As Object, e As EventArgs) Handles bApply.Click
@@ -152,6 +164,7 @@ Namespace Views
 
         Private Sub bAddCustomEdid_Click(sender As Object, e As EventArgs) Handles bAddCustomEdid.Click
             _viewModel.ShowAddCustomEdid()
+            ReadBindings()
         End Sub
 
         Private Sub bRemoveCustomEdid_Click(sender As Object, e As EventArgs) Handles bRemoveCustomEdid.Click
@@ -160,6 +173,7 @@ Namespace Views
                 _viewModel.RemoveCustomEdid(edid)
                 ' Reloaded straight away on the UI thread, without the progress dialog.
                 _viewModel.Reload()
+                ReadBindings()
             End If
         End Sub
 

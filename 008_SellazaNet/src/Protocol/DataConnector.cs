@@ -46,7 +46,6 @@ namespace Sellaza.Net.Protocol
                     if (_data == null)
                     {
                         Source.Data -= DataReceived;
-                        Source = null; 
                     }
                 }
             }

@@ -16,14 +16,14 @@ namespace Sellaza.Job.Impl.WorkerState {
 
         public async Task<IWorkerState> Start(IJob job) {
             _cts.Cancel();
-            // If the job throws, the exception comes out of this await.
-            await _task.ConfigureAwait(false);
+            // A job that ended by cancellation or an exception still lets the worker move on.
+            await _task.ContinueWith(t => t.Exception).ConfigureAwait(false);
             return new ActiveTaskWorkerState(job);
         }
 
         public async Task<IWorkerState> Stop() {
             _cts.Cancel();
-            await _task.ConfigureAwait(false);
+            await _task.ContinueWith(t => t.Exception).ConfigureAwait(false);
             return new IdleTaskWorkerState();
         }
     }

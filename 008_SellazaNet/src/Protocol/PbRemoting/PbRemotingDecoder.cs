@@ -21,7 +21,7 @@ namespace Sellaza.Net.Protocol.PbRemoting
             {
                 try
                 {
-                    var match = Regex.Match(Encoding.UTF8.GetString(e.Data), "^\\(PbRemoting,([^,]+)(?:,([^,]+)?)*\\)$", RegexOptions.IgnoreCase);
+                    var match = Regex.Match(Encoding.UTF8.GetString(e.Data), "^\\(PbRemoting,([^,]+)(?:,([^,]*))*\\)$", RegexOptions.IgnoreCase);
                     if (!match.Success)
                     {
                         return;

@@ -1,0 +1,6 @@
+namespace Sellaza.Net.Config
+{
+    public interface IUdpMulticastConfig : IConfig
+    {
+    }
+}

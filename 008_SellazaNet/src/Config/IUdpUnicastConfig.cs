@@ -1,0 +1,6 @@
+namespace Sellaza.Net.Config
+{
+    public interface IUdpUnicastConfig : IConfig
+    {
+    }
+}

@@ -1,0 +1,79 @@
+''' <summary>
+''' A licence agreement shown at start until it is accepted: the text comes from
+''' EULA\&lt;form name&gt;.txt beside the program; I ACCEPT keeps the accepted flag in
+''' AutoStart.ini, DECLINE closes it until the next start.
+''' </summary>
+Public MustInherit Class EulaDialog
+    Inherits Form
+    Private ReadOnly txtEula As New TextBox With {.Multiline = True, .ReadOnly = True, .ScrollBars = ScrollBars.Vertical, .Bounds = New Rectangle(8, 8, 484, 300)}
+    Friend WithEvents btnAccept As New Button With {.Text = "I ACCEPT", .Bounds = New Rectangle(296, 316, 95, 25)}
+    Friend WithEvents btnDecline As New Button With {.Text = "DECLINE", .Bounds = New Rectangle(397, 316, 95, 25)}
+
+    Protected Sub New(ByVal title As String)
+        Text = title
+        FormBorderStyle = FormBorderStyle.FixedDialog
+        StartPosition = FormStartPosition.Manual
+        ClientSize = New Size(500, 350)
+        ControlBox = False
+        TopMost = True
+        Controls.AddRange({txtEula, btnAccept, btnDecline})
+        Dim file As String = IO.Path.Combine(Application.StartupPath, "EULA", Me.GetType().Name & ".txt")
+        Try
+            txtEula.Text = IO.File.ReadAllText(file)
+        Catch ex As Exception
+            txtEula.Text = "The licence agreement (" & file & ") is missing."
+        End Try
+    End Sub
+
+    Protected MustOverride Sub Accept()
+
+    Private Sub btnAccept_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnAccept.Click
+        Accept()
+        ReadWriteSettings.WriteAutoStartConfig()
+        Close()
+    End Sub
+
+    Private Sub btnDecline_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnDecline.Click
+        Close()
+    End Sub
+End Class
+
+Public Class QT7Eula
+    Inherits EulaDialog
+    Public Sub New()
+        MyBase.New("QuickTime 7 License Agreement")
+    End Sub
+    Protected Overrides Sub Accept()
+        MainProg.MySystemQT7EulaAccepted = True
+    End Sub
+End Class
+
+Public Class WinXPEula
+    Inherits EulaDialog
+    Public Sub New()
+        MyBase.New("Windows XP License Agreement")
+    End Sub
+    Protected Overrides Sub Accept()
+        MainProg.MySystemWinEulaAccepted = True
+    End Sub
+End Class
+
+Public Class Win7Eula
+    Inherits EulaDialog
+    Public Sub New()
+        MyBase.New("Windows 7 License Agreement")
+    End Sub
+    Protected Overrides Sub Accept()
+        MainProg.MySystemWinEulaAccepted = True
+    End Sub
+End Class
+
+Public Class Win8_1Eula
+    Inherits EulaDialog
+    Public Sub New()
+        MyBase.New("Windows 8.1 License Agreement")
+    End Sub
+    Protected Overrides Sub Accept()
+        MainProg.MySystemWinEulaAccepted = True
+    End Sub
+End Class

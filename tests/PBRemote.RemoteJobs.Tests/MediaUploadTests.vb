@@ -1,0 +1,99 @@
+Imports PB_Remote
+
+<Collection("PB Remote")>
+Public Class MediaUploadTests
+    Implements IDisposable
+    Private ReadOnly app As RemoteApp
+    Private ReadOnly server As New FtpServer()
+    Private ReadOnly local As String = FtpServer.NewFolder("media")
+
+    Public Sub New(a As RemoteApp)
+        app = a
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        server.Dispose()
+    End Sub
+
+    Private Function NewFile(name As String) As String
+        Dim p = Path.Combine(local, name)
+        Directory.CreateDirectory(Path.GetDirectoryName(p))
+        File.WriteAllText(p, name)
+        Return p
+    End Function
+
+    ''' <summary>Answers the dialogs of an upload: the file or folder choice, then the IDs.</summary>
+    Private Shared Function Answer(file As String, folderId As Integer, fileId As Integer) As Action(Of Form)
+        Return Sub(d)
+                   IO.File.AppendAllText("/tmp/dlg.log", d.GetType().FullName & ": " & String.Join(",", RemoteApp.All(d).Select(Function(c) c.GetType().Name & "=" & c.Text)) & vbLf)
+                   Dim ids = TryCast(d, FolderFileIdDialog)
+                   If ids IsNot Nothing Then
+                       ids.numFolder.Value = folderId
+                       ids.numFile.Value = fileId
+                       ids.btnOK.PerformClick()
+                   ElseIf RemoteApp.All(d).OfType(Of TreeView)().Any() Then
+                       RemoteApp.All(d).OfType(Of Button)().First(Function(b) b.Text = "OK").PerformClick()
+                   Else
+                       RemoteApp.AnswerFile(d, file)
+                   End If
+               End Sub
+    End Function
+
+    ''' <summary>The project tree after a refresh, as "parent/node" texts.</summary>
+    Private Function Tree(f As FtpMediaUploadForm) As List(Of String)
+        Return app.Run(Function()
+                           f.RefreshProjectTree()
+                           Dim all As New List(Of String)
+                           Dim walk As Action(Of TreeNodeCollection) = Sub(nodes)
+                                                                           For Each n As TreeNode In nodes
+                                                                               all.Add(If(n.Parent Is Nothing, "", n.Parent.Text & "/") & n.Text)
+                                                                               walk(n.Nodes)
+                                                                           Next
+                                                                       End Sub
+                           walk(f.trvProject.Nodes)
+                           Return all
+                       End Function)
+    End Function
+
+    <Fact>
+    Public Sub MediaUploadAddsToTheProjectWithIdsAndDeletesNestedMedia()
+        Dim log = Path.Combine(local, "stub.log")
+        Environment.SetEnvironmentVariable("PB_STUB_LOG", log)
+        Dim clip = NewFile("clip.bin")
+        NewFile("show/x.bin")
+        NewFile("show/y.bin")
+        NewFile("deep/z.bin")
+        Dim f As FtpMediaUploadForm = app.Run(Function()
+                                                  Dim x As New FtpMediaUploadForm("127.0.0.1", "C:\welnoza", "pb", "secret", server.Port)
+                                                  x.Show()
+                                                  Return x
+                                              End Function)
+
+        ' A file with IDs, then a folder without, into the project root.
+        app.Dialogs(Sub() f.UploadDMXFileToolStripMenuItem.PerformClick(), Answer(clip, 1, 5))
+        RemoteApp.SetField(f, "lastFolderPath", Path.Combine(local, "show"))
+        app.Dialogs(Sub() f.UploadFolderToolStripMenuItem.PerformClick(), Answer("", 0, 0))
+        Assert.Equal("clip.bin", File.ReadAllText(Path.Combine(server.Root, "clip.bin")))
+        Assert.Equal("y.bin", File.ReadAllText(Path.Combine(server.Root, "show/y.bin")))
+        Assert.Equal({"Project", "Project/clip.bin[1,5]", "Project/show", "show/x.bin[-]", "show/y.bin[-]"}, Tree(f))
+
+        ' The folder's ID numbers its media; a folder uploaded into it lands below it.
+        app.Run(Sub() f.trvProject.SelectedNode = f.trvProject.Nodes(0).Nodes(1))
+        app.Dialogs(Sub() f.SetFileFolderIDToolStripMenuItem.PerformClick(), Answer("", 2, 0))
+        RemoteApp.SetField(f, "lastFolderPath", Path.Combine(local, "deep"))
+        app.Dialogs(Sub() f.UploadFolderToolStripMenuItem.PerformClick(), Answer("", 0, 0))
+        Assert.Equal({"Project", "Project/clip.bin[1,5]", "Project/show", "show/x.bin[2,0]", "show/y.bin[2,1]", "show/deep", "deep/z.bin[-]"}, Tree(f))
+
+        ' Delete Media removes a nested item from the project and its file from the server.
+        Directory.CreateDirectory(Path.Combine(server.Root, "show/deep"))
+        File.WriteAllText(Path.Combine(server.Root, "show/deep/z.bin"), "z")
+        app.Run(Sub() f.trvProject.SelectedNode = f.trvProject.Nodes(0).Nodes(1).Nodes(2).Nodes(0))
+        app.Dialogs(Sub() f.DeleteMediaToolStripMenuItem.PerformClick(), reply:=DialogResult.Yes)
+        Assert.False(File.Exists(Path.Combine(server.Root, "show/deep/z.bin")))
+        Assert.DoesNotContain("deep/z.bin[-]", Tree(f))
+
+        app.Run(Sub() f.btnSaveProject.PerformClick())
+        Assert.Contains("AutoSaveProject", File.ReadAllText(log))
+        app.Run(Sub() f.Close())
+    End Sub
+End Class
