@@ -53,11 +53,11 @@ namespace WBOCXLib
 
         /// <summary>
         /// Dispose method, To satisfy the IDIsposable Interface Contract.
-        /// Calls finalize.
+        /// Runs the finalizer's cleanup.
         /// </summary>
         public void Dispose()
         {
-            Finalize();
+            Cleanup();
             // Suppressing finalization after the explicit cleanup keeps the runtime from running
             // it a second time.
             System.GC.SuppressFinalize(this);

@@ -102,12 +102,14 @@ Module Status
                 DriveSpace = fs
             End If
         Catch ex As Exception
-            ' The fallback repeats the drive C query; an exception here is not caught and leaves
-            ' the sub.
-            freespace = My.Computer.FileSystem.GetDriveInfo("C").AvailableFreeSpace
-            Dim fs As Double = freespace * 9.31322575 * 1.0E-10
-            fs = Math.Round(fs, 2)
-            DriveSpace = fs
+            ' The fallback repeats the drive C query; if that fails too, DriveSpace keeps its value.
+            Try
+                freespace = My.Computer.FileSystem.GetDriveInfo("C").AvailableFreeSpace
+                Dim fs As Double = freespace * 9.31322575 * 1.0E-10
+                fs = Math.Round(fs, 2)
+                DriveSpace = fs
+            Catch
+            End Try
         End Try
     End Sub
 

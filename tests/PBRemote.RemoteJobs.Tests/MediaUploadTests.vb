@@ -18,14 +18,13 @@ Public Class MediaUploadTests
     Private Function NewFile(name As String) As String
         Dim p = Path.Combine(local, name)
         Directory.CreateDirectory(Path.GetDirectoryName(p))
-        File.WriteAllText(p, name)
+        File.WriteAllText(p, Path.GetFileName(name))
         Return p
     End Function
 
     ''' <summary>Answers the dialogs of an upload: the file or folder choice, then the IDs.</summary>
     Private Shared Function Answer(file As String, folderId As Integer, fileId As Integer) As Action(Of Form)
         Return Sub(d)
-                   IO.File.AppendAllText("/tmp/dlg.log", d.GetType().FullName & ": " & String.Join(",", RemoteApp.All(d).Select(Function(c) c.GetType().Name & "=" & c.Text)) & vbLf)
                    Dim ids = TryCast(d, FolderFileIdDialog)
                    If ids IsNot Nothing Then
                        ids.numFolder.Value = folderId

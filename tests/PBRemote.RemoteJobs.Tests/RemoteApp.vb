@@ -68,8 +68,7 @@ Public Class RemoteApp
 
     ''' <summary>Answers a file dialog with the path, typed into its file name box.</summary>
     Public Shared Sub AnswerFile(f As Form, path As String)
-        Dim boxes = All(f).OfType(Of ComboBox)().Where(Function(c) c.GetType() Is GetType(ComboBox) AndAlso Not c.Text.Contains("*.")).ToList()
-        boxes.First().Text = path
+        All(f).OfType(Of ComboBox)().Where(Function(c) c.GetType() Is GetType(ComboBox)).OrderBy(Function(c) c.Top).First().Text = path
         All(f).OfType(Of Button)().First(Function(b) b.Text = "Save" OrElse b.Text = "Open" OrElse b.Text = "OK").PerformClick()
     End Sub
 

@@ -13,8 +13,7 @@ Public Class RemoteApp
 
     Public Sub New()
         ' Each run starts without the lists and settings an earlier run kept.
-        IO.File.Delete(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "ipList.ini"))
-        IO.File.Delete("config.ini")
+        Forget()
         Start()
     End Sub
 
@@ -99,8 +98,15 @@ Public Class RemoteApp
         Thread.Sleep(500)
     End Sub
 
+    ''' <summary>The program keeps ipList.ini beside the running host and config.ini in the working folder.</summary>
+    Private Shared Sub Forget()
+        IO.File.Delete(IO.Path.Combine(Application.StartupPath, "ipList.ini"))
+        IO.File.Delete("config.ini")
+    End Sub
+
     Public Sub Dispose() Implements IDisposable.Dispose
         Close()
+        Forget()
     End Sub
 End Class
 
