@@ -70,9 +70,8 @@ Public Class EditConnectionItemDialog
 
                     Case "Custom"
                         ctrlItem.Type = ControlItem.ItemTypes.Custom
-                        ' On re-key the file path comes from the old entry; the image comes from
-                        ' this dialog.
-                        ctrlItem.TypeCustomFile = Main.ControlCol(LastIP).TypeCustomFile
+                        ' The file path and the image both come from this dialog.
+                        ctrlItem.TypeCustomFile = txtFile.Text
                         ctrlItem.TypeImage = customImage
 
                 End Select

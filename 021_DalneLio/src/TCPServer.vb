@@ -9,10 +9,13 @@ Imports System.Net.Sockets
 Module TCPServer
     Public TCPPort As Integer = 49999
     Private m_Listener As TcpListener
+    Private m_UI As Form
     Private ReadOnly m_Clients As New Dictionary(Of String, TcpSock.TcpSock)
 
     Public Sub Start_TCP_Server()
         Stop_TCP_Server()
+        ' Default form instances belong to their thread, so the UI's MainProg is kept here.
+        m_UI = MainProg
         Try
             m_Listener = New TcpListener(IPAddress.Any, TCPPort)
             m_Listener.Start()
@@ -73,7 +76,7 @@ Module TCPServer
                 For Each c As Char In text
                     If c = ")"c AndAlso frame IsNot Nothing Then
                         Dim cmd As String = frame
-                        MainProg.BeginInvoke(Sub() CheckCommand(cmd, id))
+                        m_UI.BeginInvoke(Sub() CheckCommand(cmd, id))
                         frame = Nothing
                     ElseIf c = "("c Then
                         frame = ""

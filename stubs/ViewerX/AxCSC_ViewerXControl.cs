@@ -6,14 +6,12 @@ namespace ViewerX
 {
     public enum VNCEncoding
     {
-        RFB_RAW = 0,
         RFB_ULTRA = 9,
     }
 
     public enum ScreenStretchMode
     {
         SSM_NONE = 0,
-        SSM_FREE = 1,
         SSM_ASPECT = 2,
     }
 }
@@ -115,13 +113,19 @@ namespace AxViewerX
             reader.Start();
         }
 
+        /// <summary>Ends the session; Disconnected comes before this returns.</summary>
         public void Disconnect()
         {
             TcpClient client = this.tcp;
-            this.tcp = null;
-            if (client != null)
+            if (client != null && Interlocked.CompareExchange(ref this.tcp, null, client) == client)
             {
-                client.Close();
+                bool up = this.Connected;
+                this.End(client);
+                if (up)
+                {
+                    this.Disconnected?.Invoke(this, EventArgs.Empty);
+                }
+                this.Invalidate();
             }
         }
 
@@ -314,7 +318,8 @@ namespace AxViewerX
             }
             catch (Exception)
             {
-                this.Disconnect();
+                // The reader thread then ends the session.
+                s?.Close();
             }
         }
 
@@ -353,21 +358,25 @@ namespace AxViewerX
             catch (Exception)
             {
             }
-            client.Close();
-            if (this.tcp == client)
+            if (Interlocked.CompareExchange(ref this.tcp, null, client) == client)
             {
-                this.tcp = null;
+                this.End(client);
+                this.Post(() =>
+                {
+                    if (up)
+                    {
+                        this.Disconnected?.Invoke(this, EventArgs.Empty);
+                    }
+                    this.Invalidate();
+                });
             }
+        }
+
+        private void End(TcpClient client)
+        {
+            client.Close();
             this.connecting = false;
             this.Connected = false;
-            this.Post(() =>
-            {
-                if (up)
-                {
-                    this.Disconnected?.Invoke(this, EventArgs.Empty);
-                }
-                this.Invalidate();
-            });
         }
 
         private void Handshake(Stream s)

@@ -1,6 +1,6 @@
 /* Stand-in for coousb.dll, the driver DLL of the USB front panel (not the vendor's DLL).
    It offers one device, a display panel (200x64 LCD, four keys, an encoder with push), at device
-   number 0; the DVI/SDI processor, EDID link, jog-shuttle and fader extension are absent.
+   number 0 (each open gives a new handle); the DVI/SDI processor, EDID link, jog-shuttle and fader extension are absent.
    - Keys and encoder come from outside: the file that PB_COOUSB_CONTROL names holds
      "<keys> <jog>", keys a bit mask (1, 2, 4, 8 = keys 1-4, 16 = encoder push) and jog the
      encoder's absolute count; it is read at every key poll.
@@ -10,23 +10,26 @@
 #include <string.h>
 #include "stublog.h"
 
-#define DISPLAY_HANDLE 1
+#define MAX_HANDLES 256
 #define MAX_W 256
 #define MAX_H 64
 
-static int open_count;
+/* Each open of the display gives a handle of its own; closing one leaves the others open. */
+static unsigned char open_handles[MAX_HANDLES];
+static int next_handle = 1;
 static float leds[256];
 static float contrast;
 static unsigned char lcd[MAX_W * MAX_H];
 
-static int is_display(int32_t h) { return h == DISPLAY_HANDLE && open_count > 0; }
+static int is_display(int32_t h) { return h > 0 && h < MAX_HANDLES && open_handles[h]; }
 
 int coousb_open(int32_t number, int64_t *handle)
 {
     int ok = number == 0;
     if (ok) {
-        *handle = DISPLAY_HANDLE;
-        open_count++;
+        *handle = next_handle;
+        open_handles[next_handle] = 1;
+        next_handle = next_handle % (MAX_HANDLES - 1) + 1;
     }
     stub_log("coousb_open %d -> %d", number, ok);
     return ok;
@@ -34,9 +37,9 @@ int coousb_open(int32_t number, int64_t *handle)
 
 int coousb_close(int64_t handle)
 {
-    int ok = handle == DISPLAY_HANDLE && open_count > 0;
+    int ok = handle > 0 && handle < MAX_HANDLES && open_handles[handle];
     if (ok)
-        open_count--;
+        open_handles[handle] = 0;
     stub_log("coousb_close %lld -> %d", (long long)handle, ok);
     return ok;
 }

@@ -90,3 +90,10 @@ int ExitWindowsEx(int flags, int reason)
     stub_log("user32 ExitWindowsEx flags=0x%x reason=0x%x (not done)", flags, reason);
     return 1;
 }
+
+/* The one monitor of this machine, whatever the window and flags. */
+void *MonitorFromWindow(void *hwnd, unsigned flags)
+{
+    stub_log("user32 MonitorFromWindow hwnd=%p flags=0x%x -> 0x20001", hwnd, flags);
+    return (void *)0x20001;
+}

@@ -66,8 +66,8 @@ Public Class VncServer
     Public ReadOnly Display As String
 
     Public Sub New()
-        Dim n = 50 + New Random().Next(400)
-        Do While File.Exists("/tmp/.X11-unix/X" & n)
+        Dim n = 300 + New Random().Next(400)
+        Do While File.Exists("/tmp/.X11-unix/X" & n) OrElse File.Exists("/tmp/.X" & n & "-lock")
             n += 1
         Loop
         Display = ":" & n

@@ -26,8 +26,12 @@ Public Class RemoteApp
         Form = Nothing
         Do Until Now > limit
             Thread.Sleep(200)
-            Form = Application.OpenForms.OfType(Of PB_Remote.Main)().FirstOrDefault(Function(f) f.IsHandleCreated)
-            If Form IsNot Nothing AndAlso Run(Function() Form.Visible AndAlso Form.AdapterToolStripComboBox.Items.Count > 0) Then Exit Do
+            Try
+                Form = Application.OpenForms.OfType(Of PB_Remote.Main)().FirstOrDefault(Function(f) f.IsHandleCreated)
+                If Form IsNot Nothing AndAlso Run(Function() Form.Visible AndAlso Form.AdapterToolStripComboBox.Items.Count > 0) Then Exit Do
+            Catch ex As InvalidOperationException
+                ' The form list changed while it was read, or the handle went away: look again.
+            End Try
         Loop
     End Sub
 
