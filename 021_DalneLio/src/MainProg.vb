@@ -762,7 +762,9 @@ Public Class MainProg
                 Try
                     Dim cche() As String
                     cche = arg.Split(CChar("/"))
-                    TimeZoneInfo.SetTime(CUShort(cche(0)), CUShort(cche(1)), CUShort(cche(2)), CUShort(cche(3)), CUShort(cche(4)), CUShort(cche(5)))
+                    ' The remote sends local time; SetTime takes UTC, as in DateTimeSetupDialog.
+                    Dim d2 As DateTime = New DateTime(CInt(cche(0)), CInt(cche(1)), CInt(cche(2)), CInt(cche(3)), CInt(cche(4)), CInt(cche(5))).ToUniversalTime()
+                    TimeZoneInfo.SetTime(CUShort(d2.Year), CUShort(d2.Month), CUShort(d2.Day), CUShort(d2.Hour), CUShort(d2.Minute), CUShort(d2.Second))
                 Catch ex As Exception
 
                 End Try

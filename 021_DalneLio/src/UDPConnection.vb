@@ -250,7 +250,7 @@ Public Class UDPConnection
     Sub RestartSingleConnection()
 
         ' Is this the first time ?
-        If m_UDPReceiveThread Is Nothing Then
+        If m_ThreadSingleReceive Is Nothing Then
 
             Try
                 ' Create the UDP Input Listener
@@ -329,7 +329,7 @@ Public Class UDPConnection
         End SyncLock
 
         RaiseStatusEvent("UDPReceiver stopped on InputPort " & m_GLOInputPORT.ToString & " and OutputPort " & m_GLOOutputPORT.ToString)
-        m_UDPReceiveThread = Nothing
+        m_ThreadSingleReceive = Nothing
     End Sub
 
 
@@ -346,7 +346,7 @@ Public Class UDPConnection
     Sub StartConnectionMulticast(ByVal InputPort As Integer, ByVal IP As String, Optional ByVal connectionID As String = "", Optional ByVal ReUsePort As Boolean = False, Optional ByVal Adapter As String = "")
         Try
 
-            If m_UDPClient Is Nothing = False Then
+            If m_receivingUdpClient Is Nothing = False Then
                 m_receivingUdpClient.Close()
             End If
 
@@ -399,7 +399,7 @@ Public Class UDPConnection
 
     Sub RestartMulticast()
         Try
-            If m_UDPClient Is Nothing = False Then
+            If m_receivingUdpClient Is Nothing = False Then
                 m_receivingUdpClient.Close()
             End If
             m_receivingUdpClient = New UdpClient(m_InPort)

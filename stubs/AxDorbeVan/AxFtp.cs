@@ -109,13 +109,9 @@ namespace AxDorbeVan
                         this.Client.DownloadFile(Path.Combine(destination, item.Name), item.Name, FtpLocalExists.Overwrite, FtpVerify.None, p));
                     (filesTransferred as DorbeVan.IDartStrings)?.Add(item.Name, 0);
                 }
-                catch (Exception)
+                catch (Exception e) when (!(e is OperationCanceledException))
                 {
                     (fileErrors as DorbeVan.IDartStrings)?.Add(item.Name, 0);
-                    if (this.abortRequested)
-                    {
-                        throw;
-                    }
                 }
             }
         }

@@ -37,3 +37,23 @@ int GetDiskFreeSpaceExA(const char *dir, uint64_t *freeToCaller, uint64_t *total
              (unsigned long long)s.f_bavail * s.f_frsize);
     return 1;
 }
+
+/* Clock and time zone changes (021's TimeZoneInfo): recorded, never done on this machine. */
+typedef struct { unsigned short year, month, dayOfWeek, day, hour, minute, second, ms; } SYSTEMTIME;
+
+int SetSystemTime(const SYSTEMTIME *t)
+{
+    stub_log("kernel32 SetSystemTime %04u-%02u-%02u %02u:%02u:%02u UTC (not done)", t->year, t->month, t->day,
+             t->hour, t->minute, t->second);
+    return 1;
+}
+
+int SetTimeZoneInformation(const int *tzi)
+{
+    char name[33] = "";
+    const unsigned short *w = (const unsigned short *)(tzi + 1); /* StandardName, UTF-16, after Bias */
+    for (int i = 0; i < 32 && w[i]; i++)
+        name[i] = w[i] < 128 ? (char)w[i] : '?';
+    stub_log("kernel32 SetTimeZoneInformation bias=%d name=%s (not done)", tzi[0], name);
+    return 1;
+}

@@ -97,3 +97,60 @@ void *MonitorFromWindow(void *hwnd, unsigned flags)
     stub_log("user32 MonitorFromWindow hwnd=%p flags=0x%x -> 0x20001", hwnd, flags);
     return (void *)0x20001;
 }
+
+/* Window activation and key strokes (021's SendKeysToWindow): recorded only. */
+int ShowWindowAsync(int hwnd, int cmd)
+{
+    stub_log("user32 ShowWindowAsync hwnd=0x%x nCmdShow=%d", hwnd, cmd);
+    return 1;
+}
+
+int SetForegroundWindow(int hwnd)
+{
+    stub_log("user32 SetForegroundWindow hwnd=0x%x", hwnd);
+    return hwnd != 0;
+}
+
+void keybd_event(unsigned char vk, unsigned char scan, int flags, void *extra)
+{
+    stub_log("user32 keybd_event vk=0x%x %s", vk, (flags & 2) ? "up" : "down");
+}
+
+/* Display modes (021's WindowsDisplayResolutionAPI): a mode set for a device is kept, so that
+   EnumDisplaySettingsA returns it; the screen itself is never changed. DEVMODEA fields by offset. */
+#define DM_WIDTH 108
+#define DM_HEIGHT 112
+#define DM_FREQ 120
+static struct { char dev[32]; int w, h, hz; } modes[8];
+
+int ChangeDisplaySettingsExA(const char *dev, const char *dm, void *hwnd, int flags, void *param)
+{
+    if (!dm) {
+        stub_log("user32 ChangeDisplaySettingsExA apply (not done)");
+        return 0;
+    }
+    int i = 0;
+    while (i < 7 && modes[i].dev[0] && strcmp(modes[i].dev, dev ? dev : ""))
+        i++;
+    strncpy(modes[i].dev, dev ? dev : "", 31);
+    memcpy(&modes[i].w, dm + DM_WIDTH, 4);
+    memcpy(&modes[i].h, dm + DM_HEIGHT, 4);
+    memcpy(&modes[i].hz, dm + DM_FREQ, 4);
+    stub_log("user32 ChangeDisplaySettingsExA device=%s %dx%d@%d flags=0x%x (not done)", modes[i].dev, modes[i].w,
+             modes[i].h, modes[i].hz, flags);
+    return 0;
+}
+
+int EnumDisplaySettingsA(const char *dev, int mode, char *dm)
+{
+    for (int i = 0; i < 8; i++)
+        if (modes[i].dev[0] && !strcmp(modes[i].dev, dev ? dev : "")) {
+            memcpy(dm + DM_WIDTH, &modes[i].w, 4);
+            memcpy(dm + DM_HEIGHT, &modes[i].h, 4);
+            memcpy(dm + DM_FREQ, &modes[i].hz, 4);
+            stub_log("user32 EnumDisplaySettingsA device=%s -> %dx%d@%d", dev, modes[i].w, modes[i].h, modes[i].hz);
+            return 1;
+        }
+    stub_log("user32 EnumDisplaySettingsA device=%s -> 0", dev ? dev : "(null)");
+    return 0;
+}

@@ -31,7 +31,6 @@ Public MustInherit Class MenuShellFixture
         GetType(ApplicationServices.ConsoleApplicationBase).GetProperty("InternalCommandLine", BindingFlags.Instance Or BindingFlags.NonPublic) _
             .SetValue(DalneLio.My.MyProject.Application, New ReadOnlyCollection(Of String)(args))
         Menu = DalneLio.My.MyProject.Forms.MainProg
-        Console.WriteLine("MENU " & Menu.GetHashCode() & " disposed=" & Menu.IsDisposed & " thread=" & Threading.Thread.CurrentThread.ManagedThreadId)
         Menu.Show()
         Pump(Function() Menu.OSD.Visible, 20000)
     End Sub
@@ -51,12 +50,33 @@ Public MustInherit Class MenuShellFixture
         Return If(File.Exists(log), File.ReadAllText(log), "")
     End Function
 
+    ''' <summary>
+    ''' Runs a test on a thread of its own, as the program's main thread (MainProg_Load names it),
+    ''' and closes the menu shell there afterwards.
+    ''' </summary>
+    Protected Sub OnMainThread(body As Action)
+        Dim failure As Exception = Nothing
+        Dim t As New Threading.Thread(
+            Sub()
+                Try
+                    body()
+                Catch ex As Exception
+                    failure = ex
+                Finally
+                    If Menu IsNot Nothing Then
+                        Menu.OSD.Dispose()
+                        Menu.Close()
+                        DalneLio.My.MyProject.Forms.MainProg = Nothing
+                    End If
+                End Try
+            End Sub)
+        t.SetApartmentState(Threading.ApartmentState.STA)
+        t.Start()
+        Assert.True(t.Join(60000), "the test did not end")
+        If failure IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(failure).Throw()
+    End Sub
+
     Public Overridable Sub Dispose() Implements IDisposable.Dispose
-        If Menu IsNot Nothing Then
-            Menu.OSD.Dispose()
-            Menu.Close()
-            DalneLio.My.MyProject.Forms.MainProg = Nothing
-        End If
         For Each p In Process.GetProcessesByName("PB VNC Server")
             p.Kill()
         Next
@@ -70,6 +90,10 @@ Public Class StartTests
 
     <Fact>
     Public Sub StartReachesTheOsdWithThePanelStatusDrawn()
+        OnMainThread(Sub() StartReachesTheOsd())
+    End Sub
+
+    Private Sub StartReachesTheOsd()
         Start({})
         Assert.True(Menu.OSD.Visible)
         Assert.False(Menu.Visible)
@@ -87,16 +111,22 @@ Public Class StartTests
 
     <Fact>
     Public Sub ResetStartsNoAutostartTimer()
-        Start({"Reset"}, "PBAutoStartEnabled=True", "WDAutoStartEnabled=True", "B1AutoStartEnabled=True", "B2AutoStartEnabled=True", "B3AutoStartEnabled=True")
-        Assert.False(Menu.appstart.Enabled Or Menu.WDAppstart.Enabled Or Menu.B1Start.Enabled Or Menu.B2Start.Enabled Or Menu.B3Start.Enabled)
+        OnMainThread(
+            Sub()
+                Start({"Reset"}, "PBAutoStartEnabled=True", "WDAutoStartEnabled=True", "B1AutoStartEnabled=True", "B2AutoStartEnabled=True", "B3AutoStartEnabled=True")
+                Assert.False(Menu.appstart.Enabled Or Menu.WDAppstart.Enabled Or Menu.B1Start.Enabled Or Menu.B2Start.Enabled Or Menu.B3Start.Enabled)
+            End Sub)
     End Sub
 
     <Fact>
     Public Sub TraymodeLeavesTheTaskbarShown()
-        Start({"traymode"})
-        Dim taskbar = Logged().Split({vbLf}, StringSplitOptions.RemoveEmptyEntries).Last(Function(l) l.Contains("SetWindowPos") AndAlso l.Contains("(Shell_TrayWnd)"))
-        Assert.EndsWith("visible=1", taskbar)
-        Assert.True(Menu.OSD.DragEnabled)
+        OnMainThread(
+            Sub()
+                Start({"traymode"})
+                Dim taskbar = Logged().Split({vbLf}, StringSplitOptions.RemoveEmptyEntries).Last(Function(l) l.Contains("SetWindowPos") AndAlso l.Contains("(Shell_TrayWnd)"))
+                Assert.EndsWith("visible=1", taskbar)
+                Assert.True(Menu.OSD.DragEnabled)
+            End Sub)
     End Sub
 
 End Class

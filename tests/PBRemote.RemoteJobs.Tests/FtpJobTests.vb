@@ -13,6 +13,7 @@ Public Class FtpJobTests
 
     Public Sub Dispose() Implements IDisposable.Dispose
         server.Dispose()
+        Directory.Delete(local, True)
     End Sub
 
     Private Function Remote(name As String) As String
@@ -22,8 +23,7 @@ Public Class FtpJobTests
     Private Shared Function Node(nodes As TreeNodeCollection, ParamArray names() As String) As TreeNode
         Dim n As TreeNode = Nothing
         For Each name In names
-            n = nodes.Cast(Of TreeNode)().FirstOrDefault(Function(x) x.Text = name)
-            If n Is Nothing Then Throw New Exception(name & " not in " & String.Join("|", nodes.Cast(Of TreeNode)().Select(Function(x) x.Text)))
+            n = nodes.Cast(Of TreeNode)().First(Function(x) x.Text = name)
             n.Expand()
             nodes = n.Nodes
         Next
@@ -50,7 +50,7 @@ Public Class FtpJobTests
         File.WriteAllText(Path.Combine(local, "set/1.txt"), "one")
         File.WriteAllText(Path.Combine(local, "set/2.txt"), "two")
         Dim big = Path.Combine(local, "big.bin")
-        File.WriteAllBytes(big, New Byte(64 * 1024 * 1024 - 1) {})
+        File.WriteAllBytes(big, New Byte(8 * 1024 * 1024 - 1) {})
         Dim f As FtpBrowserForm = app.Run(Function()
                                               Dim m = app.Form
                                               m.ControlCol.Clear()

@@ -13,6 +13,7 @@ Public Class MediaUploadTests
 
     Public Sub Dispose() Implements IDisposable.Dispose
         server.Dispose()
+        Directory.Delete(local, True)
     End Sub
 
     Private Function NewFile(name As String) As String

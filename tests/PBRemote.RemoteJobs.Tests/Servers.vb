@@ -36,7 +36,7 @@ Public Class LocalServer
         Return p
     End Function
 
-    Public Sub Dispose() Implements IDisposable.Dispose
+    Public Overridable Sub Dispose() Implements IDisposable.Dispose
         For Each p In Enumerable.Reverse(procs)
             If Not p.HasExited Then p.Kill()
             p.WaitForExit(5000)
@@ -48,6 +48,11 @@ End Class
 Public Class FtpServer
     Inherits LocalServer
     Public ReadOnly Root As String = NewFolder("ftp")
+
+    Public Overrides Sub Dispose()
+        MyBase.Dispose()
+        Directory.Delete(Root, True)
+    End Sub
 
     Public Sub New()
         Start("/usr/bin/python3", "-m pyftpdlib -i 127.0.0.1 -p " & Port & " -w -u pb -P secret -d " & Root, Port)

@@ -37,6 +37,7 @@ Public Class VncJobTests
         Using img = Image.FromFile(png)
             Assert.Equal(New Size(320, 240), img.Size)
         End Using
+        File.Delete(png)
 
         ' The mouse reaches the server unless VNC > View Only is on.
         app.Run(Sub()
