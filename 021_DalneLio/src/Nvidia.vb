@@ -982,7 +982,7 @@ Module Nvidia
                         MainProg.OSD.qs.LoadModeFromLCDMenu("1920x1080Q59.94i", "QUAD_HD_progressive")
                     End If
 
-                Case "HD 1920x1080@50i"
+                Case "HD 1080i50"
 
                     If OutputCount = 2 Then
                         MainProg.OSD.qs.LoadModeFromLCDMenu("1920x1080Q50i", "HD_progressive")

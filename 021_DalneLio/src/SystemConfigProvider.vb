@@ -103,7 +103,7 @@ Public Class SystemConfigProvider
     End Function
 
     Public Function GetCurrentDomain() As String Implements IModeConfig.GetCurrentDomain
-        Return If(MainProg.MySystemDomain, "0")
+        Return If(String.IsNullOrEmpty(MainProg.MySystemDomain), "0", MainProg.MySystemDomain)
     End Function
 
     Public Function GetMode() As Boolean Implements IModeConfig.GetMode

@@ -40,7 +40,7 @@ Public Class VNCServerDialog
             Dim processList As Process() = Process.GetProcesses()
             For Each proc In processList
                 If proc.ProcessName = "PB VNC Server" Then
-                    proc.Close()
+                    proc.Kill()
 
                 End If
             Next

@@ -57,10 +57,10 @@ Public Class ModeDialog
                 DalneLio.Menu.cooluxlocation = TempCooluxlocation
 
             End If
-            ' The combo box index is used directly into VersionRoot, so the list must hold every
-            ' VersionRoot entry in the same order. With nothing selected, SelectedIndex is -1,
+            ' The combo box lists only the VersionRoot entries that contain "Pandora", in order, so
+            ' its index counts in that filtered list. With nothing selected, SelectedIndex is -1,
             ' this line throws, and the outer Catch skips every step below.
-            MainProg.MySystemPath = DalneLio.Menu.VersionRoot(cbxMode.SelectedIndex)
+            MainProg.MySystemPath = Array.FindAll(DalneLio.Menu.VersionRoot, Function(v) v.Contains("Pandora"))(cbxMode.SelectedIndex)
 
 
             If IsNumeric(txtDomain.Text) Then

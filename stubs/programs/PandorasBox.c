@@ -14,7 +14,8 @@
 
 int main(int argc, char **argv)
 {
-    stub_log("%s started", argv[0]);
+    const char *name = strrchr(argv[0], '/');
+    stub_log("%s started", name ? name + 1 : argv[0]);
     int s = socket(AF_INET, SOCK_DGRAM, 0);
     struct sockaddr_in group = { .sin_family = AF_INET, .sin_port = htons(8992) };
     inet_pton(AF_INET, "239.0.0.11", &group.sin_addr);

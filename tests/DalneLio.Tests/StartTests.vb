@@ -18,6 +18,7 @@ Public MustInherit Class MenuShellFixture
     Protected Menu As MainProg
 
     Protected Sub New()
+        Console.WriteLine("STARTUP " & Application.StartupPath)
         Directory.CreateDirectory(work)
         Environment.SetEnvironmentVariable("PB_STUB_LOG", log)
         Environment.SetEnvironmentVariable("PB_COOUSB_LCD", lcd)

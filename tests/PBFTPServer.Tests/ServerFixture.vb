@@ -13,6 +13,7 @@ Public Class ServerFixture
     Public ReadOnly SettingsFile As String = Path.Combine(Folder, "FTPServerSettings.dat")
     Public ReadOnly Port As Integer
     Private Pump As Control
+    Private ReadOnly UiThread As Thread
 
     Public Sub New()
         Directory.CreateDirectory(Path.Combine(Docs, "sub"))
@@ -28,15 +29,15 @@ Public Class ServerFixture
         Environment.CurrentDirectory = Folder
 
         Dim ready As New ManualResetEventSlim()
-        Dim ui As New Thread(Sub()
+        UiThread = New Thread(Sub()
                                  Pump = New Control()
                                  Pump.CreateControl()
                                  ready.Set()
                                  Application.Run()
                              End Sub)
-        ui.IsBackground = True
-        ui.SetApartmentState(ApartmentState.STA)
-        ui.Start()
+        UiThread.IsBackground = True
+        UiThread.SetApartmentState(ApartmentState.STA)
+        UiThread.Start()
         ready.Wait()
         ' Load reads the settings file and starts the server, saved as started.
         OnUi(Sub() Main.Show())
@@ -60,8 +61,10 @@ Public Class ServerFixture
     Public Sub Dispose() Implements IDisposable.Dispose
         OnUi(Sub()
                  Main.StopFTPServer()
+                 Main.ExitToolStripMenuItem.PerformClick()
                  Application.ExitThread()
              End Sub)
+        UiThread.Join(5000)
         Environment.CurrentDirectory = Path.GetTempPath()
         Directory.Delete(Folder, True)
     End Sub
