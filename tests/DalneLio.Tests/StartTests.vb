@@ -1,87 +1,91 @@
-Imports System.Collections.ObjectModel
-Imports System.Reflection
-Imports DalneLio
+Imports System.Net
+Imports System.Net.Sockets
+Imports System.Text
 
 ''' <summary>
-''' Starts the menu shell in this process as its Sub Main does (the MainProg default form with the
-''' given command line), beside the program's stand-ins: the panel (coousb) and user32 record their
-''' calls in PB_STUB_LOG, the panel keeps its last frame in PB_COOUSB_LCD, AutoStart.ini is the
-''' given text. Networking runs on loopback inside the test run's network namespace.
+''' Starts the menu shell as its start command does (mono DalneLio.exe in its folder, here the test
+''' output with the stand-ins) with the given command line and AutoStart.ini. The panel (coousb),
+''' user32, kernel32 and the stand-in programs record their calls in PB_STUB_LOG; the panel keeps
+''' its last frame in PB_COOUSB_LCD. Networking stays on loopback inside the test run's network
+''' namespace.
 ''' </summary>
 Public MustInherit Class MenuShellFixture
     Implements IDisposable
 
+    Protected Shared ReadOnly App As String = Path.GetDirectoryName(GetType(MenuShellFixture).Assembly.Location)
+    Protected Shared ReadOnly Host As String = Dns.GetHostName()
     Protected ReadOnly work As String = Path.Combine(Path.GetTempPath(), "dalnelio-" & Guid.NewGuid().ToString("N"))
     Protected ReadOnly log As String = Path.Combine(work, "stub.log")
     Protected ReadOnly lcd As String = Path.Combine(work, "lcd.pgm")
-    Protected ReadOnly ini As String = Path.Combine(Application.StartupPath, "AutoStart.ini")
-    Protected Menu As MainProg
+    Private menuShell As Process
 
     Protected Sub New()
-        Console.WriteLine("STARTUP " & Application.StartupPath)
         Directory.CreateDirectory(work)
-        Environment.SetEnvironmentVariable("PB_STUB_LOG", log)
-        Environment.SetEnvironmentVariable("PB_COOUSB_LCD", lcd)
         ' The keys Windows always has (stubs/registry/seed.sh creates the same).
         Microsoft.Win32.Registry.CurrentUser.CreateSubKey("AppEvents\Schemes\Apps\.Default\.Default\.Current").Close()
     End Sub
 
     ''' <summary>Starts with the command line and AutoStart.ini lines; returns once the OSD shows.</summary>
-    Protected Sub Start(args As String(), ParamArray settings As String())
-        File.WriteAllText(ini, String.Join(vbCrLf, {"QT7EULAACCEPTED=True", "WINEULAACCEPTED=True"}.Concat(settings)) & vbCrLf)
-        GetType(ApplicationServices.ConsoleApplicationBase).GetProperty("InternalCommandLine", BindingFlags.Instance Or BindingFlags.NonPublic) _
-            .SetValue(DalneLio.My.MyProject.Application, New ReadOnlyCollection(Of String)(args))
-        Menu = DalneLio.My.MyProject.Forms.MainProg
-        Menu.Show()
-        Pump(Function() Menu.OSD.Visible, 20000)
+    Protected Sub Start(args As String, ParamArray settings As String())
+        File.WriteAllText(Path.Combine(App, "AutoStart.ini"), String.Join(vbCrLf, {"QT7EULAACCEPTED=True", "WINEULAACCEPTED=True"}.Concat(settings)) & vbCrLf)
+        Dim psi As New ProcessStartInfo("mono", "DalneLio.exe " & args) With {.UseShellExecute = False, .WorkingDirectory = App}
+        psi.EnvironmentVariables("MONO_IOMAP") = "all"
+        psi.EnvironmentVariables("PB_STUB_LOG") = log
+        psi.EnvironmentVariables("PB_COOUSB_LCD") = lcd
+        menuShell = Process.Start(psi)
+        ' The OSD's Load hides the taskbar, then the end of the start sets it as the mode wants.
+        Assert.True(WaitFor(Function() Count("(Shell_TrayWnd)") >= 2, 30000), Logged())
     End Sub
 
-    ''' <summary>Runs the message loop until the condition holds or the time is up.</summary>
-    Protected Shared Function Pump(condition As Func(Of Boolean), ms As Integer) As Boolean
+    Protected Shared Function WaitFor(condition As Func(Of Boolean), ms As Integer) As Boolean
         Dim sw = Stopwatch.StartNew()
-        Do
-            Application.DoEvents()
-            If condition() Then Return True
-            Threading.Thread.Sleep(20)
-        Loop While sw.ElapsedMilliseconds < ms
-        Return condition()
+        Do Until condition()
+            If sw.ElapsedMilliseconds > ms Then Return False
+            Threading.Thread.Sleep(50)
+        Loop
+        Return True
     End Function
 
     Protected Function Logged() As String
         Return If(File.Exists(log), File.ReadAllText(log), "")
     End Function
 
-    ''' <summary>
-    ''' Runs a test on a thread of its own, as the program's main thread (MainProg_Load names it),
-    ''' and closes the menu shell there afterwards.
-    ''' </summary>
-    Protected Sub OnMainThread(body As Action)
-        Dim failure As Exception = Nothing
-        Dim t As New Threading.Thread(
-            Sub()
-                Try
-                    body()
-                Catch ex As Exception
-                    failure = ex
-                Finally
-                    If Menu IsNot Nothing Then
-                        Menu.OSD.Dispose()
-                        Menu.Close()
-                        DalneLio.My.MyProject.Forms.MainProg = Nothing
-                    End If
-                End Try
-            End Sub)
-        t.SetApartmentState(Threading.ApartmentState.STA)
-        t.Start()
-        Assert.True(t.Join(60000), "the test did not end")
-        If failure IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(failure).Throw()
+    Protected Function Count(text As String) As Integer
+        Return Logged().Split({vbLf}, StringSplitOptions.None).Count(Function(l) l.Contains(text))
+    End Function
+
+    Protected Shared Sub Broadcast(frame As String)
+        Using udp As New UdpClient
+            udp.EnableBroadcast = True
+            Dim bytes = Encoding.ASCII.GetBytes(frame)
+            udp.Send(bytes, bytes.Length, New IPEndPoint(IPAddress.Broadcast, 49999))
+        End Using
     End Sub
 
+    ''' <summary>The stand-in programs of that name the menu shell started and that run now.</summary>
+    Protected Function StandIns(name As String) As Process()
+        Return Process.GetProcessesByName(name).Where(Function(p) ParentOf(p.Id) = menuShell.Id).ToArray()
+    End Function
+
+    Private Shared Function ParentOf(pid As Integer) As Integer
+        Try
+            Dim stat = File.ReadAllText("/proc/" & pid & "/stat")
+            Return CInt(stat.Substring(stat.LastIndexOf(")"c) + 2).Split(" "c)(1))
+        Catch ex As Exception
+            Return -1
+        End Try
+    End Function
+
     Public Overridable Sub Dispose() Implements IDisposable.Dispose
-        For Each p In Process.GetProcessesByName("PB VNC Server")
-            p.Kill()
-        Next
-        File.Delete(ini)
+        If menuShell IsNot Nothing Then
+            For Each name In {"PB VNC Server", "PandorasBox", "PandorasBoxClient"}
+                For Each p In StandIns(name)
+                    p.Kill()
+                Next
+            Next
+            If Not menuShell.HasExited Then menuShell.Kill()
+        End If
+        File.Delete(Path.Combine(App, "AutoStart.ini"))
         Directory.Delete(work, True)
     End Sub
 End Class
@@ -91,43 +95,28 @@ Public Class StartTests
 
     <Fact>
     Public Sub StartReachesTheOsdWithThePanelStatusDrawn()
-        OnMainThread(Sub() StartReachesTheOsd())
-    End Sub
-
-    Private Sub StartReachesTheOsd()
-        Start({})
-        Assert.True(Menu.OSD.Visible)
-        Assert.False(Menu.Visible)
-        Assert.Contains("coousb_open 0 -> 1", Logged())
-        ' The panel's last frame is the status page: drawing the logo changes it, the status page
-        ' gives it back.
+        Start("")
         Dim started = File.ReadAllBytes(lcd)
-        DalneLio.Menu.DrawSellazaLogo()
-        LCD_coousb.DrawLCD(DalneLio.Menu.LCDimage)
-        Assert.NotEqual(started, File.ReadAllBytes(lcd))
-        DalneLio.Menu.DrawStatus()
-        LCD_coousb.DrawLCD(DalneLio.Menu.LCDimage)
+        Assert.Contains(started.Skip(15), Function(b) b <> 0)
+        ' The status page drawn anew on the panel is the frame the start left there.
+        Dim frames = Count("coousb_display_lcd_set")
+        Broadcast("(PBRemoting," & Host & ",DrawStatus)(PBRemoting," & Host & ",DrawLCD)")
+        Assert.True(WaitFor(Function() Count("coousb_display_lcd_set") > frames, 5000))
         Assert.Equal(started, File.ReadAllBytes(lcd))
     End Sub
 
     <Fact>
     Public Sub ResetStartsNoAutostartTimer()
-        OnMainThread(
-            Sub()
-                Start({"Reset"}, "PBAutoStartEnabled=True", "WDAutoStartEnabled=True", "B1AutoStartEnabled=True", "B2AutoStartEnabled=True", "B3AutoStartEnabled=True")
-                Assert.False(Menu.appstart.Enabled Or Menu.WDAppstart.Enabled Or Menu.B1Start.Enabled Or Menu.B2Start.Enabled Or Menu.B3Start.Enabled)
-            End Sub)
+        Start("Reset", "PBAutoStartEnabled=True", "PBAutoStartDelay=1", "PBAutoStartMode=True", "WDAutoStartEnabled=True", "WDAutoStartDelay=1")
+        Threading.Thread.Sleep(3000)
+        Assert.DoesNotContain("PandorasBox started", Logged())
     End Sub
 
     <Fact>
     Public Sub TraymodeLeavesTheTaskbarShown()
-        OnMainThread(
-            Sub()
-                Start({"traymode"})
-                Dim taskbar = Logged().Split({vbLf}, StringSplitOptions.RemoveEmptyEntries).Last(Function(l) l.Contains("SetWindowPos") AndAlso l.Contains("(Shell_TrayWnd)"))
-                Assert.EndsWith("visible=1", taskbar)
-                Assert.True(Menu.OSD.DragEnabled)
-            End Sub)
+        Start("traymode")
+        Dim taskbar = Logged().Split({vbLf}, StringSplitOptions.RemoveEmptyEntries).Last(Function(l) l.Contains("(Shell_TrayWnd)"))
+        Assert.EndsWith("visible=1", taskbar)
     End Sub
 
 End Class

@@ -1,0 +1,257 @@
+Imports System.Collections.ObjectModel
+Imports System.Reflection
+Imports System.Text
+Imports DalneLio
+
+''' <summary>
+''' The menu shell's OSD buttons and settings dialogs, driven through their own handlers in the started
+''' program (MainProg shown as Sub Main does, inside the test run's network namespace). The Windows DLLs
+''' and programs are the stand-ins of stubs/native and stubs/bin (PATH), which record each request in
+''' PB_STUB_LOG; the working folder is a temporary one (VNCServerSettings.dat goes there).
+''' </summary>
+Public Class DialogTests
+    Implements IDisposable
+
+    Private ReadOnly work As String = Path.Combine(Path.GetTempPath(), "dalnelio-dlg-" & Guid.NewGuid().ToString("N"))
+    Private ReadOnly log As String = Path.Combine(work, "stub.log")
+    Private ReadOnly ini As String = Path.Combine(Application.StartupPath, "AutoStart.ini")
+    Private ReadOnly oldDir As String = Environment.CurrentDirectory
+    Private ReadOnly oldPath As String = Environment.GetEnvironmentVariable("PATH")
+    Private Menu As MainProg
+
+    Public Sub New()
+        Directory.CreateDirectory(work)
+        Environment.CurrentDirectory = work
+        Environment.SetEnvironmentVariable("PB_STUB_LOG", log)
+        Environment.SetEnvironmentVariable("PB_COOUSB_LCD", Path.Combine(work, "lcd.pgm"))
+        Dim root = AppDomain.CurrentDomain.BaseDirectory
+        Do Until Directory.Exists(Path.Combine(root, "stubs", "bin"))
+            root = Path.GetDirectoryName(root.TrimEnd("/"c))
+        Loop
+        Environment.SetEnvironmentVariable("PATH", Path.Combine(root, "stubs", "bin") & ":" & oldPath)
+        Microsoft.Win32.Registry.CurrentUser.CreateSubKey("AppEvents\Schemes\Apps\.Default\.Default\.Current").Close()
+        If Directory.Exists(Path.Combine(Application.StartupPath, "Testpattern")) Then Directory.Delete(Path.Combine(Application.StartupPath, "Testpattern"), True)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each name In {"PB VNC Server", "PandorasBox"}
+            For Each p In Process.GetProcessesByName(name)
+                p.Kill()
+            Next
+        Next
+        For Each lnk In Directory.GetFiles(Application.StartupPath, "*.lnk")
+            File.Delete(lnk)
+        Next
+        File.Delete(ini)
+        Environment.CurrentDirectory = oldDir
+        Environment.SetEnvironmentVariable("PATH", oldPath)
+        Directory.Delete(work, True)
+    End Sub
+
+    ''' <summary>
+    ''' Runs the test on an STA thread of its own as the program's main thread: starts the menu shell
+    ''' with AutoStart.ini holding the given lines, waits for the OSD, runs the body, closes the shell.
+    ''' </summary>
+    Private Sub Run(body As Action, ParamArray settings As String())
+        Dim failure As Exception = Nothing
+        Dim t As New Threading.Thread(
+            Sub()
+                Try
+                    File.WriteAllText(ini, String.Join(vbCrLf, {"QT7EULAACCEPTED=True", "WINEULAACCEPTED=True"}.Concat(settings)) & vbCrLf)
+                    GetType(ApplicationServices.ConsoleApplicationBase).GetProperty("InternalCommandLine", BindingFlags.Instance Or BindingFlags.NonPublic) _
+                        .SetValue(DalneLio.My.MyProject.Application, New ReadOnlyCollection(Of String)({}))
+                    Menu = DalneLio.My.MyProject.Forms.MainProg
+                    Menu.Show()
+                    Assert.True(Pump(Function() Menu.OSD.Visible, 20000), "the OSD did not show")
+                    body()
+                Catch ex As Exception
+                    failure = ex
+                Finally
+                    If Menu IsNot Nothing Then
+                        Menu.OSD.Dispose()
+                        Menu.Close()
+                        DalneLio.My.MyProject.Forms.MainProg = Nothing
+                    End If
+                End Try
+            End Sub)
+        t.SetApartmentState(Threading.ApartmentState.STA)
+        t.Start()
+        Assert.True(t.Join(60000), "the test did not end")
+        If failure IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(failure).Throw()
+    End Sub
+
+    Private Shared Function Pump(condition As Func(Of Boolean), ms As Integer) As Boolean
+        Dim sw = Stopwatch.StartNew()
+        Do
+            Application.DoEvents()
+            If condition() Then Return True
+            Threading.Thread.Sleep(20)
+        Loop While sw.ElapsedMilliseconds < ms
+        Return condition()
+    End Function
+
+    Private Function Logged() As String
+        Return If(File.Exists(log), File.ReadAllText(log), "")
+    End Function
+
+    Private Function Settings() As String()
+        Return File.ReadAllLines(ini)
+    End Function
+
+    Private Shared Function Opened(Of T As Form)() As T
+        Return Application.OpenForms.OfType(Of T)().Last()
+    End Function
+
+    ''' <summary>SETTINGS opens the service panel, whose button then runs.</summary>
+    Private Sub Service(button As Func(Of ServiceDialog, Button))
+        If Not Menu.OSD.sd.Visible Then Menu.OSD.btnSettings.PerformClick()
+        button(Menu.OSD.sd).PerformClick()
+        Application.DoEvents()
+    End Sub
+
+    <Fact>
+    Public Sub EachPatternButtonShowsItsRenderedPattern()
+        Run(Sub()
+                Service(Function(s) s.btnTestPattern)
+                Dim tpd = Opened(Of TestpatternDialog)()
+                Dim folder = Path.Combine(Application.StartupPath, "Testpattern", Testpattern.TestPatternPath)
+                Dim buttons = {tpd.btn1, tpd.btn2, tpd.btn3, tpd.btn4, tpd.btn5, tpd.btn6, tpd.btn7, tpd.btn8, tpd.btn9}
+                Dim names = {"PixelRasterHigh", "Calibrate", "Geometry", "Phase", "ColorBars", "ColorGradients", "Grayscale", "DesktopLogo", "Black"}
+                Dim images As New HashSet(Of String)
+                For i = 0 To 8
+                    buttons(i).PerformClick()
+                    Dim file = Path.Combine(folder, names(i) & ".png")
+                    Using bmp As New Drawing.Bitmap(file)
+                        Assert.Equal(SystemInformation.VirtualScreen.Size, bmp.Size)
+                    End Using
+                    images.Add(Convert.ToBase64String(IO.File.ReadAllBytes(file)))
+                    Assert.Contains("LastTestPatternID=" & If(i = 8, 9, i), Settings())
+                Next
+                Assert.Equal(9, images.Count)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ModeDialogWritesTheShortcutsAndAutoStart()
+        Dim root = Path.Combine(work, "welnoza")
+        For Each version In {"PB Tools", "Pandoras Box V5 Server", "Widget Designer 4", "Pandoras Box V6 Player", "Docs"}
+            Directory.CreateDirectory(Path.Combine(root, version))
+        Next
+        Dim player = Path.Combine(root, "Pandoras Box V6 Player")
+        Run(Sub()
+                Service(Function(s) s.btnVersionMode)
+                Dim md = Opened(Of ModeDialog)()
+                Assert.Equal({"Pandoras Box V5 Server", "Pandoras Box V6 Player"}, md.cbxMode.Items.Cast(Of String)().OrderBy(Function(s) s))
+                md.cbxMode.SelectedItem = "Pandoras Box V6 Player"
+                md.txtDomain.Text = "3"
+                md.cbxAuto.Checked = True
+                md.numDelay.Value = 12
+                md.rbClient.Checked = True
+                md.btnOk.PerformClick()
+
+                Dim client = File.ReadAllText(Path.Combine(Application.StartupPath, "PandorasBoxClient.lnk"))
+                Assert.Contains("# TargetPath=" & player & "\PandorasBoxClient.exe" & vbLf, client)
+                Assert.Contains("# Arguments=-domain:3" & vbLf, client)
+                Assert.Contains("# TargetPath=" & player & "\PandorasBox.exe" & vbLf, File.ReadAllText(Path.Combine(Application.StartupPath, "PandorasBox.lnk")))
+                Assert.Contains("# TargetPath=" & player & "\PB_Warp.exe" & vbLf, File.ReadAllText(Path.Combine(Application.StartupPath, "PandorasBoxWarp.lnk")))
+                For Each line In {"PBSystemPath=" & player, "PBSystemDomain=3", "PBAutoStartEnabled=True", "PBAutoStartDelay=12", "PBAutoStartMode=False"}
+                    Assert.Contains(line, Settings())
+                Next
+            End Sub, "RootLocation=" & root)
+    End Sub
+
+    <Fact>
+    Public Sub ButtonDialogLabelsTheOsdButtonsThatRunTheirTask()
+        Run(Sub()
+                Service(Function(s) s.btnConfig)
+                Dim bd = DalneLio.My.MyProject.Forms.ButtonDialog
+                bd.cmb3.SelectedItem = "NETWORK SETUP"
+                bd.txtB3.Text = "LAN"
+                bd.btnOk.PerformClick()
+                Assert.Equal("LAN", Menu.OSD.lblNetwork.Text)
+                Assert.Contains("B3Label=LAN", Settings())
+                Assert.Contains("B3Action=NETWORK SETUP", Settings())
+
+                ' A click on the caption runs the button's task.
+                GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Menu.OSD.lblNetwork, {EventArgs.Empty})
+                Assert.True(Opened(Of NetworkDialog)().Visible)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub NetworkSetupIsRecordedNotApplied()
+        Run(Sub()
+                Service(Function(s) s.btnNetwork)
+                Dim nd = Opened(Of NetworkDialog)()
+                Dim field = Function(name As String) GetType(NetworkDialog).GetField(name, BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(nd)
+                CType(field("txtIP"), TextBox())(0).Text = "127.0.0.2"
+                CType(field("txtMask"), TextBox())(0).Text = "255.0.0.0"
+                CType(field("cbxDHCP"), CheckBox())(0).Checked = False
+                CType(field("cbxDHCP"), CheckBox())(1).Checked = Not DHCPenabled2
+                nd.btnOk.PerformClick()
+                Assert.True(Pump(Function() Logged().Contains("cmd.exe /C netsh interface ip set address Lan static 127.0.0.2 255.0.0.0"), 5000), Logged())
+                If DHCPenabled2 Then
+                    Assert.True(Pump(Function() Logged().Contains("cmd.exe /C netsh interface ip set address Lan2 dhcp"), 5000), Logged())
+                End If
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub VncDialogSavesItsSettingsAndRestartsTheServer()
+        Run(Sub()
+                Service(Function(s) s.btnVNCServer)
+                Dim vnc = DalneLio.My.MyProject.Forms.VNCServerDialog
+                vnc.txtPort.Text = "5901"
+                vnc.txtPassword.Text = "secret"
+                File.WriteAllText(log, "")
+                vnc.btnOk.PerformClick()
+                Assert.Equal("5901" & vbLf & "secret" & vbLf, File.ReadAllText(Path.Combine(work, "VNCServerSettings.dat"), Encoding.Unicode))
+                Assert.True(Pump(Function() Logged().Replace(vbLf, "|").EndsWith("PB VNC Server started close|PB VNC Server started |"), 3000), Logged())
+                Assert.True(Pump(Function() Process.GetProcessesByName("PB VNC Server").Length = 1, 3000))
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ShutDownAndRebootEndTheHelpersAndAreRecorded()
+        Run(Sub()
+                Dim pb = Process.Start(Path.Combine(Application.StartupPath, "PandorasBox"))
+                Menu.OSD.btnShutDown.PerformClick()
+                File.Delete(ini)
+                Opened(Of ShutdownDialog)().btnOk.PerformClick()
+                Assert.True(pb.WaitForExit(5000))
+                Assert.Contains("user32 ExitWindowsEx flags=0x5 ", Logged())
+                Assert.True(File.Exists(ini))
+
+                Menu.OSD.btnShutDown.PerformClick()
+                Opened(Of ShutdownDialog)().btnReboot.PerformClick()
+                Assert.Contains("user32 ExitWindowsEx flags=0x7 ", Logged())
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub QuadModesReachTheProcessorSetupOthersTheDisplayApi()
+        Run(Sub()
+                ' Plain modes go through the Windows display API (on Windows 7 and later).
+                Menu.WindowsVersion = MainProg.WindowsVersions.Win8_1
+                Nvidia.SetOutputMode("2x 1280x720@50p")
+                Assert.Contains("user32 ChangeDisplaySettingsExA device=\\.\DISPLAY2 1280x720@50 ", Logged())
+
+                Menu.WindowsVersion = MainProg.WindowsVersions.WinXP
+                Nvidia.SetOutputMode("2x HD 1080i50")
+                Assert.Equal("HD_progressive", Menu.SDIProcessorMode)
+                Assert.Contains("rundll32.exe /C NvCpl.dll,dtcfg setview 1 hspan", Logged())
+                Nvidia.SetOutputMode("4x HD 1080i50")
+                Assert.Equal("QUAD_HD_progressive", Menu.SDIProcessorMode)
+                Assert.Equal("1920x1080Q50i", Menu.SDIEDIDMode)
+                Using key = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\WELNOZA\DVIPROC")
+                    Assert.Equal({1920, 1080, 4, 4}, {"singleDisplayWidth", "singleDisplayHeight", "monitorCountTotal", "monitorCountPerOutput"}.Select(Function(n) CInt(key.GetValue(n))))
+                End Using
+
+                ' With a quad processor, DISPLAY SETUP opens its setup dialog.
+                Menu.QuadSDIProcessorMode = True
+                Service(Function(s) s.btnDisplay)
+                Assert.True(Menu.OSD.qs.Visible)
+            End Sub)
+    End Sub
+
+End Class
