@@ -37,6 +37,13 @@ Public Class OnScreenDialog2
         t_Time.Start()
     End Sub
 
+    Private Sub OnScreenDialog2_Shown(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Shown
+        ' Raised once more now that their windows exist: Mono stacks child windows in creation order.
+        For Each lbl In {lblBrowser, lblOutput, lblNetwork}
+            lbl.BringToFront()
+        Next
+    End Sub
+
     Private Sub t_Time_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles t_Time.Tick
         lblTime.Text = Now.ToString("HH:mm")
     End Sub

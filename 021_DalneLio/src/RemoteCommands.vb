@@ -104,12 +104,4 @@ Module RemoteCommands
         End Try
     End Sub
 
-    Private Sub EndProcess(ByVal name As String)
-        For Each proc As Process In Process.GetProcessesByName(name)
-            Try : proc.Kill()
-            Catch ex As Exception
-            End Try
-        Next
-    End Sub
-
 End Module

@@ -34,9 +34,9 @@ Public Class TimeZoneInfo
 
     Public Sub New(ByVal name As String)
         For Each z In System.TimeZoneInfo.GetSystemTimeZones()
-            If z.StandardName = name OrElse z.Id = name Then m_Zone = z : Return
+            If z.StandardName = name Then m_Zone = z : Return
         Next
-        Throw New ArgumentException("Unknown time zone: " & name)
+        m_Zone = System.TimeZoneInfo.FindSystemTimeZoneById(name)
     End Sub
 
     Public ReadOnly Property StandardName() As String

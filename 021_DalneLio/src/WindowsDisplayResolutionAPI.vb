@@ -50,7 +50,7 @@ Module WindowsDisplayResolutionAPI
     Private Const DISP_CHANGE_SUCCESSFUL As Integer = 0
 
     Private Declare Ansi Function ChangeDisplaySettingsEx Lib "user32.dll" Alias "ChangeDisplaySettingsExA" (ByVal lpszDeviceName As String, ByRef lpDevMode As DEVMODE, ByVal hwnd As IntPtr, ByVal dwflags As Integer, ByVal lParam As IntPtr) As Integer
-    Private Declare Ansi Function ApplyDisplaySettings Lib "user32.dll" Alias "ChangeDisplaySettingsExA" (ByVal lpszDeviceName As String, ByVal lpDevMode As IntPtr, ByVal hwnd As IntPtr, ByVal dwflags As Integer, ByVal lParam As IntPtr) As Integer
+    Private Declare Ansi Function ApplyDisplaySettings Lib "user32.dll" Alias "ChangeDisplaySettingsExA" (ByVal lpszDeviceName As IntPtr, ByVal lpDevMode As IntPtr, ByVal hwnd As IntPtr, ByVal dwflags As Integer, ByVal lParam As IntPtr) As Integer
     Private Declare Ansi Function EnumDisplaySettings Lib "user32.dll" Alias "EnumDisplaySettingsA" (ByVal lpszDeviceName As String, ByVal iModeNum As Integer, ByRef lpDevMode As DEVMODE) As Boolean
 
     ''' <summary>
@@ -73,7 +73,7 @@ Module WindowsDisplayResolutionAPI
                 Return False
             End If
         Next
-        Return ApplyDisplaySettings(Nothing, IntPtr.Zero, IntPtr.Zero, 0, IntPtr.Zero) = DISP_CHANGE_SUCCESSFUL
+        Return ApplyDisplaySettings(IntPtr.Zero, IntPtr.Zero, IntPtr.Zero, 0, IntPtr.Zero) = DISP_CHANGE_SUCCESSFUL
     End Function
 
     ''' <summary>

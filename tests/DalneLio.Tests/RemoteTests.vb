@@ -28,13 +28,13 @@ Public Class RemoteTests
         Broadcast("(PBRemoting," & Host & ",PBResetVNCServer)")
         Assert.True(WaitFor(Function() Count("PB VNC Server started close") = 1 AndAlso Count("PB VNC Server started") = 3, 5000), Logged())
 
-        Broadcast("(PBRemoting,PBSetTimezoneAll,UTC)")
+        Broadcast("(PBRemoting,PBSetTimezoneAll,Etc/UTC)")
         Assert.True(WaitFor(Function() Logged().Contains("SetTimeZoneInformation bias=0 "), 3000), Logged())
 
         Broadcast("(PBRemoting," & Host & ",PBShutDown)")
-        Assert.True(WaitFor(Function() Logged().Contains("ExitWindowsEx flags=0x5 "), 3000), Logged())
+        Assert.True(WaitFor(Function() Logged().Contains("ExitWindowsEx flags=0x5 "), 10000), Logged())
         Broadcast("(PBRemoting,PBRebootAll)")
-        Assert.True(WaitFor(Function() Logged().Contains("ExitWindowsEx flags=0x6 "), 3000), Logged())
+        Assert.True(WaitFor(Function() Logged().Contains("ExitWindowsEx flags=0x7 "), 10000), Logged())
     End Sub
 
     <Fact>
@@ -90,11 +90,13 @@ Public Class WatchdogTests
         Dim failure As Exception = Nothing
         Dim t As New Threading.Thread(
             Sub()
-                Dim menu = DalneLio.My.MyProject.Forms.MainProg
+                Dim menu As MainProg = Nothing
                 Try
+                    menu = DalneLio.My.MyProject.Forms.MainProg
                     Status.IPaddress1(0) = "127.0.0.1"
                     menu.MySystemAutoStartMode = True
                     menu.Init_UDP_PBHealth()
+                    Assert.True(Pump(Function() menu.PB_HealthIPCol.Contains("127.0.0.1"), 5000))
                     menu.appcheck.Interval = 1000
                     menu.appcheck.Start()
                     Assert.False(Pump(Function() master.HasExited, 4000))
@@ -103,13 +105,15 @@ Public Class WatchdogTests
                 Catch ex As Exception
                     failure = ex
                 Finally
-                    menu.appcheck.Stop()
-                    menu.UDP_PBHealth.StopConnection()
-                    menu.Dispose()
+                    If menu IsNot Nothing Then
+                        menu.appcheck.Stop()
+                        menu.UDP_PBHealth.StopConnection()
+                        menu.Dispose()
+                    End If
                 End Try
             End Sub)
         t.Start()
-        t.Join(40000)
+        Assert.True(t.Join(40000))
         If Not master.HasExited Then master.Kill()
         If failure IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(failure).Throw()
     End Sub

@@ -18,6 +18,7 @@ Public MustInherit Class MenuShellFixture
     Protected ReadOnly log As String = Path.Combine(work, "stub.log")
     Protected ReadOnly lcd As String = Path.Combine(work, "lcd.pgm")
     Private menuShell As Process
+    Private ReadOnly output As New StringBuilder
 
     Protected Sub New()
         Directory.CreateDirectory(work)
@@ -28,13 +29,27 @@ Public MustInherit Class MenuShellFixture
     ''' <summary>Starts with the command line and AutoStart.ini lines; returns once the OSD shows.</summary>
     Protected Sub Start(args As String, ParamArray settings As String())
         File.WriteAllText(Path.Combine(App, "AutoStart.ini"), String.Join(vbCrLf, {"QT7EULAACCEPTED=True", "WINEULAACCEPTED=True"}.Concat(settings)) & vbCrLf)
-        Dim psi As New ProcessStartInfo("mono", "DalneLio.exe " & args) With {.UseShellExecute = False, .WorkingDirectory = App}
+        Dim psi As New ProcessStartInfo("mono", "DalneLio.exe " & args) With {.UseShellExecute = False, .WorkingDirectory = App, .RedirectStandardOutput = True, .RedirectStandardError = True}
         psi.EnvironmentVariables("MONO_IOMAP") = "all"
         psi.EnvironmentVariables("PB_STUB_LOG") = log
         psi.EnvironmentVariables("PB_COOUSB_LCD") = lcd
-        menuShell = Process.Start(psi)
-        ' The OSD's Load hides the taskbar, then the end of the start sets it as the mode wants.
-        Assert.True(WaitFor(Function() Count("(Shell_TrayWnd)") >= 2, 30000), Logged())
+        ' The single-instance pipe lives in the temporary folder: each test's menu shell is the first.
+        psi.EnvironmentVariables("TMPDIR") = work
+        ' Xvfb now and then refuses a connection while it clears up after a killed client; such a
+        ' start is made again.
+        For attempt = 1 To 3
+            output.Clear()
+            menuShell = Process.Start(psi)
+            AddHandler menuShell.OutputDataReceived, Sub(o, e) output.AppendLine(e.Data)
+            AddHandler menuShell.ErrorDataReceived, Sub(o, e) output.AppendLine(e.Data)
+            menuShell.BeginOutputReadLine()
+            menuShell.BeginErrorReadLine()
+            ' The OSD's Load hides the taskbar, then the end of the start sets it as the mode wants.
+            If WaitFor(Function() Count("(Shell_TrayWnd)") >= 2 OrElse menuShell.HasExited, 30000) AndAlso Not menuShell.HasExited Then Return
+            If menuShell.HasExited Then menuShell.WaitForExit()
+            If Not output.ToString().Contains("Could not open display") Then Exit For
+        Next
+        Assert.True(False, Logged() & output.ToString())
     End Sub
 
     Protected Shared Function WaitFor(condition As Func(Of Boolean), ms As Integer) As Boolean
