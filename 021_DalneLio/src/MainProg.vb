@@ -159,6 +159,8 @@ Public Class MainProg
         t_GetGraphicCardName.Start()
         LCD_coousb.ConnectDisplay()
         tCheckStates.Start()
+        ' Read before the automation link below uses the configured domain.
+        ReadWriteSettings.ReadAutoStartConfig()
         Status.IsNetworkConnected(True)
         UDPReceiver.StartRemoting()
         TCPServer.Start_TCP_Server()
@@ -213,8 +215,6 @@ Public Class MainProg
 
 
         LCD_coousb.DrawLCD(DalneLio.Menu.LCDimage)
-
-        ReadWriteSettings.ReadAutoStartConfig()
 
         If UDPSender.OSstr = UDPSender.eOS.WinXP Then
             If Nvidia.Out1Res = "" Then GetOutputInfo.Out1()

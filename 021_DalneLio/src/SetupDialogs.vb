@@ -51,6 +51,7 @@ Public Class QuadSetupDialog
 
     Public Sub New()
         Text = "Display Processor Setup"
+        ControlBox = False
         FormBorderStyle = FormBorderStyle.FixedToolWindow
         StartPosition = FormStartPosition.Manual
         ClientSize = New Size(296, 89)
@@ -94,6 +95,7 @@ Public Class EDIDLinkDialog
 
     Public Sub New()
         Text = "EDID Link Setup"
+        ControlBox = False
         FormBorderStyle = FormBorderStyle.FixedToolWindow
         StartPosition = FormStartPosition.Manual
         ClientSize = New Size(296, 60)
@@ -131,6 +133,7 @@ Public Class NetworkDialog
 
     Public Sub New()
         Text = "Network Setup"
+        ControlBox = False
         FormBorderStyle = FormBorderStyle.FixedToolWindow
         StartPosition = FormStartPosition.Manual
         ClientSize = New Size(294, 172)
@@ -167,11 +170,6 @@ Public Class NetworkDialog
     End Sub
 
     Private Sub btnCancel_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnCancel.Click
-        Hide()
-    End Sub
-
-    Private Sub NetworkDialog_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
-        e.Cancel = True
         Hide()
     End Sub
 End Class

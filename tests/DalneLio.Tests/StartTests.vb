@@ -110,7 +110,9 @@ Public Class StartTests
 
     <Fact>
     Public Sub StartReachesTheOsdWithThePanelStatusDrawn()
-        Start("")
+        Start("", "PBSystemDomain=7")
+        ' The automation link is opened with the configured domain.
+        Assert.Matches("AutoInitializeTCP \S* 7 1", Logged())
         Dim started = File.ReadAllBytes(lcd)
         Assert.Contains(started.Skip(15), Function(b) b <> 0)
         ' The status page drawn anew on the panel is the frame the start left there.

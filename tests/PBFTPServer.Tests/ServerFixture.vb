@@ -29,16 +29,23 @@ Public Class ServerFixture
         Environment.CurrentDirectory = Folder
 
         Dim ready As New ManualResetEventSlim()
+        Dim failed As Exception = Nothing
         UiThread = New Thread(Sub()
-                                 Pump = New Control()
-                                 Pump.CreateControl()
+                                 Try
+                                     Pump = New Control()
+                                     Pump.CreateControl()
+                                 Catch ex As Exception
+                                     failed = ex
+                                     File.WriteAllText("/tmp/ftprep/err-" & Guid.NewGuid().ToString("N") & ".txt", ex.ToString())
+                                 End Try
                                  ready.Set()
-                                 Application.Run()
+                                 If failed Is Nothing Then Application.Run()
                              End Sub)
         UiThread.IsBackground = True
         UiThread.SetApartmentState(ApartmentState.STA)
         UiThread.Start()
         ready.Wait()
+        If failed IsNot Nothing Then Throw failed
         ' Load reads the settings file and starts the server, saved as started.
         OnUi(Sub() Main.Show())
     End Sub

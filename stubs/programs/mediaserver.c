@@ -1,6 +1,6 @@
-/* Stand-in for the media server (PandorasBox master, and PandorasBoxClient built from the same
-   source), which 021 starts through its shortcut and watches. It records its start in $PB_STUB_LOG
-   and, until it is ended, sends the health packet 021's watchdog waits for once a second to
+/* Stand-in for the media server program (master and client are built from this one source, under
+   the names 021's shortcuts start), which 021 starts through its shortcut and watches. It records
+   its start in $PB_STUB_LOG and, until it is ended, sends the health packet 021's watchdog waits for once a second to
    239.0.0.11:8992, one per local IPv4 address: "PB_EN_HEALTH", the address reversed at bytes 16-19,
    then FPS (2 bytes), VMem and SMem (4 bytes each), big-endian, 30 bytes in all. */
 #include <arpa/inet.h>
