@@ -21,4 +21,14 @@ Module ProcessControl
         Next
     End Sub
 
+    ''' <summary>
+    ''' The name of a process, or "" when it can't be read: Mono reads it only when asked for, and a
+    ''' process that has ended since the list was taken has none any more.
+    ''' </summary>
+    Public Function ProcessNameOf(ByVal proc As Process) As String
+        Try : Return proc.ProcessName
+        Catch ex As InvalidOperationException : Return ""
+        End Try
+    End Function
+
 End Module

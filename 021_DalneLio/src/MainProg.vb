@@ -168,10 +168,10 @@ Public Class MainProg
         ''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
         Try
             For Each Proc As Diagnostics.Process In System.Diagnostics.Process.GetProcesses  ' sometimes vnc server is in the startup menu
-                If Proc.ProcessName = "PB VNC Server" Then
+                If ProcessNameOf(Proc) = "PB VNC Server" Then
                     Proc.Kill()
                 End If
-                If Proc.ProcessName = "winvnc4" Then          ' Realvnc server process
+                If ProcessNameOf(Proc) = "winvnc4" Then          ' Realvnc server process
                     MessageBox.Show("Real VNC Server detected!" & vbNewLine & "Process will be stopped. Please uninstall Real VNC.")
                     Proc.Kill()
                 End If
@@ -183,7 +183,7 @@ Public Class MainProg
         ''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
         Try
             For Each Proc As Diagnostics.Process In System.Diagnostics.Process.GetProcesses
-                If Proc.ProcessName = "PB FTP Server" Then
+                If ProcessNameOf(Proc) = "PB FTP Server" Then
                     Proc.Kill()
                 End If
             Next
@@ -518,7 +518,7 @@ Public Class MainProg
 
         Try
             For Each Proc As Diagnostics.Process In System.Diagnostics.Process.GetProcesses
-                If Proc.ProcessName = "DalneLio" Then
+                If ProcessNameOf(Proc) = "DalneLio" Then
                     Proc.Kill()
                 End If
             Next
@@ -531,7 +531,7 @@ Public Class MainProg
     Private Sub ShutDownFTPServer()
         Try
             For Each Proc As Diagnostics.Process In System.Diagnostics.Process.GetProcesses
-                If Proc.ProcessName = "PB FTP Server" Then
+                If ProcessNameOf(Proc) = "PB FTP Server" Then
                     Proc.Kill()
                 End If
             Next
@@ -542,7 +542,7 @@ Public Class MainProg
     Private Sub ShutDownVNCServer()
         Try
             For Each Proc As Diagnostics.Process In System.Diagnostics.Process.GetProcesses
-                If Proc.ProcessName = "PB VNC Server" Then
+                If ProcessNameOf(Proc) = "PB VNC Server" Then
                     Proc.Kill()
                 End If
             Next
@@ -610,7 +610,7 @@ Public Class MainProg
             Try
                 If MySystemAutoStartMode Then
                     For Each Proc As Diagnostics.Process In System.Diagnostics.Process.GetProcesses
-                        If Proc.ProcessName = "PandorasBox" Then
+                        If ProcessNameOf(Proc) = "PandorasBox" Then
                             Try : Proc.Kill()
                             Catch ex As Exception
                             End Try
@@ -620,7 +620,7 @@ Public Class MainProg
                     Next
                 Else
                     For Each Proc As Diagnostics.Process In System.Diagnostics.Process.GetProcesses
-                        If Proc.ProcessName = "PandorasBoxClient" Then
+                        If ProcessNameOf(Proc) = "PandorasBoxClient" Then
                             Try : Proc.Kill()
                             Catch ex As Exception
                             End Try

@@ -204,13 +204,13 @@ Public Class OnScreenDialog
         ' Master and client must not run together, so either process already running blocks the
         ' start. Both checks walk the full process list.
         For Each aProcess As Process In Process.GetProcesses()
-            If aProcess.ProcessName = "PandorasBox" Then
+            If ProcessNameOf(aProcess) = "PandorasBox" Then
                 MessageBox.Show("PROCESS IS ALREADY ACTIVE" + vbNewLine + "STOP PROCESS, AND RESTART")
                 Exit Sub
             End If
         Next
         For Each aProcess As Process In Process.GetProcesses()
-            If aProcess.ProcessName = "PandorasBoxClient" Then
+            If ProcessNameOf(aProcess) = "PandorasBoxClient" Then
                 MessageBox.Show("PROCESS IS ALREADY ACTIVE" + vbNewLine + "STOP PROCESS, AND RESTART")
                 Exit Sub
             End If
@@ -239,13 +239,13 @@ Public Class OnScreenDialog
         td.Hide()
         sd.Hide()
         For Each aProcess As Process In Process.GetProcesses()
-            If aProcess.ProcessName = "PandorasBox" Then
+            If ProcessNameOf(aProcess) = "PandorasBox" Then
                 MessageBox.Show("PROCESS IS ALREADY ACTIVE" + vbNewLine + "STOP PROCESS, AND RESTART")
                 Exit Sub
             End If
         Next
         For Each aProcess As Process In Process.GetProcesses()
-            If aProcess.ProcessName = "PandorasBoxClient" Then
+            If ProcessNameOf(aProcess) = "PandorasBoxClient" Then
                 MessageBox.Show("PROCESS IS ALREADY ACTIVE" + vbNewLine + "STOP PROCESS, AND RESTART")
                 Exit Sub
             End If

@@ -28,7 +28,7 @@ Public Class ServiceDialog
 
         Try
             For Each PROC As Process In Process.GetProcesses()
-                If PROC.ProcessName = "PB VNC Server" Then
+                If ProcessNameOf(PROC) = "PB VNC Server" Then
                     PROC.Kill()
                 End If
             Next PROC
@@ -45,7 +45,7 @@ Public Class ServiceDialog
 
         Try
             For Each PROC As Process In Process.GetProcesses()
-                If PROC.ProcessName = "PB FTP Server" Then
+                If ProcessNameOf(PROC) = "PB FTP Server" Then
                     PROC.Kill()
                 End If
             Next
@@ -66,7 +66,7 @@ Public Class ServiceDialog
         ' is reported to the user.
         Try
             For Each PROC As Process In Process.GetProcesses()
-                If PROC.ProcessName = "DalneLio" Then
+                If ProcessNameOf(PROC) = "DalneLio" Then
                     PROC.Kill()
                 End If
             Next

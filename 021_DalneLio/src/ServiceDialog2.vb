@@ -45,7 +45,7 @@ Public Class ServiceDialog2
         Try
             ' ProcessName has no ".exe" suffix, so the name must match exactly as written.
             For Each prs As Process In Process.GetProcesses
-                If prs.ProcessName = "PB VNC Server" Then
+                If ProcessNameOf(prs) = "PB VNC Server" Then
                     prs.Kill()
                 End If
             Next
@@ -63,7 +63,7 @@ Public Class ServiceDialog2
 
         Try
             For Each prs As Process In Process.GetProcesses
-                If prs.ProcessName = "PB FTP Server" Then
+                If ProcessNameOf(prs) = "PB FTP Server" Then
                     prs.Kill()
                 End If
             Next
@@ -85,7 +85,7 @@ Public Class ServiceDialog2
             ' This loop runs last because killing DalneLio can end this process when it runs under
             ' that name. Nothing placed after it is guaranteed to run.
             For Each prs As Process In Process.GetProcesses
-                If prs.ProcessName = "DalneLio" Then
+                If ProcessNameOf(prs) = "DalneLio" Then
                     prs.Kill()
                 End If
             Next

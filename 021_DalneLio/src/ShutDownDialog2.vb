@@ -78,7 +78,7 @@ Public Class ShutDownDialog2
 
         Try
             For Each p As Process In Process.GetProcesses()
-                If p.ProcessName = "PB VNC Server" Then p.Kill()
+                If ProcessNameOf(p) = "PB VNC Server" Then p.Kill()
             Next
         Catch ex As Exception
         End Try
@@ -91,7 +91,7 @@ Public Class ShutDownDialog2
         System.Threading.Thread.Sleep(1000)
         Try
             For Each p As Process In Process.GetProcesses()
-                If p.ProcessName = "PB FTP Server" Then p.Kill()
+                If ProcessNameOf(p) = "PB FTP Server" Then p.Kill()
             Next
         Catch ex As Exception
         End Try
@@ -123,7 +123,7 @@ Public Class ShutDownDialog2
         Try
 
             For Each p As Process In Process.GetProcesses()
-                If p.ProcessName = "DalneLio" Then p.Kill()
+                If ProcessNameOf(p) = "DalneLio" Then p.Kill()
             Next
 
         Catch exError As Exception

@@ -415,13 +415,13 @@ Module Status
         ' Leaves without any change while a process with either engine process name is running.
         Dim processlist() As Process = Process.GetProcesses
         For Each process As Process In processlist
-            If process.ProcessName = "PandorasBox" Then
+            If ProcessNameOf(process) = "PandorasBox" Then
                 Exit Sub
             End If
         Next
         Dim processlist2() As Process = Process.GetProcesses
         For Each process As Process In processlist2
-            If process.ProcessName = "PandorasBoxClient" Then
+            If ProcessNameOf(process) = "PandorasBoxClient" Then
                 Exit Sub
             End If
         Next
@@ -562,7 +562,7 @@ Module Status
         DalneLio.Status.ExplorerIsON(False)
         Dim processlist() As Process = Process.GetProcesses
         For Each process As Process In processlist
-            If process.ProcessName = "explorer" Then
+            If ProcessNameOf(process) = "explorer" Then
                 process.Kill()
             End If
         Next
@@ -724,7 +724,7 @@ Module Status
         Dim IsProcessRunning As Boolean = False
         Dim processlist() As Process = Process.GetProcesses
         For Each process As Process In processlist
-            If process.ProcessName = "PandorasBox" Then
+            If ProcessNameOf(process) = "PandorasBox" Then
                 FormCaption = process.MainWindowTitle
                 IsProcessRunning = True
                 Exit For
@@ -757,7 +757,7 @@ Module Status
         Dim IsClientProcessRunning As Boolean = False
         Dim processlistClient() As Process = Process.GetProcesses
         For Each process As Process In processlistClient
-            If process.ProcessName = "PandorasBoxClient" Then
+            If ProcessNameOf(process) = "PandorasBoxClient" Then
                 FormCaption = process.MainWindowTitle
                 IsClientProcessRunning = True
                 Exit For
@@ -871,11 +871,11 @@ Module Status
         Try
             Dim processlist() As Process = Process.GetProcesses
             For Each process As Process In processlist
-                If process.ProcessName = "PandorasBox" Then
+                If ProcessNameOf(process) = "PandorasBox" Then
                     PBMode = "Master"
                 End If
 
-                If process.ProcessName = "PandorasBoxClient" Then
+                If ProcessNameOf(process) = "PandorasBoxClient" Then
                     PBMode = "Client"
                 End If
             Next
@@ -915,7 +915,7 @@ Module Status
         Try
             Dim processlist() As Process = Process.GetProcesses
             For Each process As Process In processlist
-                If process.ProcessName = "PandorasBox" Then
+                If ProcessNameOf(process) = "PandorasBox" Then
                     PBPath = process.Modules(0).FileName
                     PBHasRun = True
                     Exit For
@@ -928,7 +928,7 @@ Module Status
 
             Dim processlist() As Process = Process.GetProcesses
             For Each process As Process In processlist
-                If process.ProcessName = "PandorasBoxClient" Then
+                If ProcessNameOf(process) = "PandorasBoxClient" Then
                     PBPath = process.Modules(0).FileName
                     PBHasRun = True
                     Exit For

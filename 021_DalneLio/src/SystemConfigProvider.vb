@@ -142,7 +142,7 @@ Public Class SystemConfigProvider
     Public Function ClosePandoraBox() As Boolean Implements IModeConfig.ClosePandoraBox
         MainProg.appcheck.Stop()
         For Each proc As Process In Process.GetProcesses()
-            If proc.ProcessName = "PandorasBox" Or proc.ProcessName = "PandorasBoxClient" Then
+            If ProcessNameOf(proc) = "PandorasBox" Or ProcessNameOf(proc) = "PandorasBoxClient" Then
                 Try : proc.Kill()
                 Catch ex As Exception
                 End Try

@@ -29,14 +29,14 @@ Public Class TaskManagerDialog
         ' killed. A process that has already exited or refuses Kill is skipped, and the scan goes
         ' on. Kill does not wait for the process to end.
         For Each cdProcess As Process In Process.GetProcesses()
-            If cdProcess.ProcessName = "PandorasBox" Then
+            If ProcessNameOf(cdProcess) = "PandorasBox" Then
                 Try
                     cdProcess.Kill()
                 Catch ex As Exception
 
                 End Try
             End If
-            If cdProcess.ProcessName = "PandorasBoxClient" Then
+            If ProcessNameOf(cdProcess) = "PandorasBoxClient" Then
                 Try
                     cdProcess.Kill()
                 Catch ex As Exception
@@ -48,7 +48,7 @@ Public Class TaskManagerDialog
 
     Private Sub btnWarper_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnWarper.Click
         For Each cdProcess As Process In Process.GetProcesses()
-            If cdProcess.ProcessName = "PB_Warp" Then
+            If ProcessNameOf(cdProcess) = "PB_Warp" Then
                 Try
                     cdProcess.Kill()
                 Catch ex As Exception
@@ -60,7 +60,7 @@ Public Class TaskManagerDialog
 
     Private Sub btnWD_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnWD.Click
         For Each cdProcess As Process In Process.GetProcesses()
-            If cdProcess.ProcessName = "PB_Widget_Designer" Then
+            If ProcessNameOf(cdProcess) = "PB_Widget_Designer" Then
                 Try
                     cdProcess.Kill()
                 Catch ex As Exception
@@ -73,42 +73,42 @@ Public Class TaskManagerDialog
     Private Sub btnTools_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnTools.Click
         ' Several tool names contain spaces and must match the process name exactly.
         For Each cdProcess As Process In Process.GetProcesses()
-            If cdProcess.ProcessName = "PandorasBoxImageConverter" Then
+            If ProcessNameOf(cdProcess) = "PandorasBoxImageConverter" Then
                 Try
                     cdProcess.Kill()
                 Catch ex As Exception
 
                 End Try
             End If
-            If cdProcess.ProcessName = "PandorasBoxDomeMaster" Then
+            If ProcessNameOf(cdProcess) = "PandorasBoxDomeMaster" Then
                 Try
                     cdProcess.Kill()
                 Catch ex As Exception
 
                 End Try
             End If
-            If cdProcess.ProcessName = "PB Matrix Patcher" Then
+            If ProcessNameOf(cdProcess) = "PB Matrix Patcher" Then
                 Try
                     cdProcess.Kill()
                 Catch ex As Exception
 
                 End Try
             End If
-            If cdProcess.ProcessName = "PandorasBox Leica 3D Disto" Then
+            If ProcessNameOf(cdProcess) = "PandorasBox Leica 3D Disto" Then
                 Try
                     cdProcess.Kill()
                 Catch ex As Exception
 
                 End Try
             End If
-            If cdProcess.ProcessName = "PB Art-Net Monitor" Then
+            If ProcessNameOf(cdProcess) = "PB Art-Net Monitor" Then
                 Try
                     cdProcess.Kill()
                 Catch ex As Exception
 
                 End Try
             End If
-            If cdProcess.ProcessName = "PandorasBoxSplitter" Then
+            If ProcessNameOf(cdProcess) = "PandorasBoxSplitter" Then
 
                 Try
                     cdProcess.Kill()

@@ -39,7 +39,7 @@ Public Class VNCServerDialog
 
             Dim processList As Process() = Process.GetProcesses()
             For Each proc In processList
-                If proc.ProcessName = "PB VNC Server" Then
+                If ProcessNameOf(proc) = "PB VNC Server" Then
                     proc.Kill()
 
                 End If
