@@ -14,6 +14,11 @@ Public Class ServerFixture
     Public ReadOnly Port As Integer
     Private Pump As Control
     Private ReadOnly UiThread As Thread
+    Private Shared Held As IntPtr
+
+    <Runtime.InteropServices.DllImport("libX11.so.6")>
+    Private Shared Function XOpenDisplay(name As IntPtr) As IntPtr
+    End Function
 
     Public Sub New()
         Directory.CreateDirectory(Path.Combine(Docs, "sub"))
@@ -28,6 +33,9 @@ Public Class ServerFixture
         File.WriteAllText(SettingsFile, String.Join(vbLf, lines) & vbLf, Text.Encoding.Unicode)
         Environment.CurrentDirectory = Folder
 
+        ' Xvfb resets when its last client leaves and drops a connection made meanwhile. libgdiplus opens and
+        ' closes a display of its own just before WinForms opens its one, so a display held open keeps it up.
+        If Held = IntPtr.Zero Then Held = XOpenDisplay(IntPtr.Zero)
         Dim ready As New ManualResetEventSlim()
         Dim failed As Exception = Nothing
         UiThread = New Thread(Sub()
@@ -36,7 +44,6 @@ Public Class ServerFixture
                                      Pump.CreateControl()
                                  Catch ex As Exception
                                      failed = ex
-                                     File.WriteAllText("/tmp/ftprep/err-" & Guid.NewGuid().ToString("N") & ".txt", ex.ToString())
                                  End Try
                                  ready.Set()
                                  If failed Is Nothing Then Application.Run()
@@ -44,7 +51,8 @@ Public Class ServerFixture
         UiThread.IsBackground = True
         UiThread.SetApartmentState(ApartmentState.STA)
         UiThread.Start()
-        ready.Wait()
+        ' The test host drops exceptions of other threads, so the UI thread's own failure is thrown here.
+        If Not ready.Wait(30000) Then Throw New TimeoutException("The UI thread did not start.")
         If failed IsNot Nothing Then Throw failed
         ' Load reads the settings file and starts the server, saved as started.
         OnUi(Sub() Main.Show())
