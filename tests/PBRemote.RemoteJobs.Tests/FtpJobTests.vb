@@ -2,18 +2,10 @@ Imports PB_Remote
 
 <Collection("PB Remote")>
 Public Class FtpJobTests
-    Implements IDisposable
-    Private ReadOnly app As RemoteApp
-    Private ReadOnly server As New FtpServer()
-    Private ReadOnly local As String = FtpServer.NewFolder("local")
+    Inherits FtpTest
 
     Public Sub New(a As RemoteApp)
-        app = a
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        server.Dispose()
-        Directory.Delete(local, True)
+        MyBase.New(a)
     End Sub
 
     Private Function Remote(name As String) As String

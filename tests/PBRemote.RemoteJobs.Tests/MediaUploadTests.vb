@@ -2,18 +2,10 @@ Imports PB_Remote
 
 <Collection("PB Remote")>
 Public Class MediaUploadTests
-    Implements IDisposable
-    Private ReadOnly app As RemoteApp
-    Private ReadOnly server As New FtpServer()
-    Private ReadOnly local As String = FtpServer.NewFolder("media")
+    Inherits FtpTest
 
     Public Sub New(a As RemoteApp)
-        app = a
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        server.Dispose()
-        Directory.Delete(local, True)
+        MyBase.New(a)
     End Sub
 
     Private Function NewFile(name As String) As String
@@ -34,7 +26,7 @@ Public Class MediaUploadTests
                    ElseIf RemoteApp.All(d).OfType(Of TreeView)().Any() Then
                        RemoteApp.All(d).OfType(Of Button)().First(Function(b) b.Text = "OK").PerformClick()
                    Else
-                       RemoteApp.AnswerFile(d, file)
+                       RemoteApp.FileAnswer(file)(d)
                    End If
                End Sub
     End Function
@@ -70,18 +62,18 @@ Public Class MediaUploadTests
                                               End Function)
 
         ' A file with IDs, then a folder without, into the project root.
-        app.Dialogs(Sub() f.UploadDMXFileToolStripMenuItem.PerformClick(), Answer(clip, 1, 5))
+        app.Dialogs(Sub() f.UploadDMXFileToolStripMenuItem.PerformClick(), answer:=Answer(clip, 1, 5))
         RemoteApp.SetField(f, "lastFolderPath", Path.Combine(local, "show"))
-        app.Dialogs(Sub() f.UploadFolderToolStripMenuItem.PerformClick(), Answer("", 0, 0))
+        app.Dialogs(Sub() f.UploadFolderToolStripMenuItem.PerformClick(), answer:=Answer("", 0, 0))
         Assert.Equal("clip.bin", File.ReadAllText(Path.Combine(server.Root, "clip.bin")))
         Assert.Equal("y.bin", File.ReadAllText(Path.Combine(server.Root, "show/y.bin")))
         Assert.Equal({"Project", "Project/clip.bin[1,5]", "Project/show", "show/x.bin[-]", "show/y.bin[-]"}, Tree(f))
 
         ' The folder's ID numbers its media; a folder uploaded into it lands below it.
         app.Run(Sub() f.trvProject.SelectedNode = f.trvProject.Nodes(0).Nodes(1))
-        app.Dialogs(Sub() f.SetFileFolderIDToolStripMenuItem.PerformClick(), Answer("", 2, 0))
+        app.Dialogs(Sub() f.SetFileFolderIDToolStripMenuItem.PerformClick(), answer:=Answer("", 2, 0))
         RemoteApp.SetField(f, "lastFolderPath", Path.Combine(local, "deep"))
-        app.Dialogs(Sub() f.UploadFolderToolStripMenuItem.PerformClick(), Answer("", 0, 0))
+        app.Dialogs(Sub() f.UploadFolderToolStripMenuItem.PerformClick(), answer:=Answer("", 0, 0))
         Assert.Equal({"Project", "Project/clip.bin[1,5]", "Project/show", "show/x.bin[2,0]", "show/y.bin[2,1]", "show/deep", "deep/z.bin[-]"}, Tree(f))
 
         ' Delete Media removes a nested item from the project and its file from the server.

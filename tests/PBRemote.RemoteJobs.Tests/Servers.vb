@@ -65,6 +65,23 @@ Public Class FtpServer
     End Function
 End Class
 
+''' <summary>A test of PB Remote with an FTP server and a local folder, both removed after it.</summary>
+Public MustInherit Class FtpTest
+    Implements IDisposable
+    Protected ReadOnly app As RemoteApp
+    Protected ReadOnly server As New FtpServer()
+    Protected ReadOnly local As String = FtpServer.NewFolder("local")
+
+    Protected Sub New(a As RemoteApp)
+        app = a
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        server.Dispose()
+        Directory.Delete(local, True)
+    End Sub
+End Class
+
 ''' <summary>Debian's x11vnc serving an Xvfb display of 320x240.</summary>
 Public Class VncServer
     Inherits LocalServer

@@ -33,7 +33,7 @@ Public Class VncJobTests
         ' File > Save VNC Screenshot writes the server's screen as PNG.
         Dim png = Path.Combine(Path.GetTempPath(), "pbr-shot-" & server.Port & ".png")
         Threading.Thread.Sleep(500)
-        app.Dialogs(Sub() m.SaveScreenshotToolStripMenuItem.PerformClick(), Sub(f) RemoteApp.AnswerFile(f, png))
+        app.Dialogs(Sub() m.SaveScreenshotToolStripMenuItem.PerformClick(), answer:=RemoteApp.FileAnswer(png))
         Using img = Image.FromFile(png)
             Assert.Equal(New Size(320, 240), img.Size)
         End Using

@@ -43,6 +43,17 @@ Public Class RemoteApp
         Form.Invoke(a)
     End Sub
 
+    ''' <summary>Polls f (off the UI thread) until it gives a value, for at most the given seconds.</summary>
+    Public Shared Function Wait(Of T)(f As Func(Of T), seconds As Integer) As T
+        Dim limit = Now.AddSeconds(seconds)
+        Do
+            Dim v = f()
+            If v IsNot Nothing AndAlso Not v.Equals(False) Then Return v
+            If Now > limit Then Return v
+            Thread.Sleep(100)
+        Loop
+    End Function
+
     ''' <summary>
     ''' Runs the action on the UI thread; each modal dialog it opens is handed to answer (a
     ''' message box gets DialogResult reply), and one left open for 10 s is cancelled.
@@ -77,7 +88,7 @@ Public Class RemoteApp
     ''' <summary>Answers a file dialog with the path, as typed into its file name box.</summary>
     Public Shared Function FileAnswer(path As String) As Action(Of Form)
         Return Sub(f)
-                   All(f).OfType(Of ComboBox)().First(Function(c) c.GetType() Is GetType(ComboBox) AndAlso Not c.Text.Contains("*.")).Text = path
+                   All(f).OfType(Of ComboBox)().Where(Function(c) c.GetType() Is GetType(ComboBox)).OrderBy(Function(c) c.Top).First().Text = path
                    All(f).OfType(Of Button)().First(Function(b) b.Text = "Save" OrElse b.Text = "Open").PerformClick()
                End Sub
     End Function
@@ -95,6 +106,16 @@ Public Class RemoteApp
     ''' <summary>Raises a mouse or key event of the main form, as the window does.</summary>
     Public Sub Raise(name As String, e As EventArgs)
         GetType(Control).GetMethod(name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(Form, {e})
+    End Sub
+
+    ''' <summary>Calls a private or protected method of an object (a form's handler, a control's On... method).</summary>
+    Public Shared Function CallPrivate(o As Object, name As String, ParamArray args() As Object) As Object
+        Return o.GetType().GetMethod(name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public).Invoke(o, args)
+    End Function
+
+    ''' <summary>Sets a private field of an object.</summary>
+    Public Shared Sub SetField(o As Object, name As String, value As Object)
+        o.GetType().GetField(name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).SetValue(o, value)
     End Sub
 
     Public Sub Close()
