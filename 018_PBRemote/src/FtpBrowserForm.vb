@@ -224,7 +224,9 @@ Public Class FtpBrowserForm
     End Sub
 
     Private Sub addSourceChildNodes(ByVal dirNode As TreeNode)
-        Dim dir As DirectoryInfo = New DirectoryInfo(dirNode.FullPath)
+        ' The root "/" of Linux joins a child as "/\tmp", which Mono reads as a network path, so
+        ' "/\" becomes "/" wherever a local node's FullPath is used (Windows paths never hold it).
+        Dim dir As DirectoryInfo = New DirectoryInfo(dirNode.FullPath.Replace("/\", "/"))
 
         Try
 
@@ -261,7 +263,7 @@ Public Class FtpBrowserForm
         Else
             localDragItemIsFile = False
         End If
-        localDragItem = DirectCast(e.Item, TreeNode).FullPath
+        localDragItem = DirectCast(e.Item, TreeNode).FullPath.Replace("/\", "/")
         ' Drive node text ends in a backslash ("C:\"), so FullPath joins a child as "C:\\Windows".
         ' This collapses it to "C:\Windows".
         If localDragItem.Contains("\\") Then localDragItem = localDragItem.Replace("\\", "\")
@@ -303,9 +305,10 @@ Public Class FtpBrowserForm
 
             Dim NodeOver As TreeNode = MyTview.GetNodeAt(pt)
 
-            ' Are you just hovering over the same node?
-            ' If so, then exit as there is nothing more to do.
-            If MyTview.SelectedNode Is NodeOver Then Exit Sub
+            ' Are you just hovering over the same node, or over empty space?
+            ' If so, then exit as there is nothing more to do. (Mono's TreeView throws after a drag
+            ' that leaves the source tree without a selected node.)
+            If NodeOver Is Nothing OrElse MyTview.SelectedNode Is NodeOver Then Exit Sub
 
             ' Highlight the selected node
             MyTview.SelectedNode = NodeOver
@@ -394,7 +397,7 @@ Public Class FtpBrowserForm
         Dim NodeOver As TreeNode = tvLocal.GetNodeAt(pt)
 
         ' Local target path: the FullPath of the node under the cursor.
-        Dim ftpDir As String = NodeOver.FullPath
+        Dim ftpDir As String = NodeOver.FullPath.Replace("/\", "/")
         Dim locDir As String = System.IO.Path.GetFileName(localDragItem)
 
 
@@ -631,14 +634,14 @@ Public Class FtpBrowserForm
 
     Private Sub DeleteLocalToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DeleteLocalToolStripMenuItem1.Click
         Dim nodeAt As TreeNode = tvLocal.GetNodeAt(mousePos)
-        Dim localPath As String = nodeAt.FullPath
+        Dim localPath As String = nodeAt.FullPath.Replace("/\", "/")
 
         Dim result As DialogResult = MsgBox.Show("Do your really want to delete " & localPath, "Delete File(s)", MessageBoxButtons.OKCancel, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
 
         If result = DialogResult.OK Then
             If nodeAt.SelectedImageIndex = 2 Then
                 Try
-                    System.IO.File.Delete(nodeAt.FullPath)
+                    System.IO.File.Delete(localPath)
                 Catch ex As Exception
                 End Try
             End If
@@ -646,7 +649,7 @@ Public Class FtpBrowserForm
             If nodeAt.SelectedImageIndex = 0 Then
                 Try
                     ' Recursive: removes the folder with everything under it.
-                    System.IO.Directory.Delete(nodeAt.FullPath, True)
+                    System.IO.Directory.Delete(localPath, True)
                 Catch ex As Exception
                 End Try
 
