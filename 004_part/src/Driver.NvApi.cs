@@ -83,10 +83,12 @@ public partial class Driver
 				group.Displays = new DisplayConfiguration[] { new DisplayConfiguration { Display = displays.First(d => d.DisplayId == path.displayId), Width = path.width, Height = path.height } };
 				groups.Add(group);
 			}
-			if (groups.Count == 0 || !IsInMosaic())
+			if (groups.Count == 0)
 				return groups.ToArray();
 			uint rows, cols, enabled;
 			Check(Module1.NvAPI_Mosaic_GetCurrentTopo(out rows, out cols, out enabled));
+			if (enabled == 0)
+				return groups.ToArray();
 			DisplayGroup mosaic = new DisplayGroup { DisplayRows = (int)rows, DisplayCols = (int)cols, OffsetX = 0, OffsetY = 0, Width = groups.Max(g => g.OffsetX + g.Width), Height = groups.Max(g => g.OffsetY + g.Height), RefreshRate1K = groups[0].RefreshRate1K, GDIPrimary = true, IsInterlaced = groups[0].IsInterlaced };
 			foreach (DisplayGroup g in groups)
 			{

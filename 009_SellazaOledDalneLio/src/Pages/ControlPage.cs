@@ -69,6 +69,13 @@ namespace Sellaza.OledDalneLio.Pages
             ((IControl)control).Draw(g, pen, font, format, x, y, width, height);
         }
 
+        /// <summary>A label at the left edge, centred on the row of the given height.</summary>
+        protected static void DrawLabel(Graphics g, string text, Font font, int row, int height)
+        {
+            using (var near = new StringFormat { LineAlignment = StringAlignment.Center })
+                g.DrawString(text, font, Brushes.White, 0, row + height / 2, near);
+        }
+
         public virtual bool LeftNavigation()
         {
             if (Focused.LeftNavigation())

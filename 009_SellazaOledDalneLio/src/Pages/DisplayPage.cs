@@ -39,8 +39,7 @@ namespace Sellaza.OledDalneLio.Pages
         protected override void PaintBody(Graphics g, Pen pen, Font font, StringFormat format)
         {
             var row = (_spec.ScreenHeight - _spec.SliderHeight) / 2 + _spec.Padding;
-            var near = new StringFormat { LineAlignment = StringAlignment.Center };
-            g.DrawString(_brightnessLabel, font, Brushes.White, 0, row + _spec.SliderHeight / 2, near);
+            DrawLabel(g, _brightnessLabel, font, row, _spec.SliderHeight);
             Draw(_slider, g, pen, font, format, _spec.DisplayLabelWidth, row, _spec.SliderWidth, _spec.SliderHeight);
             ((PbButton)Controls[2]).DrawNav(g, pen, font, Nav.select, _spec.ScreenWidth - _spec.NavButtonWidth - 1,
                 _spec.ScreenHeight - _spec.NavButtonHeight - 1, _spec.NavButtonWidth, _spec.NavButtonHeight, ScreenMode);

@@ -36,16 +36,15 @@ namespace Sellaza.OledDalneLio.Pages
 
         protected override void PaintBody(Graphics g, Pen pen, Font font, StringFormat format)
         {
-            var near = new StringFormat { LineAlignment = StringAlignment.Center };
             var height = _spec.ModeListHeight;
             var row = _spec.NavButtonHeight + 1;
             var listX = _spec.ModeLabelWidth;
             using (var listFont = new Font(font.FontFamily, _spec.ModeListFont))
             {
-                g.DrawString("VERSION", font, Brushes.White, 0, row + height / 2, near);
+                DrawLabel(g, "VERSION", font, row, height);
                 Draw(Controls[1], g, pen, listFont, format, listX, row, Math.Min(_spec.ModeListWidth, _spec.ScreenWidth - listX - 1), height);
                 row += height + _spec.SmallPadding;
-                g.DrawString("DOMAIN", font, Brushes.White, 0, row + height / 2, near);
+                DrawLabel(g, "DOMAIN", font, row, height);
                 Draw(Controls[2], g, pen, listFont, format, listX, row, _spec.ModeLabelWidth, height);
             }
             row += height + _spec.SmallPadding;

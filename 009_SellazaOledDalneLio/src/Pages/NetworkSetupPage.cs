@@ -55,11 +55,10 @@ namespace Sellaza.OledDalneLio.Pages
             var height = _spec.NetworkLabelHeight;
             Draw(_mode, g, pen, font, format, _spec.NetworkIpLabelWidth, row + _spec.RadioButtonRadius + 1, _spec.NetworkRadioButtonWidth, height);
             row += height + _spec.SmallPadding + 1;
-            var near = new StringFormat { LineAlignment = StringAlignment.Center };
-            g.DrawString(_ipLabel, font, Brushes.White, 0, row + height / 2, near);
+            DrawLabel(g, _ipLabel, font, row, height);
             Draw(_ip, g, pen, font, format, _spec.NetworkIpLabelWidth + _spec.Padding, row, _spec.NetworkComboListWidth, height);
             row += height + _spec.SmallPadding + 1;
-            g.DrawString(_smLabel, font, Brushes.White, 0, row + height / 2, near);
+            DrawLabel(g, _smLabel, font, row, height);
             Draw(_subnet, g, pen, font, format, _spec.NetworkIpLabelWidth + _spec.Padding, row, _spec.NetworkListWidth, height);
             Draw(Controls[4], g, pen, font, format, _spec.ScreenWidth - _spec.NetworkSubLabelWidth - _spec.NetworkLabelWidth, row,
                 _spec.NetworkLabelWidth, height);

@@ -36,8 +36,7 @@ namespace Sellaza.OledDalneLio.Pages
         {
             var height = _spec.OutputControlHeight;
             var row = _spec.NavButtonHeight + _spec.SmallPadding;
-            var near = new StringFormat { LineAlignment = StringAlignment.Center };
-            g.DrawString(_setting, font, Brushes.White, 0, row + height / 2, near);
+            DrawLabel(g, _setting, font, row, height);
             var listWidth = _spec.ScreenWidth - _spec.OutputLabelWidth;
             Draw(Controls[1], g, pen, font, format, _spec.OutputLabelWidth - 1, row, Math.Min(listWidth, _spec.OutputListWidth), height);
             row += height + _spec.SmallPadding;

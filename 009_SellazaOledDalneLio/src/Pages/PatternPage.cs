@@ -36,8 +36,7 @@ namespace Sellaza.OledDalneLio.Pages
         protected override void PaintBody(Graphics g, Pen pen, Font font, StringFormat format)
         {
             var row = (_spec.ScreenHeight - _spec.PatternControlHeight) / 2 + _spec.Padding;
-            var near = new StringFormat { LineAlignment = StringAlignment.Center };
-            g.DrawString("PATTERN", font, Brushes.White, 0, row + _spec.PatternControlHeight / 2, near);
+            DrawLabel(g, "PATTERN", font, row, _spec.PatternControlHeight);
             Draw(_patterns, g, pen, font, format, _spec.PatternLabelWidth, row, _spec.PatternListWidth, _spec.PatternControlHeight);
             ((PbButton)Controls[2]).DrawNav(g, pen, font, Nav.select, _spec.PatternLabelWidth + _spec.PatternListWidth + _spec.Padding, row,
                 _spec.PatternButtonWidth, _spec.PatternControlHeight, ScreenMode);

@@ -58,12 +58,11 @@ namespace Sellaza.OledDalneLio.Pages
             var width = (_spec.ScreenWidth - 4 * _spec.SmallPadding) / 5 - 1;
             for (var i = 1; i <= 5; i++)
                 Draw(Controls[i], g, pen, font, format, (i - 1) * (width + _spec.SmallPadding), row, width, height);
-            var near = new StringFormat { LineAlignment = StringAlignment.Center };
             row += height + _spec.SmallPadding;
-            g.DrawString(_gotoTimeTitle, font, Brushes.White, 0, row + height / 2, near);
+            DrawLabel(g, _gotoTimeTitle, font, row, height);
             Draw(Controls[6], g, pen, font, format, _spec.PlaybackLabelWidth, row, _spec.PlaybackComboListWidth, height);
             row += height + _spec.SmallPadding;
-            g.DrawString(_gotoCueTitle, font, Brushes.White, 0, row + height / 2, near);
+            DrawLabel(g, _gotoCueTitle, font, row, height);
             Draw(Controls[7], g, pen, font, format, _spec.PlaybackLabelWidth, row, _spec.PlaybackListWidth, height);
         }
     }
