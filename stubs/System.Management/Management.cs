@@ -30,21 +30,18 @@ namespace System.Management
 
     public class ManagementScope
     {
-        public ManagementScope() { }
         public ManagementScope(string path) { Path = new ManagementPath(path); }
         public ManagementPath Path { get; set; }
     }
 
     public class ObjectQuery
     {
-        public ObjectQuery() { }
         public ObjectQuery(string query) { QueryString = query; }
         public string QueryString { get; set; }
     }
 
     public class SelectQuery : ObjectQuery
     {
-        public SelectQuery() { }
         public SelectQuery(string query) : base(query) { }
     }
 
@@ -56,12 +53,10 @@ namespace System.Management
             get { object v; return Properties.TryGetValue(propertyName, out v) ? v : null; }
             set { Properties[propertyName] = value; }
         }
-        public object GetPropertyValue(string propertyName) { return this[propertyName]; }
     }
 
     public class ManagementObject : ManagementBaseObject
     {
-        public ManagementObject() { }
         public ManagementObject(string path) : this(new ManagementPath(path)) { }
         public ManagementObject(ManagementPath path) { Path = path; }
         public ManagementPath Path { get; set; }
@@ -78,7 +73,6 @@ namespace System.Management
 
     public class ManagementClass : ManagementObject
     {
-        public ManagementClass() { }
         public ManagementClass(string path) : base(path) { }
         public ManagementObjectCollection GetInstances() { return new ManagementObjectCollection(Wmi.Instances(Path.ClassName)); }
     }
@@ -97,7 +91,6 @@ namespace System.Management
 
     public class ManagementObjectSearcher
     {
-        public ManagementObjectSearcher(string query) : this(new ManagementScope("root\\cimv2"), new ObjectQuery(query)) { }
         public ManagementObjectSearcher(ManagementScope scope, ObjectQuery query) { Scope = scope; Query = query; }
         public ManagementScope Scope { get; set; }
         public ObjectQuery Query { get; set; }
@@ -167,7 +160,7 @@ namespace System.Management
             var v6 = ip.UnicastAddresses.Where(a => a.Address.AddressFamily == AddressFamily.InterNetworkV6).ToList();
             bool enabled = nic.OperationalStatus == OperationalStatus.Up && (v4.Count + v6.Count) > 0;
             bool dhcp = false;
-            try { dhcp = ip.GetIPv4Properties() != null && ip.GetIPv4Properties().IsDhcpEnabled; } catch (Exception) { }
+            try { IPv4InterfaceProperties p4 = ip.GetIPv4Properties(); dhcp = p4 != null && p4.IsDhcpEnabled; } catch (Exception) { }
             mo["Index"] = (uint)index;
             mo["Description"] = nic.Description;
             mo["Caption"] = "[" + index.ToString("D8") + "] " + nic.Description;

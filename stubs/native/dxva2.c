@@ -9,8 +9,7 @@
 #define MONITOR ((void *)0x30001)
 static const char capabilities[] = "(prot(monitor)type(lcd)model(stand-in)vcp(10 12 60 D6))";
 static const char description[] = "Generic PnP Monitor";
-static unsigned values[256];
-static int valuesSet[256];
+static unsigned values[256] = { [0 ... 255] = 50 }; /* until SetVCPFeature */
 
 typedef struct { void *handle; char description[128]; } PHYSICAL_MONITOR;
 
@@ -61,18 +60,16 @@ int GetVCPFeatureAndVCPFeatureReply(void *monitor, unsigned char code, int *type
     if (type)
         *type = 1; /* MC_SET_PARAMETER */
     if (current)
-        *current = valuesSet[code] ? values[code] : 50;
+        *current = values[code];
     if (maximum)
         *maximum = 100;
-    stub_log("dxva2 GetVCPFeatureAndVCPFeatureReply monitor=%p code=0x%02x -> %u", monitor, code,
-             valuesSet[code] ? values[code] : 50);
+    stub_log("dxva2 GetVCPFeatureAndVCPFeatureReply monitor=%p code=0x%02x -> %u", monitor, code, values[code]);
     return 1;
 }
 
 int SetVCPFeature(void *monitor, unsigned char code, unsigned value)
 {
     values[code] = value;
-    valuesSet[code] = 1;
     stub_log("dxva2 SetVCPFeature monitor=%p code=0x%02x value=%u", monitor, code, value);
     return 1;
 }
