@@ -46,7 +46,6 @@ Module Menu
     Public WD_VersionRoot As String() = {}
     Public isWindowsUnlocked As Boolean
 
-    Private _provider As SystemConfigProvider
     Private _pages As PageManager
     Private _lastENCvalue As Integer
 
@@ -58,31 +57,24 @@ Module Menu
         End Get
     End Property
 
-    Friend ReadOnly Property Provider As SystemConfigProvider
-        Get
-            If _pages Is Nothing Then CreatePageDictionary()
-            Return _provider
-        End Get
-    End Property
-
     ''' <summary>
     ''' The pages of the main menu, keyed as CreatePages' callbacks find them; the DISPLAY page
     ''' sets the panel through the provider, since LCD_coousb owns the panel.
     ''' </summary>
     Private Sub CreatePageDictionary()
-        _provider = New SystemConfigProvider()
+        Dim provider As New SystemConfigProvider()
         _pages = New PageManager()
         Dim create As New CreatePages()
         Dim backToMainMenu As Func(Of Boolean) = Function() _pages.SetFocusedPage(PageListEnum.MainMenuPage.ToString())
         _pages.AddPages(PageListEnum.MainMenuPage.ToString(), create.CreateMainMenuPage(_pages, ScreenMode))
-        _pages.AddPages(PageListEnum.StatusPage.ToString(), create.CreateStatusPage(_provider, _pages, ScreenMode))
-        _pages.AddPages(PageListEnum.NetworkMenuPage.ToString(), create.CreateNetworkManager(_provider, _pages, ScreenMode))
-        _pages.AddPages(PageListEnum.PlayBackMenuPage.ToString(), create.CreatePlaybackPage(_provider, _pages, ScreenMode))
-        _pages.AddPages(PageListEnum.OutputMenuPage.ToString(), create.CreateOutPutManager(_provider, _pages, ScreenMode))
-        _pages.AddPages(PageListEnum.ModeMenuPage.ToString(), create.CreateModeManager(_provider, _pages, ScreenMode))
-        _pages.AddPages(PageListEnum.PatternPage.ToString(), create.CreatePatternPage(_provider, ScreenMode, _pages))
-        _pages.AddPages(PageListEnum.RestartPage.ToString(), create.CreateRestartMenuPage(_provider, _pages, ScreenMode))
-        _pages.AddPages(PageListEnum.DisplayPage.ToString(), New DisplayPage(_provider, ScreenMode, "DISPLAY", "BRIGHTNESS", backToMainMenu, AddressOf _provider.SetDisplaySettings))
+        _pages.AddPages(PageListEnum.StatusPage.ToString(), create.CreateStatusPage(provider, _pages, ScreenMode))
+        _pages.AddPages(PageListEnum.NetworkMenuPage.ToString(), create.CreateNetworkManager(provider, _pages, ScreenMode))
+        _pages.AddPages(PageListEnum.PlayBackMenuPage.ToString(), create.CreatePlaybackPage(provider, _pages, ScreenMode))
+        _pages.AddPages(PageListEnum.OutputMenuPage.ToString(), create.CreateOutPutManager(provider, _pages, ScreenMode))
+        _pages.AddPages(PageListEnum.ModeMenuPage.ToString(), create.CreateModeManager(provider, _pages, ScreenMode))
+        _pages.AddPages(PageListEnum.PatternPage.ToString(), create.CreatePatternPage(provider, ScreenMode, _pages))
+        _pages.AddPages(PageListEnum.RestartPage.ToString(), create.CreateRestartMenuPage(provider, _pages, ScreenMode))
+        _pages.AddPages(PageListEnum.DisplayPage.ToString(), New DisplayPage(provider, ScreenMode, "DISPLAY", "BRIGHTNESS", backToMainMenu, AddressOf provider.SetDisplaySettings))
         _pages.FocusedPage = _pages.GetPage(PageListEnum.StatusPage.ToString())
     End Sub
 

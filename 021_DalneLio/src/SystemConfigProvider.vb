@@ -141,13 +141,8 @@ Public Class SystemConfigProvider
     ''' <summary>Ends the master and client processes, as the process check does.</summary>
     Public Function ClosePandoraBox() As Boolean Implements IModeConfig.ClosePandoraBox
         MainProg.appcheck.Stop()
-        For Each proc As Process In Process.GetProcesses()
-            If ProcessNameOf(proc) = "PandorasBox" Or ProcessNameOf(proc) = "PandorasBoxClient" Then
-                Try : proc.Kill()
-                Catch ex As Exception
-                End Try
-            End If
-        Next
+        EndProcess("PandorasBox")
+        EndProcess("PandorasBoxClient")
         Return True
     End Function
 #End Region
@@ -160,7 +155,6 @@ Public Class SystemConfigProvider
 
     Public Sub InitializeOutputConfig() Implements IOutputConfig.InitializeOutputConfig
         _pendingMode = Nothing
-        GetAllOutputInfos()
         AvailableModes = GetAllAvailableResolutions().ToList()
         OutputPorts = GetOutputPorts().ToList()
     End Sub
