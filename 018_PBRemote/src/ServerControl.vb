@@ -680,113 +680,17 @@ Public Class ServerControl
         End If
     End Sub
 
-    ''' <summary>
-    ''' tScan is one-shot: it stops on its first tick and only re-enables the button.
-    ''' </summary>
     Private Sub btnAddAlltoView_Click(sender As Object, e As EventArgs)
-        Dim LoopCount As Integer = 0
-        For Each item As ListViewItem In listServer.Items
-            '#######################################
-            If item.SubItems(1).Text <> "0.0.0.0" Then
-                ' IPcollection and ControlCol are keyed by the IP text. Collection.Add throws on a
-                ' key that already exists, so each Add is guarded by Contains.
-                If Not Main.IPcollection.Contains(item.SubItems(1).Text) Then
-                    ' The IP is recorded in IPcollection before ControlCol is checked. If
-                    ' ControlCol already has the key, the IP stays listed in IPcollection and no
-                    ' new control is made.
-                    Main.IPcollection.Add(item.SubItems(1).Text, (item.SubItems(1).Text))
-                    If Not Main.ControlCol.Contains(item.SubItems(1).Text) Then
-                        Dim coItem = New ControlItem
-                        coItem.IP = item.SubItems(1).Text
-                        coItem.Name = item.SubItems(0).Text
-                        coItem.Page = Main.PagesToolStripComboBox.Text
-                        '--- place next control
-                        coItem.Location = New Point(CInt(Main.Width / 2 + LoopCount * 5), CInt(Main.Height / 2 + LoopCount * 5))
-                        Main.ControlCol.Add(coItem, item.SubItems(1).Text)
-                        ' LoopCount goes up only when a control is added for IP 1.
-                        LoopCount += 1
-                        Continue For
-                    End If
-                End If
-            End If
-            '########################################
-            If item.SubItems(3).Text <> "0.0.0.0" Then
-                If item.SubItems(3).Text <> "" Then
-                    If Not Main.IPcollection.Contains(item.SubItems(3).Text) Then
-                        Main.IPcollection.Add(item.SubItems(3).Text, (item.SubItems(3).Text))
-                        If Not Main.ControlCol.Contains(item.SubItems(3).Text) Then
-                            Dim coItem = New ControlItem
-                            coItem.IP = item.SubItems(3).Text
-                            coItem.Name = item.SubItems(0).Text
-                            coItem.Page = Main.PagesToolStripComboBox.Text
-                            '--- place next control
-                            coItem.Location = New Point(CInt(Main.Width / 2 + LoopCount * 5), CInt(Main.Height / 2 + LoopCount * 5))
-                            Main.ControlCol.Add(coItem, item.SubItems(3).Text)
-                        End If
-                    End If
-                End If
-            End If
-        Next
-
-        LoopCount += 1
-        Main.UpdateIPLIst()
-        Main.Invalidate()
-
+        ServerControlForm.AddAllToView(listServer)
     End Sub
 
     Private Sub AddToViewToolStripMenuItem_Click(sender As Object, e As EventArgs)
-        If listServer.SelectedItems.Count = 0 Then
-            Exit Sub
-        End If
-
-        If listServer.SelectedItems(0).SubItems(1).Text <> "0.0.0.0" Then
-            If Not Main.IPcollection.Contains(listServer.SelectedItems(0).SubItems(1).Text) Then
-                Main.IPcollection.Add(listServer.SelectedItems(0).SubItems(1).Text, (listServer.SelectedItems(0).SubItems(1).Text))
-                If Not Main.ControlCol.Contains(listServer.SelectedItems(0).SubItems(1).Text) Then
-                    Dim coItem = New ControlItem
-                    coItem.IP = listServer.SelectedItems(0).SubItems(1).Text
-                    coItem.Name = listServer.SelectedItems(0).SubItems(0).Text
-                    coItem.Page = Main.PagesToolStripComboBox.Text
-                    '--- place next control
-                    coItem.Location = New Point(CInt(Main.Width / 2), CInt(Main.Height / 2))
-
-                    Main.ControlCol.Add(coItem, listServer.SelectedItems(0).SubItems(1).Text)
-                    Main.UpdateIPLIst()
-                    Main.Invalidate()
-                    Exit Sub
-                Else
-                    Sellaza.Tools.Ui.MsgBox.Show("Could not add item to view.", Nothing, MessageBoxButtons.OK, MessageBoxIcon.None, MessageBoxDefaultButton.Button1)
-                End If
-            Else
-                Sellaza.Tools.Ui.MsgBox.Show("Could not add item to view.", Nothing, MessageBoxButtons.OK, MessageBoxIcon.None, MessageBoxDefaultButton.Button1)
-            End If
-        End If
-
-        If listServer.SelectedItems(0).SubItems(3).Text <> "0.0.0.0" Then
-            If listServer.SelectedItems(0).SubItems(3).Text <> "" Then
-                If Not Main.IPcollection.Contains(listServer.SelectedItems(0).SubItems(3).Text) Then
-                    Main.IPcollection.Add(listServer.SelectedItems(0).SubItems(3).Text, (listServer.SelectedItems(0).SubItems(3).Text))
-                    If Not Main.ControlCol.Contains(listServer.SelectedItems(0).SubItems(3).Text) Then
-                        Dim coItem = New ControlItem
-                        coItem.IP = listServer.SelectedItems(0).SubItems(3).Text
-                        coItem.Name = listServer.SelectedItems(0).SubItems(0).Text
-                        coItem.Page = Main.PagesToolStripComboBox.Text
-                        '--- place next control
-                        coItem.Location = New Point(CInt(Main.Width / 2), CInt(Main.Height / 2))
-
-                        Main.ControlCol.Add(coItem, listServer.SelectedItems(0).SubItems(3).Text)
-                        Main.UpdateIPLIst()
-                        Main.Invalidate()
-                    End If
-                Else
-                    Sellaza.Tools.Ui.MsgBox.Show("Could not add item to view.", Nothing, MessageBoxButtons.OK, MessageBoxIcon.None, MessageBoxDefaultButton.Button1)
-                End If
-            Else
-                Sellaza.Tools.Ui.MsgBox.Show("Could not add item to view.", Nothing, MessageBoxButtons.OK, MessageBoxIcon.None, MessageBoxDefaultButton.Button1)
-            End If
-        End If
+        ServerControlForm.AddSelectedToView(listServer)
     End Sub
 
+    ''' <summary>
+    ''' tScan is one-shot: it stops on its first tick and only re-enables the button.
+    ''' </summary>
     Private Sub tScan_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tScan.Tick
         tScan.Stop()
         btnScan.Enabled = True

@@ -416,6 +416,13 @@ Public Class ServerControlForm
     End Sub
 
     Private Sub btnAddAlltoView_Click(sender As Object, e As EventArgs) Handles btnAddAlltoView.Click
+        AddAllToView(listServer)
+    End Sub
+
+    ''' <summary>
+    ''' Adds a control for every listed server; ServerControl's button does the same with its list.
+    ''' </summary>
+    Friend Shared Sub AddAllToView(ByVal listServer As ListView)
         Dim LoopCount As Integer = 0
         For Each item As ListViewItem In listServer.Items
             '#######################################
@@ -587,6 +594,13 @@ Public Class ServerControlForm
     End Sub
 
     Private Sub AddToViewToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles AddToViewToolStripMenuItem.Click
+        AddSelectedToView(listServer)
+    End Sub
+
+    ''' <summary>
+    ''' Adds a control for the first selected server; ServerControl's menu does the same with its list.
+    ''' </summary>
+    Friend Shared Sub AddSelectedToView(ByVal listServer As ListView)
         If listServer.SelectedItems.Count = 0 Then
             Exit Sub
         End If
