@@ -1,7 +1,8 @@
 // Stand-in for the ViewerX VNC viewer ActiveX control (not the vendor's code): a plain Control with a
 // minimal RFB client (protocol 3.3 to 3.8, None or VNC authentication, raw encoding). It draws the
 // remote screen, sends pointer and key events unless ViewOnly, and raises ConnectedEvent and
-// Disconnected on the thread that called ConnectAsync.
+// Disconnected on the thread that called ConnectAsync. When the server asks for VNC authentication
+// and Password is empty, it asks for the password in a small box of its own.
 namespace ViewerX
 {
     public enum VNCEncoding
@@ -59,7 +60,7 @@ namespace AxViewerX
 
         public int Port { get; set; }
 
-        /// <summary>The key of VNC authentication; empty for servers without one.</summary>
+        /// <summary>The key of VNC authentication; when empty, the viewer asks for it if the server wants one.</summary>
         public string Password { get; set; }
 
         /// <summary>The encoding asked for; this viewer decodes raw frames only.</summary>
@@ -342,12 +343,14 @@ namespace AxViewerX
             try
             {
                 client.Connect(host, port);
+                // A session that reached the server ends with Disconnected, also when its
+                // authentication fails or is cancelled.
+                up = true;
                 Stream s = client.GetStream();
                 this.Handshake(s);
                 this.stream = s;
                 this.connecting = false;
                 this.Connected = true;
-                up = true;
                 this.Post(() => { this.ConnectedEvent?.Invoke(this, EventArgs.Empty); this.Invalidate(); });
                 this.RequestUpdate(false);
                 while (true)
@@ -405,8 +408,17 @@ namespace AxViewerX
             }
             if (type == 2)
             {
-                byte[] response = VncResponse(Read(s, 16), this.Password);
-                s.Write(response, 0, 16);
+                byte[] challenge = Read(s, 16);
+                string password = this.Password;
+                if (string.IsNullOrEmpty(password))
+                {
+                    password = (string)this.Invoke(new Func<string>(this.AskPassword));
+                }
+                if (password == null)
+                {
+                    throw new IOException("Authentication cancelled.");
+                }
+                s.Write(VncResponse(challenge, password), 0, 16);
             }
             if (type != 1 || minor == 8)
             {
@@ -427,6 +439,26 @@ namespace AxViewerX
             s.Write(format, 0, format.Length);
             byte[] encodings = { 2, 0, 0, 1, 0, 0, 0, 0 };
             s.Write(encodings, 0, encodings.Length);
+        }
+
+        /// <summary>The viewer's password box, modal to it: what is typed, or null on Cancel.</summary>
+        private string AskPassword()
+        {
+            using (Form box = new Form())
+            {
+                TextBox text = new TextBox { Left = 10, Top = 30, Width = 220, UseSystemPasswordChar = true };
+                Button ok = new Button { Text = "OK", Left = 70, Top = 60, DialogResult = DialogResult.OK };
+                Button cancel = new Button { Text = "Cancel", Left = 155, Top = 60, DialogResult = DialogResult.Cancel };
+                box.Text = "VNC Authentication";
+                box.ClientSize = new Size(240, 95);
+                box.FormBorderStyle = FormBorderStyle.FixedDialog;
+                box.StartPosition = FormStartPosition.CenterParent;
+                box.MinimizeBox = box.MaximizeBox = box.ShowInTaskbar = false;
+                box.AcceptButton = ok;
+                box.CancelButton = cancel;
+                box.Controls.AddRange(new Control[] { new Label { Text = "Password for " + this.HostIP + ":", Left = 10, Top = 8, Width = 220 }, text, ok, cancel });
+                return box.ShowDialog(this) == DialogResult.OK ? text.Text : null;
+            }
         }
 
         /// <summary>

@@ -82,12 +82,12 @@ Public MustInherit Class FtpTest
     End Sub
 End Class
 
-''' <summary>Debian's x11vnc serving an Xvfb display of 320x240.</summary>
+''' <summary>Debian's x11vnc serving an Xvfb display of 320x240, with VNC authentication when a password is given.</summary>
 Public Class VncServer
     Inherits LocalServer
     Public ReadOnly Display As String
 
-    Public Sub New()
+    Public Sub New(Optional password As String = Nothing)
         Dim n = 300 + New Random().Next(400)
         Do While File.Exists("/tmp/.X11-unix/X" & n) OrElse File.Exists("/tmp/.X" & n & "-lock")
             n += 1
@@ -95,7 +95,7 @@ Public Class VncServer
         Display = ":" & n
         Start("Xvfb", Display & " -screen 0 320x240x24 -nolisten tcp")
         Assert.True(RemoteApp.Wait(Function() File.Exists("/tmp/.X11-unix/X" & n), 20))
-        Start("x11vnc", "-display " & Display & " -localhost -rfbport " & Port & " -forever -shared -nopw -quiet", Port)
+        Start("x11vnc", "-display " & Display & " -localhost -rfbport " & Port & " -forever -shared -quiet " & If(password Is Nothing, "-nopw", "-passwd " & password), Port)
     End Sub
 
     ''' <summary>The pointer of the served display, as xdotool reports it ("x:160 y:120").</summary>

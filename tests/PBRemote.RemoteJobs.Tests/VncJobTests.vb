@@ -19,14 +19,18 @@ Public Class VncJobTests
         Threading.Thread.Sleep(500)
     End Sub
 
+    Private Sub QuickConnect(address As String)
+        app.Run(Sub()
+                    app.Form.toolcmbIPlist.Text = address
+                    RemoteApp.CallPrivate(app.Form, "toolcmbIPlist_KeyUp", app.Form.toolcmbIPlist, New KeyEventArgs(Keys.Enter))
+                End Sub)
+    End Sub
+
     <Fact>
     Public Sub QuickConnectViewsSavesScreenshotKeepsViewOnlyAndDisconnects()
         Dim address = "127.0.0.1:" & server.Port
         Dim m = app.Form
-        app.Run(Sub()
-                    m.toolcmbIPlist.Text = address
-                    RemoteApp.CallPrivate(m, "toolcmbIPlist_KeyUp", m.toolcmbIPlist, New KeyEventArgs(Keys.Enter))
-                End Sub)
+        QuickConnect(address)
         Assert.True(RemoteApp.Wait(Function() app.Run(Function() m.Text = "Pandoras Box Remote - " & address), 20))
         Assert.True(app.Run(Function() m.VNCViewer.Connected AndAlso m.VNCViewer.Visible))
 
@@ -62,5 +66,35 @@ Public Class VncJobTests
                     Assert.False(m.VNCViewer.Visible)
                     Assert.Contains(address, m.toolcmbIPlist.Items.Cast(Of String)())
                 End Sub)
+    End Sub
+
+    ''' <summary>Quick-connects to the server, waits for the viewer's password box and types the password into it.</summary>
+    Private Sub ConnectWithPassword(address As String, password As String)
+        QuickConnect(address)
+        Dim box = RemoteApp.Wait(Function() app.Run(Function() Application.OpenForms.OfType(Of Form)().FirstOrDefault(Function(f) f.Modal AndAlso f.Text = "VNC Authentication")), 20)
+        Assert.NotNull(box)
+        app.Run(Sub()
+                    RemoteApp.All(box).OfType(Of TextBox)().Single().Text = password
+                    CType(box.AcceptButton, Button).PerformClick()
+                End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ViewerAsksForThePasswordAndAWrongOneDisconnects()
+        Using locked As New VncServer("secret")
+            Dim address = "127.0.0.1:" & locked.Port
+            Dim m = app.Form
+            ConnectWithPassword(address, "secret")
+            Assert.True(RemoteApp.Wait(Function() app.Run(Function() m.Text = "Pandoras Box Remote - " & address), 20))
+            Assert.True(app.Run(Function() m.VNCViewer.Connected AndAlso m.VNCViewer.Visible))
+            app.Run(Sub() m.QDisconnectToolStripMenuItem.PerformClick())
+            Assert.True(RemoteApp.Wait(Function() app.Run(Function() m.Text = "Pandoras Box Remote"), 10))
+
+            ' A wrong password ends in Disconnected: the viewer is hidden and not connected.
+            ConnectWithPassword(address, "wrong")
+            Assert.True(RemoteApp.Wait(Function() app.Run(Function() Not m.VNCViewer.Visible), 20))
+            Assert.False(app.Run(Function() m.VNCViewer.Connected))
+            Assert.Equal("Pandoras Box Remote", app.Run(Function() m.Text))
+        End Using
     End Sub
 End Class
