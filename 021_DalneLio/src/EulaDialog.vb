@@ -4,19 +4,10 @@
 ''' AutoStart.ini, DECLINE closes it until the next start.
 ''' </summary>
 Public MustInherit Class EulaDialog
-    Inherits Form
-    Private ReadOnly txtEula As New TextBox With {.Multiline = True, .ReadOnly = True, .ScrollBars = ScrollBars.Vertical, .Bounds = New Rectangle(8, 8, 484, 300)}
-    Friend WithEvents btnAccept As New Button With {.Text = "I ACCEPT", .Bounds = New Rectangle(296, 316, 95, 25)}
-    Friend WithEvents btnDecline As New Button With {.Text = "DECLINE", .Bounds = New Rectangle(397, 316, 95, 25)}
 
     Protected Sub New(ByVal title As String)
+        InitializeComponent()
         Text = title
-        FormBorderStyle = FormBorderStyle.FixedDialog
-        StartPosition = FormStartPosition.Manual
-        ClientSize = New Size(500, 350)
-        ControlBox = False
-        TopMost = True
-        Controls.AddRange({txtEula, btnAccept, btnDecline})
         Dim file As String = IO.Path.Combine(Application.StartupPath, "EULA", Me.GetType().Name & ".txt")
         Try
             txtEula.Text = IO.File.ReadAllText(file)

@@ -187,10 +187,9 @@ Public Class DialogTests
         Run(Sub()
                 Service(Function(s) s.btnNetwork)
                 Dim nd = Opened(Of NetworkDialog)()
-                Dim field = Function(name As String) GetType(NetworkDialog).GetField(name, BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(nd)
-                CType(field("txtIP"), TextBox())(0).Text = "127.0.0.2"
-                CType(field("txtMask"), TextBox())(0).Text = "255.0.0.0"
-                CType(field("cbxDHCP"), CheckBox())(0).Checked = False
+                nd.txtIP1.Text = "127.0.0.2"
+                nd.txtMask1.Text = "255.0.0.0"
+                nd.cbxDHCP1.Checked = False
                 nd.btnOk.PerformClick()
                 Assert.True(Pump(Function() Logged().Contains("cmd.exe /C netsh interface ip set address Lan static 127.0.0.2 255.0.0.0"), 5000), Logged())
             End Sub)
