@@ -23,6 +23,14 @@ Public Class NativeMethods
     Public Shared Function MonitorFromWindow(ByVal hwnd As IntPtr, ByVal dwFlags As UInteger) As IntPtr
     End Function
 
+    ''' <summary>
+    ''' With SPI_SETDESKWALLPAPER (20) pvParam is the image file of the desktop wallpaper; "" removes
+    ''' the wallpaper.
+    ''' </summary>
+    <DllImport("user32.dll", CharSet:=CharSet.Auto)> _
+    Public Shared Function SystemParametersInfo(ByVal uiAction As UInteger, ByVal uiParam As UInteger, ByVal pvParam As String, ByVal fWinIni As UInteger) As Boolean
+    End Function
+
     <DllImport("dxva2.dll", SetLastError:=True)> _
     Public Shared Function GetNumberOfPhysicalMonitorsFromHMONITOR(ByVal hMonitor As IntPtr, ByRef pdwNumberOfPhysicalMonitors As UInteger) As Boolean
     End Function

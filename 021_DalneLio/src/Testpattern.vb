@@ -1,12 +1,17 @@
 Imports Sellaza.Testpattern
 
 ''' <summary>
-''' Test patterns of the background window: each pattern is rendered once per resolution by
+''' Test patterns of the desktop background: each pattern is rendered once per resolution by
 ''' Sellaza.Testpattern's PatternGenerator into Testpattern\&lt;TestPatternPath&gt; beside the
-''' program (TestPatternPath is "WxH/") and shown by MainProg.pTestPatternDisplay.
+''' program (TestPatternPath is "WxH/"). On Windows 8.1 MainProg.pTestPatternDisplay shows it; on
+''' the other systems it becomes the desktop wallpaper.
 ''' </summary>
 Module Testpattern
     Public TestPatternPath As String = ""
+
+    Private Const SPI_SETDESKWALLPAPER As UInteger = 20
+    Private Const SPIF_UPDATEINIFILE As UInteger = 1
+    Private Const SPIF_SENDCHANGE As UInteger = 2
 
     ''' <summary>
     ''' True when TestPatternPath names a usable resolution ("WxH/" with both above zero).
@@ -31,7 +36,19 @@ Module Testpattern
 
     Private Sub ShowPattern(ByVal kind As PatternKind)
         Dim file As String = RenderPattern(kind)
-        If file <> "" Then MainProg.pTestPatternDisplay.SwitchPattern(file)
+        If file <> "" Then ShowFile(file)
+    End Sub
+
+    ''' <summary>
+    ''' Windows 8.1 (as MainProg.pTestPatternDisplayShow checks it) shows the file in the pattern
+    ''' window; the other systems set it as the desktop wallpaper ("" removes the wallpaper).
+    ''' </summary>
+    Private Sub ShowFile(ByVal file As String)
+        If UDPSender.OSstr = UDPSender.eOS.Win81 Then
+            MainProg.pTestPatternDisplay.SwitchPattern(file)
+        Else
+            NativeMethods.SystemParametersInfo(SPI_SETDESKWALLPAPER, 0, file, SPIF_UPDATEINIFILE Or SPIF_SENDCHANGE)
+        End If
     End Sub
 
     ''' <summary>
@@ -54,8 +71,16 @@ Module Testpattern
         Return file
     End Function
 
+    ''' <summary>
+    ''' The pattern window draws black; elsewhere the rendered Black pattern is the wallpaper (once
+    ''' TestPatternPath names a resolution).
+    ''' </summary>
     Public Sub createpatternBlack()
-        MainProg.pTestPatternDisplay.SwitchPattern("BLACK")
+        If UDPSender.OSstr = UDPSender.eOS.Win81 Then
+            MainProg.pTestPatternDisplay.SwitchPattern("BLACK")
+        Else
+            ShowPattern(PatternKind.Black)
+        End If
     End Sub
 
     Public Sub createpattern_PixelRasterHigh()
@@ -91,10 +116,10 @@ Module Testpattern
     End Sub
 
     ''' <summary>
-    ''' No pattern: the window shows its plain background colour.
+    ''' No pattern: the window shows its plain background colour, the desktop has no wallpaper.
     ''' </summary>
     Public Sub createpattern0()
-        MainProg.pTestPatternDisplay.SwitchPattern("")
+        ShowFile("")
     End Sub
 
     Public Sub createpattern9()

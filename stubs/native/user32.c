@@ -1,7 +1,8 @@
 /* Stand-in for the Windows user32.dll entry points that the programs declare (not the real DLL).
    It keeps a small table of the shell windows Windows always has (desktop "Progman", taskbar
    "Shell_TrayWnd" with its "Button" child, the top-level start orb "Button") with their visibility,
-   which ShowWindow and SetWindowPos change. ExitWindowsEx is recorded, never done.
+   which ShowWindow and SetWindowPos change. ExitWindowsEx and SystemParametersInfoA (the desktop
+   wallpaper) are recorded, never done.
    Every call appends one line to the file named by PB_STUB_LOG (stublog.h). */
 #include <string.h>
 #include <strings.h>
@@ -88,6 +89,14 @@ int SetWindowPos(int hwnd, int after, int x, int y, int cx, int cy, int flags)
 int ExitWindowsEx(int flags, int reason)
 {
     stub_log("user32 ExitWindowsEx flags=0x%x reason=0x%x (not done)", flags, reason);
+    return 1;
+}
+
+/* Recorded, never done: with SPI_SETDESKWALLPAPER (0x14) the parameter is the wallpaper's file ("" none). */
+int SystemParametersInfoA(unsigned action, unsigned param, const char *file, unsigned flags)
+{
+    stub_log("user32 SystemParametersInfoA action=0x%x param=%u file=%s flags=0x%x (not done)", action, param,
+             file ? file : "(null)", flags);
     return 1;
 }
 

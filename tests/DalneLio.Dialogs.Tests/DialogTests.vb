@@ -114,7 +114,7 @@ Public Class DialogTests
     End Sub
 
     <Fact>
-    Public Sub EachPatternButtonShowsItsRenderedPattern()
+    Public Sub EachPatternButtonSetsItsRenderedPatternAsWallpaper()
         Run(Sub()
                 Service(Function(s) s.btnTestPattern)
                 Dim tpd = Opened(Of TestpatternDialog)()
@@ -130,6 +130,7 @@ Public Class DialogTests
                     End Using
                     images.Add(Convert.ToBase64String(IO.File.ReadAllBytes(file)))
                     Assert.Contains("LastTestPatternID=" & If(i = 8, 9, i), Settings())
+                    Assert.Contains("SystemParametersInfoA action=0x14 param=0 file=" & file & " flags=0x3", IO.File.ReadAllText(log))
                 Next
                 Assert.Equal(9, images.Count)
             End Sub)
