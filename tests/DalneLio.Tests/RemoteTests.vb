@@ -43,6 +43,9 @@ Public Class RemoteTests
             listener.Client.SetSocketOption(SocketOptionLevel.Socket, SocketOptionName.ReuseAddress, True)
             listener.Client.Bind(New IPEndPoint(IPAddress.Any, 49998))
             Start("")
+            ' A started master reports it through its engine log.
+            Broadcast("(PBRemoting," & Host & ",PBStartMaster)")
+            Assert.True(WaitFor(Function() StandIns("PandorasBox").Length = 1, 5000), Logged())
             ' The status goes out at most every 3 s; the request is repeated until it does.
             Assert.True(WaitFor(Function()
                                     Broadcast("(PBRemoting,StatusRequest)")
@@ -52,6 +55,7 @@ Public Class RemoteTests
             Dim fields = Encoding.ASCII.GetString(listener.Receive(from)).Trim("("c, ")"c).Split(","c)
             Assert.Equal(30, fields.Length)
             Assert.Equal({"PBRemoting", Host}, fields.Take(2))
+            Assert.Equal("Master W", fields(9))
             Assert.Equal("271", fields(14))
         End Using
     End Sub
