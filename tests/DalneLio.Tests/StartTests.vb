@@ -17,6 +17,7 @@ Public MustInherit Class MenuShellFixture
     Protected ReadOnly work As String = Path.Combine(Path.GetTempPath(), "dalnelio-" & Guid.NewGuid().ToString("N"))
     Protected ReadOnly log As String = Path.Combine(work, "stub.log")
     Protected ReadOnly lcd As String = Path.Combine(work, "lcd.pgm")
+    Private Shared ReadOnly Ini As String = Path.Combine(App, "AutoStart.ini")
     Private menuShell As Process
     Private ReadOnly output As New StringBuilder
 
@@ -26,9 +27,12 @@ Public MustInherit Class MenuShellFixture
         Microsoft.Win32.Registry.CurrentUser.CreateSubKey("AppEvents\Schemes\Apps\.Default\.Default\.Current").Close()
     End Sub
 
-    ''' <summary>Starts with the command line and AutoStart.ini lines; returns once the OSD shows.</summary>
+    ''' <summary>
+    ''' Starts with the command line and AutoStart.ini lines; returns once the OSD shows and the
+    ''' licence agreements are accepted.
+    ''' </summary>
     Protected Sub Start(args As String, ParamArray settings As String())
-        File.WriteAllText(Path.Combine(App, "AutoStart.ini"), String.Join(vbCrLf, {"QT7EULAACCEPTED=True", "WINEULAACCEPTED=True"}.Concat(settings)) & vbCrLf)
+        File.WriteAllText(Ini, String.Join(vbCrLf, settings) & vbCrLf)
         Dim psi As New ProcessStartInfo("mono", "DalneLio.exe " & args) With {.UseShellExecute = False, .WorkingDirectory = App, .RedirectStandardOutput = True, .RedirectStandardError = True}
         psi.EnvironmentVariables("MONO_IOMAP") = "all"
         psi.EnvironmentVariables("PB_STUB_LOG") = log
@@ -45,11 +49,32 @@ Public MustInherit Class MenuShellFixture
             menuShell.BeginOutputReadLine()
             menuShell.BeginErrorReadLine()
             ' The OSD's Load hides the taskbar, then the end of the start sets it as the mode wants.
-            If WaitFor(Function() Count("(Shell_TrayWnd)") >= 2 OrElse menuShell.HasExited, 30000) AndAlso Not menuShell.HasExited Then Return
+            If WaitFor(Function() Count("(Shell_TrayWnd)") >= 2 OrElse menuShell.HasExited, 30000) AndAlso Not menuShell.HasExited Then
+                AcceptLicences()
+                Return
+            End If
             If menuShell.HasExited Then menuShell.WaitForExit()
             If Not output.ToString().Contains("Could not open display") Then Exit For
         Next
         Assert.True(False, Logged() & output.ToString())
+    End Sub
+
+    ''' <summary>
+    ''' The start shows the licence agreements on top of each other; I ACCEPT is clicked as a user
+    ''' does until both are accepted, each kept in AutoStart.ini.
+    ''' </summary>
+    Private Shared Sub AcceptLicences()
+        Xdotool("search --sync --name ""^I ACCEPT$"" mousemove --window %1 40 12")
+        For accepted = 1 To 2
+            Xdotool("click 1")
+            Assert.True(WaitFor(Function() RegularExpressions.Regex.Matches(File.ReadAllText(Ini), "EULAACCEPTED=True").Count = accepted, 5000), File.ReadAllText(Ini))
+        Next
+    End Sub
+
+    Private Shared Sub Xdotool(args As String)
+        Using p = Process.Start(New ProcessStartInfo("xdotool", args) With {.UseShellExecute = False})
+            Assert.True(p.WaitForExit(10000), "xdotool " & args)
+        End Using
     End Sub
 
     Protected Shared Function WaitFor(condition As Func(Of Boolean), ms As Integer) As Boolean
@@ -100,7 +125,7 @@ Public MustInherit Class MenuShellFixture
             Next
             If Not menuShell.HasExited Then menuShell.Kill()
         End If
-        File.Delete(Path.Combine(App, "AutoStart.ini"))
+        File.Delete(Ini)
         Directory.Delete(work, True)
     End Sub
 End Class
