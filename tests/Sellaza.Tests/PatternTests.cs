@@ -8,19 +8,28 @@ namespace Sellaza.Tests
     public class PatternTests
     {
         [Fact]
-        public void EveryPatternRendersAtTheGivenSize()
+        public void EachPatternDrawsItsTellingPixel()
         {
-            foreach (PatternKind kind in Enum.GetValues(typeof(PatternKind)))
+            // At 640x360 the bars are 80 wide and the grid boxes of PixelRasterHigh 10 and of Phase
+            // 40 (lines on x = box * n and box * n - 1); the logos and phase tiles are blank art.
+            var pixels = new (PatternKind kind, int x, int y, Color color)[]
             {
-                using (var bmp = PatternGenerator.Generate(640, 360, kind))
+                (PatternKind.Black, 320, 180, Color.Black),
+                (PatternKind.Calibrate, 10, 10, Color.White),
+                (PatternKind.DesktopLogo, 10, 10, Color.FromArgb(48, 48, 48)),
+                (PatternKind.ColorBars, 120, 60, Color.Yellow), // second bar of the upper half
+                (PatternKind.ColorGradients, 120, 90, Color.FromArgb(255, 255, 190)), // a quarter from white to yellow
+                (PatternKind.Grayscale, 200, 80, Color.FromArgb(73, 73, 73)), // third step
+                (PatternKind.Geometry, 320, 250, Color.Red), // centre cross below the circles
+                (PatternKind.Phase, 119, 102, Color.White), // grid of 40
+                (PatternKind.PixelRasterHigh, 109, 102, Color.White), // off the grid of 20
+            };
+            foreach (var p in pixels)
+                using (var bmp = PatternGenerator.Generate(640, 360, p.kind))
                 {
-                    Assert.Equal(new Size(640, 360), bmp.Size);
+                    var c = bmp.GetPixel(p.x, p.y);
+                    Assert.True(Math.Abs(c.R - p.color.R) + Math.Abs(c.G - p.color.G) + Math.Abs(c.B - p.color.B) <= 8, p.kind + ": " + c);
                 }
-            }
-            using (var black = PatternGenerator.Generate(64, 32, PatternKind.Black))
-            {
-                Assert.Equal(Color.Black.ToArgb(), black.GetPixel(10, 10).ToArgb());
-            }
         }
 
         [Fact]
