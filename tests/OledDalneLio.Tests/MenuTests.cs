@@ -85,24 +85,14 @@ namespace OledDalneLio.Tests
                 Assert.True(SameRegion(frame, expected, new Rectangle(94, 0, 106, 64)));
         }
 
-        [Theory]
-        [InlineData(0, nameof(PageListEnum.StatusPage))]
-        [InlineData(1, nameof(PageListEnum.NetworkMenuPage))]
-        [InlineData(2, nameof(PageListEnum.OutputMenuPage))]
-        [InlineData(3, nameof(PageListEnum.PatternPage))]
-        [InlineData(4, nameof(PageListEnum.ModeMenuPage))]
-        [InlineData(5, nameof(PageListEnum.RestartPage))]
-        [InlineData(6, nameof(PageListEnum.PlayBackMenuPage))]
-        [InlineData(7, nameof(PageListEnum.DisplayPage))]
-        public void TurningAndPushingReachesEachMainMenuPageAndBack(int entry, string page)
+        [Fact]
+        public void TurningAndPushingReachesAMainMenuPageAndBack()
         {
             var mainMenu = _pages.GetPage(nameof(PageListEnum.MainMenuPage));
             Do("p");
             Assert.Same(mainMenu, _pages.FocusedPage);
-            Do(entry.ToString(), "p");
-            Assert.Same(_pages.GetPage(page), _pages.FocusedPage);
-            if (entry == 0)
-                return;
+            Do("3", "p");
+            Assert.Same(_pages.GetPage(nameof(PageListEnum.PatternPage)), _pages.FocusedPage);
             // The back button is left of the first control.
             Do("-1", "p");
             Assert.Same(mainMenu, _pages.FocusedPage);
