@@ -54,19 +54,24 @@ Public Class DialogTests
 
     ''' <summary>
     ''' Runs the test on an STA thread of its own as the program's main thread: starts the menu shell
-    ''' with AutoStart.ini holding the given lines, waits for the OSD, runs the body, closes the shell.
+    ''' with AutoStart.ini holding the given lines, waits for the OSD, accepts the licence agreements,
+    ''' runs the body, closes the shell.
     ''' </summary>
     Private Sub Run(body As Action, ParamArray settings As String())
         Dim failure As Exception = Nothing
         Dim t As New Threading.Thread(
             Sub()
                 Try
-                    File.WriteAllText(ini, String.Join(vbCrLf, {"QT7EULAACCEPTED=True", "WINEULAACCEPTED=True"}.Concat(settings)) & vbCrLf)
+                    File.WriteAllText(ini, String.Join(vbCrLf, settings) & vbCrLf)
                     GetType(ApplicationServices.ConsoleApplicationBase).GetProperty("InternalCommandLine", BindingFlags.Instance Or BindingFlags.NonPublic) _
                         .SetValue(DalneLio.My.MyProject.Application, New ReadOnlyCollection(Of String)({}))
                     Menu = DalneLio.My.MyProject.Forms.MainProg
                     Menu.Show()
                     Assert.True(Pump(Function() Menu.OSD.Visible, 20000), "the OSD did not show")
+                    For Each eula In Application.OpenForms.OfType(Of EulaDialog)().ToList()
+                        eula.btnAccept.PerformClick()
+                    Next
+                    Assert.Equal(2, Me.Settings().Count(Function(l) l.EndsWith("EULAACCEPTED=True")))
                     body()
                 Catch ex As Exception
                     failure = ex
