@@ -144,15 +144,15 @@ Public Class DialogTests
     <Fact>
     Public Sub ModeDialogWritesTheShortcutsAndAutoStart()
         Dim root = Path.Combine(work, "welnoza")
-        For Each version In {"PB Tools", "Pandoras Box V5 Server", "Widget Designer 4", "Pandoras Box V6 Player", "Docs"}
+        For Each version In {"Tools", "Pandora 1", "Docs", "Pandora Player"}
             Directory.CreateDirectory(Path.Combine(root, version))
         Next
-        Dim player = Path.Combine(root, "Pandoras Box V6 Player")
+        Dim player = Path.Combine(root, "Pandora Player")
         Run(Sub()
                 Service(Function(s) s.btnVersionMode)
                 Dim md = Opened(Of ModeDialog)()
-                Assert.Equal({"Pandoras Box V5 Server", "Pandoras Box V6 Player"}, md.cbxMode.Items.Cast(Of String)().OrderBy(Function(s) s))
-                md.cbxMode.SelectedItem = "Pandoras Box V6 Player"
+                Assert.Equal({"Pandora 1", "Pandora Player"}, md.cbxMode.Items.Cast(Of String)().OrderBy(Function(s) s))
+                md.cbxMode.SelectedItem = "Pandora Player"
                 md.txtDomain.Text = "3"
                 md.cbxAuto.Checked = True
                 md.numDelay.Value = 12

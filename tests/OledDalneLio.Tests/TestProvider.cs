@@ -32,10 +32,10 @@ namespace OledDalneLio.Tests
         public string GetHostName() => "PB-HOST";
         public bool SaveNetworkConfig(NetworkInfo info) { Saved.Add(info); return true; }
 
-        public ModeInfo CurModeInfo { get; set; } = new ModeInfo { Version = "Pandoras Box 5", Domain = "0" };
+        public ModeInfo CurModeInfo { get; set; } = new ModeInfo { Version = "Pandora 1", Domain = "0" };
         public void InitializeModeConfig() { }
         public ModeInfo GetCurrentModeInfo() => CurModeInfo;
-        public string[] GetAvailableVersions() => new[] { "Pandoras Box 5" };
+        public string[] GetAvailableVersions() => new[] { "Pandora 1" };
         public string GetCurrentVersion() => CurModeInfo.Version;
         public string GetCurrentDomain() => CurModeInfo.Domain;
         public bool SaveModeConfig(ModeInfo mode) => true;
