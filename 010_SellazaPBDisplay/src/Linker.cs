@@ -33,14 +33,12 @@ namespace Sellaza.PBDisplay
             CreatePages= new CreatePages();
             PageManager = new PageManager();
 
-            // The device is started before the handlers are attached; the page dictionary is only
-            // built in InitializePage when the connected event fires.
-            Devicemanager.DisplayDevice.Start();
             //when device is connected then set the page here
             Devicemanager.DisplayDevice.IsConnected += InitializePage;
             Devicemanager.DisplayDevice.Pressed += Press;
             Devicemanager.DisplayDevice.Turned += Turn;
             Devicemanager.DisplayDevice.KeyPress += KeyPress;
+            Devicemanager.DisplayDevice.Start();
         }
 
         private void KeyPress(int index)

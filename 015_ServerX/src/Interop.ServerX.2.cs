@@ -53,10 +53,5 @@ namespace ServerX
                 }
             }
         }
-
-        ~_ISc_ServerXEvents_EventProvider()
-        {
-            ReleaseEventSinks();
-        }
     }
 }

@@ -23,9 +23,9 @@ namespace WBOCXLib
     internal sealed partial class _DWbocxEvents_EventProvider
     {
         /// <summary>
-        /// Detaches every sink that is still advised and releases the connection point.
+        /// Cleanup that Dispose runs: detaches every sink still advised and releases the connection point.
         /// </summary>
-        private void Cleanup()
+        private void Finalize()
         {
             lock (this)
             {
@@ -40,11 +40,6 @@ namespace WBOCXLib
                     m_aEventSinkHelpers = null;
                 }
             }
-        }
-
-        ~_DWbocxEvents_EventProvider()
-        {
-            Cleanup();
         }
     }
 }

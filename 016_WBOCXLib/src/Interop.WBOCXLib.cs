@@ -53,11 +53,11 @@ namespace WBOCXLib
 
         /// <summary>
         /// Dispose method, To satisfy the IDIsposable Interface Contract.
-        /// Runs the finalizer's cleanup.
+        /// Calls finalize.
         /// </summary>
         public void Dispose()
         {
-            Cleanup();
+            Finalize();
             // Suppressing finalization after the explicit cleanup keeps the runtime from running
             // it a second time.
             System.GC.SuppressFinalize(this);
