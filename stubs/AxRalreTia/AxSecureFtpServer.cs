@@ -278,10 +278,15 @@ namespace AxRalreTia
                     try { Reply(421, "Idle time exceeded, closing control connection."); } catch (Exception) { }
                 }
                 catch (Exception) { }
-                // The session still counts while SessionEnd runs; it leaves the list before the socket closes.
+                // The session still counts while SessionEnd runs; it leaves the list within the same UI call,
+                // so the next session's SessionEnd sees it gone, and before the socket closes.
                 try
                 {
-                    if (server.EndEvent) server.OnUi(() => { if (server.SessionEnd != null) server.SessionEnd(server, new _ISecureFtpServerEvents_SessionEndEvent(this)); });
+                    if (server.EndEvent) server.OnUi(() =>
+                    {
+                        try { if (server.SessionEnd != null) server.SessionEnd(server, new _ISecureFtpServerEvents_SessionEndEvent(this)); }
+                        finally { server.sessions.Remove(Id); }
+                    });
                 }
                 catch (Exception) { }
                 server.sessions.Remove(Id);
