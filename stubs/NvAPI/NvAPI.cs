@@ -1,7 +1,7 @@
 // Stand-in for the NVIDIA driver interface (NvAPI, nvapi.dll) that 004_part calls: a simulated
-// device, not the driver. One GPU with four outputs, each with a monitor (its own EDID and mode list)
-// and a place for a forced EDID; outputs 1-3 start active side by side at 1920x1080@60, output 4 (a
-// 4K monitor) off.
+// device, not the driver. One GPU with four outputs, each with a monitor (its own EDID, whose detailed
+// timings are its mode list) and a place for a forced EDID; outputs 1-3 start active side by side at
+// 1920x1080@60, output 4 (a 4K monitor) off.
 // A forced EDID replaces the monitor's EDID and modes (and lets an output run without a monitor);
 // the desktop arrangement and a Mosaic grid are kept in memory for the life of the process.
 using System;
@@ -21,7 +21,7 @@ public struct NvDisplayPath { public uint displayId; public int x; public int y;
 
 public static unsafe class Module1
 {
-    class Output { public uint Id; public int Location; public bool Connected; public byte[] Monitor; public byte[] Forced; public NvDisplayMode[] MonitorModes; public NvDisplayPath? Path; }
+    class Output { public uint Id; public int Location; public bool Connected; public byte[] Monitor; public byte[] Forced; public NvDisplayPath? Path; }
 
     static readonly Output[] outputs = new Output[4];
     static readonly NvPhysicalGpuHandle__* gpu;
@@ -38,8 +38,7 @@ public static unsafe class Module1
         for (int i = 0; i < outputs.Length; i++)
         {
             int location = locations[i];
-            NvDisplayMode[] modes = location < 3 ? hd : uhd;
-            outputs[i] = new Output { Id = (uint)(0x100 + i), Location = location, Connected = true, MonitorModes = modes, Monitor = MakeEdid(modes[0], i) };
+            outputs[i] = new Output { Id = (uint)(0x100 + i), Location = location, Connected = true, Monitor = MakeEdid(location < 3 ? hd : uhd, i) };
             if (location < 3)
                 outputs[i].Path = new NvDisplayPath { displayId = outputs[i].Id, x = 1920 * location, width = 1920, height = 1080, refresh1k = 60000, primary = location == 0 ? 1 : 0 };
         }
@@ -47,30 +46,35 @@ public static unsafe class Module1
 
     static NvDisplayMode Mode(int w, int h, int r) { return new NvDisplayMode { width = w, height = h, refresh1k = r }; }
 
-    // A monitor's EDID: header, maker "SIM", version 1.3 and its first mode as detailed timing 1.
-    static byte[] MakeEdid(NvDisplayMode m, int product)
+    // A monitor's EDID: header, maker "SIM", version 1.3 and its modes (up to four, the first preferred)
+    // as the detailed timings of the base block.
+    static byte[] MakeEdid(NvDisplayMode[] modes, int product)
     {
         byte[] e = new byte[128];
         for (int i = 1; i < 7; i++) e[i] = 0xFF;
         e[8] = 0x4D; e[9] = 0x2D; e[10] = (byte)product; e[16] = 1; e[17] = 30; e[18] = 1; e[19] = 3; e[20] = 0x80;
-        int hb = m.width / 8 + 40, vb = m.height / 24;
-        int clock = (int)((long)(m.width + hb) * (m.height + vb) * m.refresh1k / 10000000);
-        byte[] t = { (byte)clock, (byte)(clock >> 8), (byte)m.width, (byte)hb, (byte)((m.width >> 8) << 4 | hb >> 8),
-            (byte)m.height, (byte)vb, (byte)((m.height >> 8) << 4 | vb >> 8), 88, 44, 0x45, 0, 0, 0, 0, 0, 0, 0x1E };
-        t.CopyTo(e, 54);
+        for (int n = 0; n < modes.Length && n < 4; n++)
+        {
+            NvDisplayMode m = modes[n];
+            int hb = m.width / 8 + 40, vb = m.height / 24;
+            int clock = (int)((long)(m.width + hb) * (m.height + vb) * m.refresh1k / 10000000);
+            byte[] t = { (byte)clock, (byte)(clock >> 8), (byte)m.width, (byte)hb, (byte)((m.width >> 8) << 4 | hb >> 8),
+                (byte)m.height, (byte)vb, (byte)((m.height >> 8) << 4 | vb >> 8), 88, 44, 0x45, 0, 0, 0, 0, 0, 0, 0x1E };
+            t.CopyTo(e, 54 + 18 * n);
+        }
         int sum = e.Take(127).Sum(b => b);
         e[127] = (byte)(256 - sum % 256);
         return e;
     }
 
-    // Modes of an output: from the detailed timings of a forced EDID, else the monitor's list.
+    // Modes of an output: the detailed timings of the EDID in force (forced, else the monitor's).
     static NvDisplayMode[] Modes(Output o)
     {
-        if (o.Forced == null)
-            return o.Connected ? o.MonitorModes : new NvDisplayMode[0];
-        return new[] { 54, 72 }.Where(p => o.Forced[p] != 0 || o.Forced[p + 1] != 0).Select(p =>
+        byte[] d = o.Forced ?? (o.Connected ? o.Monitor : null);
+        if (d == null)
+            return new NvDisplayMode[0];
+        return new[] { 54, 72, 90, 108 }.Where(p => d[p] != 0 || d[p + 1] != 0).Select(p =>
         {
-            byte[] d = o.Forced;
             int w = (d[p + 4] & 0xF0) << 4 | d[p + 2], hb = (d[p + 4] & 15) << 8 | d[p + 3];
             int h = (d[p + 7] & 0xF0) << 4 | d[p + 5], vb = (d[p + 7] & 15) << 8 | d[p + 6];
             long clock = (d[p + 1] << 8 | d[p]) * 10000L;

@@ -111,6 +111,29 @@ Public Class DisplayConfigTests
     End Sub
 
     <Fact>
+    Public Sub ProfileFromAnOutputAt720pApplies()
+        Dim vm As New SetConfigurationsViewModel(True)
+        vm.DisplayInfo1.SelectedConfiguration = vm.DisplayInfo1.ResConfigs.First(Function(c) c.Width = 1280)
+        vm.Apply()
+        Using add As New AddCustomEdidDialog()
+            add.Show()
+            add.lbxSource.SelectedIndex = add.lbxSource.Items.Cast(Of Object).Select(Function(i) i.ToString()).ToList().IndexOf("1280x720 @60.00 [Output 0]")
+            add.TextBox1.Text = "small"
+            add.bSave.PerformClick()
+        End Using
+
+        vm = New SetConfigurationsViewModel(True)
+        Dim second = vm.DisplayInfo2
+        second.FixEdid = True
+        second.SelectedConfiguration = second.AvailableConfigurations.Single(Function(c) c.CustomName = "small")
+        vm.Apply()
+        vm.Reload()
+
+        Assert.True(vm.DisplayInfo2.EdidPresent)
+        Assert.Equal("1280x720@60", Mode(vm.DisplayInfo2.SelectedConfiguration))
+    End Sub
+
+    <Fact>
     Public Sub ResetClearsMosaicAndForcedEdids()
         Dim displays As Display() = Driver.GetAllDisplays()
         Driver.SetMosaic(displays, 1280, 720, 60000)
