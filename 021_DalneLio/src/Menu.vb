@@ -1,9 +1,3 @@
-Imports System.Linq
-Imports Sellaza.OledDalneLio.Pages
-Imports Sellaza.OledDalneLio.Pages.PageManagers
-Imports Sellaza.PBDisplay
-Imports Sellaza.PBDisplay.Enums
-
 ''' <summary>
 ''' The front-panel LCD menu (200x64): the pages of Sellaza.OledDalneLio, built by
 ''' Sellaza.PBDisplay.CreatePages over a SystemConfigProvider. LCD_coousb owns the panel: its
@@ -30,10 +24,17 @@ Module Menu
     ''' The output modes the OUTPUT page offers, in Nvidia.SetOutputMode's form: single outputs
     ''' (MOSAIC spans them over two), the quad DVI processor's modes and the SDI processor's.
     ''' </summary>
-    Public ResolutionDual As String() = (From size In {"640x480", "800x600", "1024x768", "1280x720", "1280x1024", "1360x768", "1366x768", "1400x1050", "1600x1200", "1680x1050", "1920x1080", "1920x1200"}
-                                         From rate In {"60", "50"} Select "1x " & size & "@" & rate & "p").ToArray()
-    Public ResolutionQuadDVI As String() = (From size In {"640x480", "800x600", "1024x768", "1280x720", "1280x1024", "1360x768", "1366x768", "1400x1050", "1600x1200", "1680x1050", "1920x1080", "1920x1200", "2048x1080"}
-                                            From rate In {"60", "50"} Select "4x " & size & "@" & rate & "p").ToArray()
+    Public ResolutionDual As String() = {"1x 640x480@60p", "1x 640x480@50p", "1x 800x600@60p", "1x 800x600@50p", "1x 1024x768@60p", "1x 1024x768@50p",
+                                          "1x 1280x720@60p", "1x 1280x720@50p", "1x 1280x1024@60p", "1x 1280x1024@50p", "1x 1360x768@60p",
+                                          "1x 1360x768@50p", "1x 1366x768@60p", "1x 1366x768@50p", "1x 1400x1050@60p", "1x 1400x1050@50p",
+                                          "1x 1600x1200@60p", "1x 1600x1200@50p", "1x 1680x1050@60p", "1x 1680x1050@50p", "1x 1920x1080@60p",
+                                          "1x 1920x1080@50p", "1x 1920x1200@60p", "1x 1920x1200@50p"}
+    Public ResolutionQuadDVI As String() = {"4x 640x480@60p", "4x 640x480@50p", "4x 800x600@60p", "4x 800x600@50p", "4x 1024x768@60p",
+                                             "4x 1024x768@50p", "4x 1280x720@60p", "4x 1280x720@50p", "4x 1280x1024@60p", "4x 1280x1024@50p",
+                                             "4x 1360x768@60p", "4x 1360x768@50p", "4x 1366x768@60p", "4x 1366x768@50p", "4x 1400x1050@60p",
+                                             "4x 1400x1050@50p", "4x 1600x1200@60p", "4x 1600x1200@50p", "4x 1680x1050@60p", "4x 1680x1050@50p",
+                                             "4x 1920x1080@60p", "4x 1920x1080@50p", "4x 1920x1200@60p", "4x 1920x1200@50p", "4x 2048x1080@60p",
+                                             "4x 2048x1080@50p"}
     Public ResolutionQuadSDI As String() = {"4x HD 720p50", "4x HD 720p59", "4x HD 720p60", "4x HD 1080p23", "4x HD 1080p24", "4x HD 1080p25", "4x HD 1080p29", "4x HD 1080p30",
                                             "4x HD 1080i50", "4x HD 1080i59", "4x HD 1080i60", "4x 3G 1080p50", "4x 3G 1080p59", "4x 3G 1080p60"}
     Public Resolution As String() = ResolutionDual
@@ -46,14 +47,14 @@ Module Menu
     Public WD_VersionRoot As String() = {}
     Public isWindowsUnlocked As Boolean
 
-    Private _pages As PageManager
-    Private _lastENCvalue As Integer
+    Private m_Pages As Sellaza.OledDalneLio.Pages.PageManagers.PageManager
+    Private m_LastENCvalue As Integer
 
     ''' <summary>The menu pages over their provider, made on first use.</summary>
-    Friend ReadOnly Property Pages As PageManager
+    Friend ReadOnly Property Pages As Sellaza.OledDalneLio.Pages.PageManagers.PageManager
         Get
-            If _pages Is Nothing Then CreatePageDictionary()
-            Return _pages
+            If m_Pages Is Nothing Then CreatePageDictionary()
+            Return m_Pages
         End Get
     End Property
 
@@ -63,19 +64,19 @@ Module Menu
     ''' </summary>
     Private Sub CreatePageDictionary()
         Dim provider As New SystemConfigProvider()
-        _pages = New PageManager()
-        Dim create As New CreatePages()
-        Dim backToMainMenu As Func(Of Boolean) = Function() _pages.SetFocusedPage(PageListEnum.MainMenuPage.ToString())
-        _pages.AddPages(PageListEnum.MainMenuPage.ToString(), create.CreateMainMenuPage(_pages, ScreenMode))
-        _pages.AddPages(PageListEnum.StatusPage.ToString(), create.CreateStatusPage(provider, _pages, ScreenMode))
-        _pages.AddPages(PageListEnum.NetworkMenuPage.ToString(), create.CreateNetworkManager(provider, _pages, ScreenMode))
-        _pages.AddPages(PageListEnum.PlayBackMenuPage.ToString(), create.CreatePlaybackPage(provider, _pages, ScreenMode))
-        _pages.AddPages(PageListEnum.OutputMenuPage.ToString(), create.CreateOutPutManager(provider, _pages, ScreenMode))
-        _pages.AddPages(PageListEnum.ModeMenuPage.ToString(), create.CreateModeManager(provider, _pages, ScreenMode))
-        _pages.AddPages(PageListEnum.PatternPage.ToString(), create.CreatePatternPage(provider, ScreenMode, _pages))
-        _pages.AddPages(PageListEnum.RestartPage.ToString(), create.CreateRestartMenuPage(provider, _pages, ScreenMode))
-        _pages.AddPages(PageListEnum.DisplayPage.ToString(), New DisplayPage(provider, ScreenMode, "DISPLAY", "BRIGHTNESS", backToMainMenu, AddressOf provider.SetDisplaySettings))
-        _pages.FocusedPage = _pages.GetPage(PageListEnum.StatusPage.ToString())
+        m_Pages = New Sellaza.OledDalneLio.Pages.PageManagers.PageManager()
+        Dim create As New Sellaza.PBDisplay.CreatePages()
+        Dim backToMainMenu As Func(Of Boolean) = Function() m_Pages.SetFocusedPage(PageListEnum.MainMenuPage.ToString())
+        m_Pages.AddPages(PageListEnum.MainMenuPage.ToString(), create.CreateMainMenuPage(m_Pages, ScreenMode))
+        m_Pages.AddPages(PageListEnum.StatusPage.ToString(), create.CreateStatusPage(provider, m_Pages, ScreenMode))
+        m_Pages.AddPages(PageListEnum.NetworkMenuPage.ToString(), create.CreateNetworkManager(provider, m_Pages, ScreenMode))
+        m_Pages.AddPages(PageListEnum.PlayBackMenuPage.ToString(), create.CreatePlaybackPage(provider, m_Pages, ScreenMode))
+        m_Pages.AddPages(PageListEnum.OutputMenuPage.ToString(), create.CreateOutPutManager(provider, m_Pages, ScreenMode))
+        m_Pages.AddPages(PageListEnum.ModeMenuPage.ToString(), create.CreateModeManager(provider, m_Pages, ScreenMode))
+        m_Pages.AddPages(PageListEnum.PatternPage.ToString(), create.CreatePatternPage(provider, ScreenMode, m_Pages))
+        m_Pages.AddPages(PageListEnum.RestartPage.ToString(), create.CreateRestartMenuPage(provider, m_Pages, ScreenMode))
+        m_Pages.AddPages(PageListEnum.DisplayPage.ToString(), New Sellaza.OledDalneLio.Pages.DisplayPage(provider, ScreenMode, "DISPLAY", "BRIGHTNESS", backToMainMenu, AddressOf provider.SetDisplaySettings))
+        m_Pages.FocusedPage = m_Pages.GetPage(PageListEnum.StatusPage.ToString())
     End Sub
 
     Private Sub Paint()
@@ -100,7 +101,7 @@ Module Menu
             btnENCState = False
             Pages.Press()
         Else
-            Dim delta = enc - _lastENCvalue
+            Dim delta = enc - m_LastENCvalue
             While delta > 0 AndAlso Pages.RightNavigation()
                 delta -= 1
             End While
@@ -108,7 +109,7 @@ Module Menu
                 delta += 1
             End While
         End If
-        _lastENCvalue = enc
+        m_LastENCvalue = enc
         Dim focused = Pages.FocusedPage
         If focused Is Pages.GetPage(PageListEnum.StatusPage.ToString()) Then
             MMid = 0

@@ -1,7 +1,3 @@
-Imports System.Linq
-Imports System.Net
-Imports Sellaza.OledDalneLio.SysConfigInterface
-
 ''' <summary>
 ''' The settings behind the front-panel menu pages, read from and written through the menu
 ''' shell's own modules: Status (adapters, host name, disk), Nvidia (output mode), MainProg and
@@ -13,11 +9,10 @@ Public Class SystemConfigProvider
     Implements ISystemConfigProvider, IDisplaySettings
 
     ''' <summary>Pattern names in the order of the ids that Status.setbackground takes.</summary>
-    Private Shared ReadOnly PatternNames As String() = {"PIXEL RASTER", "CALIBRATE", "GEOMETRY", "PHASE", "COLOUR BARS", "GRADIENTS", "GRAYSCALE", "LOGO", "BLACK"}
-    Private Shared ReadOnly PatternIds As Byte() = {0, 1, 2, 3, 4, 5, 6, 7, 9}
+    Private Shared ReadOnly m_PatternNames As String() = {"PIXEL RASTER", "CALIBRATE", "GEOMETRY", "PHASE", "COLOUR BARS", "GRADIENTS", "GRAYSCALE", "LOGO", "BLACK"}
+    Private Shared ReadOnly m_PatternIds As Byte() = {0, 1, 2, 3, 4, 5, 6, 7, 9}
 
-    Private _networkInfos As NetworkInfo()
-    Private _pendingMode As String
+    Private m_PendingMode As String
 
 #Region "Network"
     Public Property CurrNetworkInfo As NetworkInfo Implements INetworkConfig.CurrNetworkInfo
@@ -28,23 +23,21 @@ Public Class SystemConfigProvider
     ''' </summary>
     Public Property NetworkInfos As NetworkInfo() Implements INetworkConfig.NetworkInfos
         Get
-            _networkInfos = {Adapter("Lan1", Status.IPaddress1, Status.Mask1, Status.DHCPenabled1),
-                             Adapter("Lan2", Status.IPaddress2, Status.Mask2, Status.DHCPenabled2),
-                             Adapter(Status.AdapterName3, Status.IPaddress3, Status.Mask3, Status.DHCPenabled3),
-                             Adapter(Status.AdapterName4, Status.IPaddress4, Status.Mask4, Status.DHCPenabled4)}
-            Return _networkInfos
+            Return {Adapter("Lan1", Status.IPaddress1, Status.Mask1, Status.DHCPenabled1),
+                    Adapter("Lan2", Status.IPaddress2, Status.Mask2, Status.DHCPenabled2),
+                    Adapter(Status.AdapterName3, Status.IPaddress3, Status.Mask3, Status.DHCPenabled3),
+                    Adapter(Status.AdapterName4, Status.IPaddress4, Status.Mask4, Status.DHCPenabled4)}
         End Get
-        Set(value As NetworkInfo())
-            _networkInfos = value
+        Set(ByVal value As NetworkInfo())
         End Set
     End Property
 
-    Private Shared Function Adapter(name As String, ip As String(), mask As String(), dhcp As Boolean) As NetworkInfo
-        Dim address As IPAddress = Nothing
-        Dim subnet As IPAddress = Nothing
-        Dim connected = ip IsNot Nothing AndAlso IPAddress.TryParse(ip(0), address)
-        If mask Is Nothing OrElse Not IPAddress.TryParse(mask(0), subnet) Then subnet = IPAddress.Any
-        Return New NetworkInfo(If(connected, address, IPAddress.Any), subnet, IPAddress.Any, IPAddress.Any) With {
+    Private Shared Function Adapter(ByVal name As String, ByVal ip As String(), ByVal mask As String(), ByVal dhcp As Boolean) As NetworkInfo
+        Dim address As Net.IPAddress = Nothing
+        Dim subnet As Net.IPAddress = Nothing
+        Dim connected = ip IsNot Nothing AndAlso Net.IPAddress.TryParse(ip(0), address)
+        If mask Is Nothing OrElse Not Net.IPAddress.TryParse(mask(0), subnet) Then subnet = Net.IPAddress.Any
+        Return New NetworkInfo(If(connected, address, Net.IPAddress.Any), subnet, Net.IPAddress.Any, Net.IPAddress.Any) With {
             .AdapterName = If(name, ""), .IsDHCP = dhcp, .IsConnected = connected}
     End Function
 
@@ -60,15 +53,15 @@ Public Class SystemConfigProvider
         Return Math.Max(0, Array.FindIndex(NetworkInfos, Function(n) CurrNetworkInfo IsNot Nothing AndAlso n.AdapterName = CurrNetworkInfo.AdapterName))
     End Function
 
-    Public Function GetCurrentAdapterInfo(index As Integer) As NetworkInfo Implements INetworkConfig.GetCurrentAdapterInfo
+    Public Function GetCurrentAdapterInfo(ByVal index As Integer) As NetworkInfo Implements INetworkConfig.GetCurrentAdapterInfo
         Return NetworkInfos(index)
     End Function
 
     Public Function GetHostName() As String Implements INetworkConfig.GetHostName
-        Return If(String.IsNullOrEmpty(Status.DNSHostName), Dns.GetHostName(), Status.DNSHostName)
+        Return If(String.IsNullOrEmpty(Status.DNSHostName), Net.Dns.GetHostName(), Status.DNSHostName)
     End Function
 
-    Public Function SaveNetworkConfig(info As NetworkInfo) As Boolean Implements INetworkConfig.SaveNetworkConfig
+    Public Function SaveNetworkConfig(ByVal info As NetworkInfo) As Boolean Implements INetworkConfig.SaveNetworkConfig
         Select Case info.AdapterName
             Case "Lan1"
                 Status.setNewIp1ConfigByVal(info.Ipaddress.ToString(), info.SubnetMask.ToString(), info.IsDHCP)
@@ -95,7 +88,11 @@ Public Class SystemConfigProvider
     ''' <summary>The PB version folders under the root, by name, as the mode dialog lists them.</summary>
     Public Function GetAvailableVersions() As String() Implements IModeConfig.GetAvailableVersions
         Menu.GetVersions(Menu.cooluxlocation)
-        Return Menu.VersionRoot.Where(Function(v) v.Contains("Pandora")).Select(Function(v) IO.Path.GetFileName(v)).ToArray()
+        Dim versions As New List(Of String)
+        For Each v As String In Menu.VersionRoot
+            If v.Contains("Pandora") Then versions.Add(IO.Path.GetFileName(v))
+        Next
+        Return versions.ToArray()
     End Function
 
     Public Function GetCurrentVersion() As String Implements IModeConfig.GetCurrentVersion
@@ -111,10 +108,14 @@ Public Class SystemConfigProvider
     End Function
 
     ''' <summary>Stores version, domain and master/client as the mode dialog does.</summary>
-    Public Function SaveModeConfig(mode As ModeInfo) As Boolean Implements IModeConfig.SaveModeConfig
+    Public Function SaveModeConfig(ByVal mode As ModeInfo) As Boolean Implements IModeConfig.SaveModeConfig
         Menu.GetVersions(Menu.cooluxlocation)
-        Dim path = Menu.VersionRoot.FirstOrDefault(Function(v) IO.Path.GetFileName(v) = mode.Version)
-        If path IsNot Nothing Then MainProg.MySystemPath = path
+        For Each v As String In Menu.VersionRoot
+            If IO.Path.GetFileName(v) = mode.Version Then
+                MainProg.MySystemPath = v
+                Exit For
+            End If
+        Next
         MainProg.MySystemDomain = If(IsNumeric(mode.Domain), CInt(mode.Domain).ToString(), "0")
         MainProg.MySystemAutoStartMode = mode.IsMaster
         Status.CreateShortCut("PandorasBox", My.Application.Info.DirectoryPath, MainProg.MySystemPath & "\PandorasBox.exe", MainProg.MySystemPath, "")
@@ -154,9 +155,9 @@ Public Class SystemConfigProvider
     Public Property OutputInfos As String() = {"", "", "", ""} Implements IOutputConfig.OutputInfos
 
     Public Sub InitializeOutputConfig() Implements IOutputConfig.InitializeOutputConfig
-        _pendingMode = Nothing
-        AvailableModes = GetAllAvailableResolutions().ToList()
-        OutputPorts = GetOutputPorts().ToList()
+        m_PendingMode = Nothing
+        AvailableModes = New List(Of String)(GetAllAvailableResolutions())
+        OutputPorts = New List(Of Boolean)(GetOutputPorts())
     End Sub
 
     ''' <summary>
@@ -191,7 +192,11 @@ Public Class SystemConfigProvider
 
     Public Function GetOutputPorts() As Boolean() Implements IOutputConfig.GetOutputPorts
         GetAllOutputInfos()
-        Return OutputInfos.Select(Function(res) res <> "" And res <> "DISABLED").ToArray()
+        Dim ports(OutputInfos.Length - 1) As Boolean
+        For i As Integer = 0 To OutputInfos.Length - 1
+            ports(i) = OutputInfos(i) <> "" And OutputInfos(i) <> "DISABLED"
+        Next
+        Return ports
     End Function
 
     Public Function GetCurrentResolution() As String Implements IOutputConfig.GetCurrentResolution
@@ -206,23 +211,23 @@ Public Class SystemConfigProvider
     ''' Keeps the chosen mode for SaveOutputConfig. Mosaic spans a single-output mode over two
     ''' outputs ("1x " becomes "2x ") and the other way round.
     ''' </summary>
-    Public Sub SetCurrOutputInfo(resolution As String, mosaic As Boolean) Implements IOutputConfig.SetCurrOutputInfo
+    Public Sub SetCurrOutputInfo(ByVal resolution As String, ByVal mosaic As Boolean) Implements IOutputConfig.SetCurrOutputInfo
         If mosaic And resolution.StartsWith("1x ") Then resolution = "2x " & resolution.Substring(3)
         If Not mosaic And resolution.StartsWith("2x ") And Not resolution.StartsWith("2x HD ") And Not resolution.StartsWith("2x 3G ") Then resolution = "1x " & resolution.Substring(3)
-        _pendingMode = resolution
+        m_PendingMode = resolution
     End Sub
 
     Public Function SaveOutputConfig() As Boolean Implements IOutputConfig.SaveOutputConfig
-        If String.IsNullOrEmpty(_pendingMode) Then Return False
-        Nvidia.SetOutputMode(_pendingMode)
-        _pendingMode = Nothing
+        If String.IsNullOrEmpty(m_PendingMode) Then Return False
+        Nvidia.SetOutputMode(m_PendingMode)
+        m_PendingMode = Nothing
         ReadWriteSettings.WriteAutoStartConfig()
         Return True
     End Function
 
     ''' <summary>Drops a chosen mode and applies the stored one again.</summary>
     Public Function ResetOutput() As Boolean Implements IOutputConfig.ResetOutput
-        _pendingMode = Nothing
+        m_PendingMode = Nothing
         If Nvidia.OutResMode = "" Then Return False
         Nvidia.SetOutputMode(Nvidia.OutResMode)
         Return True
@@ -233,17 +238,17 @@ Public Class SystemConfigProvider
     Public Property CurrPattern As String Implements IPatternSettingsProvider.CurrPattern
 
     Public Function GetPatterns() As String() Implements IPatternSettingsProvider.GetPatterns
-        Return PatternNames
+        Return m_PatternNames
     End Function
 
     Public Function GetCurrentPatternIndex() As Integer Implements IPatternSettingsProvider.GetCurrentPatternIndex
-        Return Array.IndexOf(PatternIds, CByte(Status.LastTestPatternID))
+        Return Array.IndexOf(m_PatternIds, CByte(Status.LastTestPatternID))
     End Function
 
-    Public Function SavePattern(pattern As String) As Boolean Implements IPatternSettingsProvider.SavePattern
-        Dim index = Array.IndexOf(PatternNames, pattern)
+    Public Function SavePattern(ByVal pattern As String) As Boolean Implements IPatternSettingsProvider.SavePattern
+        Dim index = Array.IndexOf(m_PatternNames, pattern)
         If index < 0 Then Return False
-        Status.setbackground(PatternIds(index))
+        Status.setbackground(m_PatternIds(index))
         Return True
     End Function
 #End Region
