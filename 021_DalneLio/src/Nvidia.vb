@@ -86,7 +86,7 @@ Module Nvidia
                     Case "Quad"
 
                         Dim HD_3G As String = Value.Substring(3)
-                        Dim mySplit3() As String = Out1Res.Split(CChar("x"))
+                        Dim mySplit3() As String = HD_3G.Split(CChar("x"))
                         Dim myHRes As Integer = CInt(mySplit3(0))
                         Dim mySplit4() As String = mySplit3(1).Split(CChar("@"))
 

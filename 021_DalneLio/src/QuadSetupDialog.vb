@@ -23,6 +23,17 @@ Public Class QuadSetupDialog
         End If
         MainProg.StoreSettingsToRegistry(CInt(wh(0)), CInt(wh(1)), If(quad, 4, 2), perOutput)
         ReadWriteSettings.WriteAutoStartConfig()
+        ShowMode(mode, profile)
+    End Sub
+
+    ''' <summary>A first opening shows the mode kept in AutoStart.ini, when no other was chosen before.</summary>
+    Private Sub QuadSetupDialog_Load(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
+        If lblMode.Text <> "" Then Return
+        If MainProg.SDIProcessorInUse Then ShowMode(MainProg.SDIEDIDMode, MainProg.SDIProcessorMode)
+        If MainProg.DVIProcessorInUse Then ShowMode(MainProg.DVIEDIDMode, MainProg.DVIProcessorMode)
+    End Sub
+
+    Private Sub ShowMode(ByVal mode As String, ByVal profile As String)
         lblMode.Text = "Mode: " & mode & vbNewLine & "Profile: " & profile
     End Sub
 

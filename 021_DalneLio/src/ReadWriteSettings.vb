@@ -569,6 +569,23 @@ Module ReadWriteSettings
             End Try
         End If
 
+        ' The SDI processor's keys are read as the DVI processor's above.
+        If Line.Contains("USESDIProcessor=") Then
+            Try
+                Dim ParseLine = Line.Split("=")
+                MainProg.SDIProcessorInUse = ParseLine(1) <> "" AndAlso CBool(ParseLine(1))
+            Catch ex As Exception
+            End Try
+        End If
+        If Line.Contains("USESDIMode=") Then
+            MainProg.SDIProcessorMode = Line.Split("=")(1)
+            If MainProg.SDIProcessorMode = "" Then MainProg.SDIProcessorInUse = False
+        End If
+        If Line.Contains("USESDIEDID=") Then
+            MainProg.SDIEDIDMode = Line.Split("=")(1)
+            If MainProg.SDIEDIDMode = "" Then MainProg.SDIProcessorInUse = False
+        End If
+
         If Line.Contains("LastTestPatternID=") Then
             Try
                 Dim ParseLine = Line.Split("=")
@@ -652,6 +669,9 @@ Module ReadWriteSettings
         writer.Write("USEDVIProcessor=" & MainProg.DVIProcessorInUse & vbCrLf)
         writer.Write("USEDVIMode=" & MainProg.DVIProcessorMode & vbCrLf)
         writer.Write("USEDVIEDID=" & MainProg.DVIEDIDMode & vbCrLf)
+        writer.Write("USESDIProcessor=" & MainProg.SDIProcessorInUse & vbCrLf)
+        writer.Write("USESDIMode=" & MainProg.SDIProcessorMode & vbCrLf)
+        writer.Write("USESDIEDID=" & MainProg.SDIEDIDMode & vbCrLf)
 
         writer.Write("WDPath=" & MainProg.MyWDPath & vbCrLf)
         writer.Write("WDAutoStartEnabled=" & MainProg.MyWDAutoStartEnabled & vbCrLf)

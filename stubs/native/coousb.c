@@ -1,10 +1,14 @@
 /* Stand-in for coousb.dll, the driver DLL of the USB front panel (not the vendor's DLL).
-   It offers one device, a display panel (200x64 LCD, four keys, an encoder with push), at device
-   number 0 (each open gives a new handle); the DVI/SDI processor, EDID link, jog-shuttle and fader extension are absent.
+   It offers a display panel (200x64 LCD, four keys, an encoder with push) at device number 0 (each
+   open gives a new handle). The DVI processor (1), SDI processor (2) and EDID Link (3) are there only
+   when PB_COOUSB_DEVICES names them ("dvi", "sdi", "edidlink=<file>", separated by commas or
+   spaces); the jog-shuttle and fader extension are absent.
    - Keys and encoder come from outside: the file that PB_COOUSB_CONTROL names holds
      "<keys> <jog>", keys a bit mask (1, 2, 4, 8 = keys 1-4, 16 = encoder push) and jog the
      encoder's absolute count; it is read at every key poll.
    - The last LCD frame is written as a PGM image to the file that PB_COOUSB_LCD names.
+   - The EDID Link's monitor EDID is the 128-byte file named after "edidlink="; the presets written
+     to it are kept and read back.
    - LED levels and contrast are kept; every call is recorded with stub_log. */
 #include <stdint.h>
 #include <string.h>
@@ -14,21 +18,48 @@
 #define MAX_W 256
 #define MAX_H 64
 
-/* Each open of the display gives a handle of its own; closing one leaves the others open. */
+enum { DISPLAY = 1, DVI, SDI, EDIDLINK };
+static const char *const device_names[] = { "", "display", "dvi", "sdi", "edidlink" };
+
+/* Each open gives a handle of its own, holding the kind of its device; closing one leaves the
+   others open. */
 static unsigned char open_handles[MAX_HANDLES];
 static int next_handle = 1;
 static float leds[256];
 static float contrast;
 static unsigned char lcd[MAX_W * MAX_H];
+static unsigned char presets[16][128];
 
-static int is_display(int32_t h) { return h > 0 && h < MAX_HANDLES && open_handles[h]; }
+static int is_kind(int32_t h, int kind) { return h > 0 && h < MAX_HANDLES && open_handles[h] == kind; }
+static int is_display(int32_t h) { return is_kind(h, DISPLAY); }
+
+/* The value after "<name>" in PB_COOUSB_DEVICES ("" when it has none), or NULL when it is not named. */
+static const char *device_setting(int kind)
+{
+    static char value[4096];
+    const char *list = getenv("PB_COOUSB_DEVICES");
+    size_t n = strlen(device_names[kind]);
+    for (const char *p = list; p && *p; p += strcspn(p, ", ")) {
+        p += strspn(p, ", ");
+        if (strncmp(p, device_names[kind], n) == 0 && strchr(", =", p[n])) {
+            size_t len = p[n] == '=' ? strcspn(p + n + 1, ", ") : 0;
+            if (len >= sizeof value)
+                len = sizeof value - 1;
+            memcpy(value, p + n + 1, len);
+            value[len] = 0;
+            return value;
+        }
+    }
+    return NULL;
+}
 
 int coousb_open(int32_t number, int64_t *handle)
 {
-    int ok = number == 0;
+    int kind = number + 1;
+    int ok = kind == DISPLAY || (kind <= EDIDLINK && device_setting(kind));
     if (ok) {
         *handle = next_handle;
-        open_handles[next_handle] = 1;
+        open_handles[next_handle] = kind;
         next_handle = next_handle % (MAX_HANDLES - 1) + 1;
     }
     stub_log("coousb_open %d -> %d", number, ok);
@@ -52,7 +83,7 @@ int32_t coousb_version(void)
 
 int coousb_device_version(int32_t handle, uint16_t *version)
 {
-    int ok = is_display(handle);
+    int ok = handle > 0 && handle < MAX_HANDLES && open_handles[handle];
     if (ok)
         *version = 0x0100;
     stub_log("coousb_device_version %d -> %d", (int)handle, ok);
@@ -131,13 +162,62 @@ int coousb_display_lcd_set(int32_t handle, int32_t id, int32_t invert, int32_t w
     return ok;
 }
 
-/* Devices that are absent: every test answers no and every access fails. */
+int coousb_is_dviprozessor(int32_t handle)
+{
+    stub_log("coousb_is_dviprozessor %d -> %d", (int)handle, is_kind(handle, DVI));
+    return is_kind(handle, DVI);
+}
+
+int coousb_is_sdiprozessor(int32_t handle)
+{
+    stub_log("coousb_is_sdiprozessor %d -> %d", (int)handle, is_kind(handle, SDI));
+    return is_kind(handle, SDI);
+}
+
+int coousb_is_edidlink(int32_t handle)
+{
+    stub_log("coousb_is_edidlink %d -> %d", (int)handle, is_kind(handle, EDIDLINK));
+    return is_kind(handle, EDIDLINK);
+}
+
+int coousb_edidlink_monitor_get(int32_t handle, unsigned char *buffer, int32_t size)
+{
+    const char *path = device_setting(EDIDLINK);
+    FILE *f = is_kind(handle, EDIDLINK) && path && *path ? fopen(path, "rb") : NULL;
+    int ok = f && size > 0 && fread(buffer, 1, (size_t)size, f) == (size_t)size;
+    if (f)
+        fclose(f);
+    stub_log("coousb_edidlink_monitor_get %d %d -> %d", (int)handle, size, ok);
+    return ok;
+}
+
+int coousb_edidlink_eeprom_set(int32_t handle, uint16_t nr, const unsigned char *buffer, uint16_t size)
+{
+    int ok = is_kind(handle, EDIDLINK) && nr < 16 && size == 128;
+    if (ok)
+        memcpy(presets[nr], buffer, 128);
+    /* Bytes 8-17 are the EDID's maker, product, serial number and date. */
+    char id[21] = "";
+    for (int i = 0; ok && i < 10; i++)
+        sprintf(id + 2 * i, "%02x", buffer[8 + i]);
+    stub_log("coousb_edidlink_eeprom_set %d %d %d -> %d id %s", (int)handle, nr, size, ok, id);
+    return ok;
+}
+
+int coousb_edidlink_eeprom_get(int32_t handle, uint16_t nr, unsigned char *buffer, uint16_t size)
+{
+    int ok = is_kind(handle, EDIDLINK) && nr < 16 && size == 128;
+    if (ok)
+        memcpy(buffer, presets[nr], 128);
+    stub_log("coousb_edidlink_eeprom_get %d %d %d -> %d", (int)handle, nr, size, ok);
+    return ok;
+}
+
+/* The processors' registers, EEPROM and configuration (nothing in this version reaches them) and
+   the devices that are absent: every test answers no and every access fails. */
 #define ABSENT(name, params, args) \
     int name params { stub_log(#name " %d -> 0", (int)handle); args; return 0; }
 
-ABSENT(coousb_is_dviprozessor, (int32_t handle), (void)0)
-ABSENT(coousb_is_sdiprozessor, (int32_t handle), (void)0)
-ABSENT(coousb_is_edidlink, (int32_t handle), (void)0)
 ABSENT(coousb_is_jogshuttle, (int32_t handle), (void)0)
 ABSENT(coousb_is_faderextension, (int32_t handle), (void)0)
 ABSENT(coousb_dviprozessor_fpgaregister_read, (int32_t handle, int32_t address, unsigned char *data, int32_t size), (void)address; (void)data; (void)size)
@@ -146,9 +226,6 @@ ABSENT(coousb_dviprozessor_fpga_update, (int32_t handle, const unsigned char *da
 ABSENT(coousb_dviprozessor_saveconfig, (int32_t handle), (void)0)
 ABSENT(coousb_eeprom_set, (int32_t handle, const unsigned char *data, uint16_t size), (void)data; (void)size)
 ABSENT(coousb_eeprom_get, (int32_t handle, unsigned char *data, uint16_t size), (void)data; (void)size)
-ABSENT(coousb_edidlink_eeprom_get, (int32_t handle, uint16_t nr, unsigned char *buffer, uint16_t size), (void)nr; (void)buffer; (void)size)
-ABSENT(coousb_edidlink_eeprom_set, (int32_t handle, uint16_t nr, const unsigned char *buffer, uint16_t size), (void)nr; (void)buffer; (void)size)
-ABSENT(coousb_edidlink_monitor_get, (int32_t handle, unsigned char *buffer, int32_t size), (void)buffer; (void)size)
 ABSENT(coousb_jogshuttle_get, (int32_t handle, void *data), (void)data)
 ABSENT(coousb_faderextension_get_polling, (int32_t handle, void *data), (void)data)
 ABSENT(coousb_faderjog_trigger, (int32_t handle), (void)0)

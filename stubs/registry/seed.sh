@@ -4,7 +4,7 @@
 # user part under ~/.mono/registry, the machine part under $MONO_REGISTRY_PATH (Mono's default
 # when unset).
 user="$HOME/.mono/registry/CurrentUser"
-machine="${MONO_REGISTRY_PATH:-/usr/share/.mono/registry}/LocalMachine"
+machine="${MONO_REGISTRY_PATH:-/etc/mono/registry}/LocalMachine"
 for key in "appevents/schemes/apps/.default/.default/.current" \
            "software/microsoft/windows/currentversion/explorer/startpage" \
            "software/microsoft/windows/currentversion/explorer/stuckrects2"; do

@@ -49,6 +49,7 @@ Public Class DialogTests
         If Directory.Exists(patterns) Then Directory.Delete(patterns, True)
         Environment.CurrentDirectory = oldDir
         Environment.SetEnvironmentVariable("PATH", oldPath)
+        Environment.SetEnvironmentVariable("PB_COOUSB_DEVICES", Nothing)
         Directory.Delete(work, True)
     End Sub
 
@@ -245,6 +246,7 @@ Public Class DialogTests
                 Nvidia.SetOutputMode("4x HD 1080i50")
                 Assert.Equal("QUAD_HD_progressive", Menu.SDIProcessorMode)
                 Assert.Equal("1920x1080Q50i", Menu.SDIEDIDMode)
+                Assert.Contains("USESDIMode=QUAD_HD_progressive", Settings())
                 Using key = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\WELNOZA\DVIPROC\")
                     Assert.Equal({1920, 1080, 4, 4}, {"singleDisplayWidth", "singleDisplayHeight", "monitorCountTotal", "monitorCountPerOutput"}.Select(Function(n) CInt(key.GetValue(n))))
                 End Using
@@ -254,6 +256,53 @@ Public Class DialogTests
                 Service(Function(s) s.btnDisplay)
                 Assert.True(Menu.OSD.qs.Visible)
             End Sub, "OutRes1=1920x1080@60p")
+    End Sub
+
+    <Fact>
+    Public Sub AConnectedDviProcessorTakesTheQuadModeChosenOnThePanel()
+        Environment.SetEnvironmentVariable("PB_COOUSB_DEVICES", "dvi")
+        Run(Sub()
+                Dim provider As New SystemConfigProvider()
+                Assert.Contains("4x 1920x1080@60p", provider.GetAllAvailableResolutions())
+                provider.SetCurrOutputInfo("4x 1920x1080@60p", False)
+                Assert.True(provider.SaveOutputConfig())
+                Assert.Contains("USEDVIMode=Quad2to4DualLink", Settings())
+                Assert.Contains("USEDVIEDID=1920x1080Q60p", Settings())
+                Using key = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\WELNOZA\DVIPROC\")
+                    Assert.Equal({1920, 1080, 4, 2}, {"singleDisplayWidth", "singleDisplayHeight", "monitorCountTotal", "monitorCountPerOutput"}.Select(Function(n) CInt(key.GetValue(n))))
+                End Using
+                Service(Function(s) s.btnDisplay)
+                Assert.True(Menu.OSD.qs.Visible)
+                Assert.Contains("Quad2to4DualLink", Menu.OSD.qs.lblMode.Text)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub EdidLinkStoresTheMonitorsEdidInTheChosenPreset()
+        Dim monitor = Path.Combine(work, "monitor.edid")
+        Environment.SetEnvironmentVariable("PB_COOUSB_DEVICES", "edidlink=" & monitor)
+        Run(Sub()
+                Service(Function(s) s.btnEdidLinkSetup)
+                Dim dialog = Menu.OSD.es
+                Assert.True(dialog.Visible)
+                Dim edids = {3, 5}.Select(Function(n) Enumerable.Range(0, 128).Select(Function(i) CByte(i * n Mod 256)).ToArray()).ToArray()
+                For preset = 1 To 2
+                    File.WriteAllBytes(monitor, edids(preset - 1))
+                    dialog.numPreset.Value = preset
+                    dialog.btnStore.PerformClick()
+                Next
+                Assert.True(LCD_coousb.ConnectEDIDLink())
+                For preset = 1 To 2
+                    Dim data(127) As Byte
+                    LCD_coousb.ReadEDIDLink(preset, data)
+                    Assert.Equal(edids(preset - 1), data)
+                Next
+                LCD_coousb.DisconnectEDIDLink()
+                ' Unplugged, the Link is not found.
+                Environment.SetEnvironmentVariable("PB_COOUSB_DEVICES", Nothing)
+                dialog.btnStore.PerformClick()
+                Assert.Equal("EDID Link not available.", dialog.lblState.Text)
+            End Sub)
     End Sub
 
 End Class
