@@ -30,7 +30,9 @@ static float contrast;
 static unsigned char lcd[MAX_W * MAX_H];
 static unsigned char presets[16][128];
 
-static int is_kind(int32_t h, int kind) { return h > 0 && h < MAX_HANDLES && open_handles[h] == kind; }
+/* The kind of the device an open handle belongs to, 0 for any other handle. */
+static int kind_of(int64_t h) { return h > 0 && h < MAX_HANDLES ? open_handles[h] : 0; }
+static int is_kind(int32_t h, int kind) { return kind_of(h) == kind; }
 static int is_display(int32_t h) { return is_kind(h, DISPLAY); }
 
 /* The value after "<name>" in PB_COOUSB_DEVICES ("" when it has none), or NULL when it is not named. */
@@ -68,7 +70,7 @@ int coousb_open(int32_t number, int64_t *handle)
 
 int coousb_close(int64_t handle)
 {
-    int ok = handle > 0 && handle < MAX_HANDLES && open_handles[handle];
+    int ok = kind_of(handle) != 0;
     if (ok)
         open_handles[handle] = 0;
     stub_log("coousb_close %lld -> %d", (long long)handle, ok);
@@ -83,18 +85,21 @@ int32_t coousb_version(void)
 
 int coousb_device_version(int32_t handle, uint16_t *version)
 {
-    int ok = handle > 0 && handle < MAX_HANDLES && open_handles[handle];
+    int ok = kind_of(handle) != 0;
     if (ok)
         *version = 0x0100;
     stub_log("coousb_device_version %d -> %d", (int)handle, ok);
     return ok;
 }
 
-int coousb_is_display(int32_t handle)
-{
-    stub_log("coousb_is_display %d -> %d", (int)handle, is_display(handle));
-    return is_display(handle);
-}
+/* The device tests: each answers whether the handle belongs to its kind of device. */
+#define IS_DEVICE(name, kind) \
+    int name(int32_t handle) { stub_log(#name " %d -> %d", (int)handle, is_kind(handle, kind)); return is_kind(handle, kind); }
+
+IS_DEVICE(coousb_is_display, DISPLAY)
+IS_DEVICE(coousb_is_dviprozessor, DVI)
+IS_DEVICE(coousb_is_sdiprozessor, SDI)
+IS_DEVICE(coousb_is_edidlink, EDIDLINK)
 
 int coousb_display_key_get(int32_t handle, int32_t *keys, int32_t *jog)
 {
@@ -160,24 +165,6 @@ int coousb_display_lcd_set(int32_t handle, int32_t id, int32_t invert, int32_t w
     }
     stub_log("coousb_display_lcd_set %d %d %d %dx%d -> %d", (int)handle, id, invert, w, h, ok);
     return ok;
-}
-
-int coousb_is_dviprozessor(int32_t handle)
-{
-    stub_log("coousb_is_dviprozessor %d -> %d", (int)handle, is_kind(handle, DVI));
-    return is_kind(handle, DVI);
-}
-
-int coousb_is_sdiprozessor(int32_t handle)
-{
-    stub_log("coousb_is_sdiprozessor %d -> %d", (int)handle, is_kind(handle, SDI));
-    return is_kind(handle, SDI);
-}
-
-int coousb_is_edidlink(int32_t handle)
-{
-    stub_log("coousb_is_edidlink %d -> %d", (int)handle, is_kind(handle, EDIDLINK));
-    return is_kind(handle, EDIDLINK);
 }
 
 int coousb_edidlink_monitor_get(int32_t handle, unsigned char *buffer, int32_t size)
