@@ -57,8 +57,10 @@ Module Nvidia
         Try
             If Value.StartsWith("1x ") Or Value.StartsWith("2x ") Then
                 Dim HD_3G As String = Value.Substring(3)
+                ' 2x HD and 2x 3G carry a broadcast token, not a size, and are checked by the stored Out1Res.
+                If HD_3G.StartsWith("HD ") Or HD_3G.StartsWith("3G ") Then HD_3G = Out1Res
 
-                Dim mySplit3() As String = Out1Res.Split(CChar("x"))
+                Dim mySplit3() As String = HD_3G.Split(CChar("x"))
                 Dim myHRes As Integer = CInt(mySplit3(0))
                 Dim mySplit4() As String = mySplit3(1).Split(CChar("@"))
 

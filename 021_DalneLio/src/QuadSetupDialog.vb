@@ -26,11 +26,14 @@ Public Class QuadSetupDialog
         ShowMode(mode, profile)
     End Sub
 
-    ''' <summary>A first opening shows the mode kept in AutoStart.ini, when no other was chosen before.</summary>
+    ''' <summary>
+    ''' A first opening shows the mode kept in AutoStart.ini for the connected processor, when no
+    ''' other was chosen before. As in the OSD, the SDI processor wins if both are connected.
+    ''' </summary>
     Private Sub QuadSetupDialog_Load(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
         If lblMode.Text <> "" Then Return
-        If MainProg.SDIProcessorInUse Then ShowMode(MainProg.SDIEDIDMode, MainProg.SDIProcessorMode)
-        If MainProg.DVIProcessorInUse Then ShowMode(MainProg.DVIEDIDMode, MainProg.DVIProcessorMode)
+        If MainProg.QuadDVIProcessorMode And MainProg.DVIProcessorInUse Then ShowMode(MainProg.DVIEDIDMode, MainProg.DVIProcessorMode)
+        If MainProg.QuadSDIProcessorMode And MainProg.SDIProcessorInUse Then ShowMode(MainProg.SDIEDIDMode, MainProg.SDIProcessorMode)
     End Sub
 
     Private Sub ShowMode(ByVal mode As String, ByVal profile As String)

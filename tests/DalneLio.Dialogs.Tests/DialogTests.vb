@@ -234,10 +234,15 @@ Public Class DialogTests
     <Fact>
     Public Sub QuadModesReachTheProcessorSetupOthersTheDisplayApi()
         Run(Sub()
-                ' Plain modes go through the Windows display API (on Windows 7 and later).
+                ' Plain modes go through the Windows display API (on Windows 7 and later), checked by
+                ' their own size when no OutRes1 is kept yet (as at a first start; other tests set it).
+                Nvidia.Out1Res = Nothing
                 Menu.WindowsVersion = MainProg.WindowsVersions.Win8_1
+                Nvidia.SetOutputMode("1x 1920x1080@60p")
+                Assert.Contains("OutRes1=1920x1080@60p", Settings())
                 Nvidia.SetOutputMode("2x 1280x720@50p")
                 Assert.Contains("user32 ChangeDisplaySettingsExA device=\\.\DISPLAY2 1280x720@50 ", Logged())
+                Assert.Contains("OutResMode=2x 1280x720@50p", Settings())
 
                 Menu.WindowsVersion = MainProg.WindowsVersions.WinXP
                 Nvidia.SetOutputMode("2x HD 1080i50")
@@ -255,7 +260,17 @@ Public Class DialogTests
                 Menu.QuadSDIProcessorMode = True
                 Service(Function(s) s.btnDisplay)
                 Assert.True(Menu.OSD.qs.Visible)
-            End Sub, "OutRes1=1920x1080@60p")
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub DisplaySetupShowsTheModeKeptForTheConnectedProcessor()
+        Environment.SetEnvironmentVariable("PB_COOUSB_DEVICES", "sdi")
+        Run(Sub()
+                Service(Function(s) s.btnDisplay)
+                Assert.Contains("QUAD_HD_progressive", Menu.OSD.qs.lblMode.Text)
+            End Sub, "USEDVIProcessor=True", "USEDVIMode=Quad2to4DualLink", "USEDVIEDID=1920x1080Q60p",
+            "USESDIProcessor=True", "USESDIMode=QUAD_HD_progressive", "USESDIEDID=1920x1080Q30p")
     End Sub
 
     <Fact>
