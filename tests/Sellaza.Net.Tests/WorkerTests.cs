@@ -70,6 +70,8 @@ namespace Sellaza.Net.Tests
 
             Until(() => always > 3);
             cancel.Cancel();
+            // The job in hand is out of the queue, so the count alone can read 0 before the last report.
+            Until(() => { lock (progress) return progress.Count > 0 && progress[progress.Count - 1] == 1; });
             Until(() => worker.JobCount == 0);
             await worker.Stop();
 
@@ -79,6 +81,20 @@ namespace Sellaza.Net.Tests
             var count = always;
             Thread.Sleep(100);
             Assert.Equal(count, always);
+
+            // A stop ends the runs of a job that stays alive, and a start runs it again.
+            await worker.Start();
+            worker.Enqueue(new AlwaysRunTimeJob((t, ct) => { Interlocked.Increment(ref always); return Task.Delay(5); }));
+            Until(() => always > count);
+            await worker.Stop();
+            var stopped = always;
+            Thread.Sleep(300);
+            // A run that began as the stop came may still count once.
+            Assert.InRange(always, stopped, stopped + 1);
+            stopped = always;
+            await worker.Start();
+            Until(() => always > stopped);
+            await worker.Stop();
         }
     }
 }

@@ -46,8 +46,9 @@ namespace Sellaza.Job.Timed {
             while (WaitHandle.WaitAny(new[] { ct.WaitHandle, _notifyNewItem }) != 0) {
                 _log.Trace("begin processing jobs (wake up)");
                 // Jobs that are kept alive are re-enqueued, so this inner loop keeps spinning
-                // while any job stays alive. It returns to waiting only once the queue empties.
-                while (_jobs.TryDequeue(out var job)) {
+                // while any job stays alive. It returns to waiting once the queue empties or the
+                // token is cancelled.
+                while (!ct.IsCancellationRequested && _jobs.TryDequeue(out var job)) {
                     var now = DateTime.Now;
                     if (job.ShouldRun(now)) {
                         // Jobs run one at a time, so a slow job delays every job behind it.
@@ -58,6 +59,10 @@ namespace Sellaza.Job.Timed {
                     }
                 }
                 _log.Trace("end processing jobs (suspending)");
+            }
+            // Jobs that a stop left in the queue wake the loop when the worker starts again.
+            if (!_jobs.IsEmpty) {
+                _notifyNewItem.Set();
             }
             _log.Trace("end processing jobs (stopping)");
         }
