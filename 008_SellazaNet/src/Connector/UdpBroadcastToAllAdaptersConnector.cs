@@ -38,8 +38,8 @@ namespace Sellaza.Net.Connector
             {
                 try
                 {
-                    // Replaces the array used by Send; Send throws if called before the first
-                    // build, while the field is still null.
+                    // Replaces the array used by Send; Send returns false if called before the
+                    // first build, while the field is still null.
                     _udpBroadcastConnectors = GetConnectors().ToArray();
                     _log.Debug($"{_udpBroadcastConnectors.Length} UdpBroadcastConnector Connector Created");
                     await Task.WhenAll(_udpBroadcastConnectors.Select(x => x.Run(ct)).ToArray());
@@ -73,9 +73,13 @@ namespace Sellaza.Net.Connector
                         _log.Warn("No IPv4 information is available for this interface.");
                     }
 
-                    // Takes the first IPv4 unicast address; an adapter without one leaves the
-                    // local address null.
+                    // Takes the first IPv4 unicast address; an adapter without one is
+                    // skipped.
                     var address = properties.UnicastAddresses.FirstOrDefault(x => x.Address.AddressFamily == AddressFamily.InterNetwork)?.Address;
+                    if (address == null)
+                    {
+                        continue;
+                    }
 
                     // Copies the local endpoint so that setting the adapter address does not
                     // change the shared configuration.
@@ -94,9 +98,14 @@ namespace Sellaza.Net.Connector
 
         public async Task<bool> Send(byte[] data, CancellationToken? ct)
         {
-			 // A failed adapter is logged and skipped, and the result is true whatever the
-			 // outcome.
-			 foreach (var connector in _udpBroadcastConnectors)
+			 // A failed adapter is logged and skipped, and the result is true once the
+			 // connectors have been built.
+			 var connectors = _udpBroadcastConnectors;
+			 if (connectors == null)
+			 {
+			     return false;
+			 }
+			 foreach (var connector in connectors)
             {
                 try
                 {
