@@ -82,6 +82,9 @@ namespace Sellaza.Net.Tests
 
                 var message = Osc("/layer/1", ",ifs", 7, 1.5f, "go");
                 var bundle = Osc("#bundle", new byte[8], Int32Prefixed(Osc("/a", ",i", -2)), Int32Prefixed(Osc("#bundle", new byte[8], Int32Prefixed(Osc("/b", ",s", "x")))));
+                // A frame whose length prefix reads negative is dropped; the connection stays.
+                server.Send(new byte[] { 0xFF, 0xFF, 0xFF, 0xF0, 1 });
+                Thread.Sleep(500);
                 server.Send(Int32Prefixed(message).Concat(Int32Prefixed(bundle)).ToArray());
 
                 var m = Receive(osc);

@@ -20,7 +20,7 @@ namespace Sellaza.Net.Protocol.Common
             }
             var expSize = e.AsNetworkInt32(0);
 
-            if(expSize + 4 > e.Length)
+            if(expSize < 0 || expSize > e.Length - 4)
             {
                 // we have not received the complete packet. 
                 // discard this circus
