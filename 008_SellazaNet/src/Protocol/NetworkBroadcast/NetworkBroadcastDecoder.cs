@@ -13,7 +13,7 @@ namespace Sellaza.Net.Protocol.NetworkBroadcast
         {
             // Frames must be wrapped in STX (0x02) and ETX (0x03); anything else is dropped
             // silently.
-            if (!e.StartsWith("\u0002") || !e.EndsWith("\u0003"))
+            if (!e.StartsWith("\u0002", System.StringComparison.Ordinal) || !e.EndsWith("\u0003", System.StringComparison.Ordinal))
                 return;
 
             // The payload between the markers is split on the file separator (0x1C) into address,
