@@ -28,7 +28,7 @@ namespace Sellaza.Net.Protocol.Osc
             }
             var beginIndex = 0;
             var address = e.AsOscString(beginIndex, ref beginIndex);
-            if (address == null || address[0] != '/')
+            if (string.IsNullOrEmpty(address) || address[0] != '/')
             {
                 _log.Debug("No address in message, dropping");
                 return;
