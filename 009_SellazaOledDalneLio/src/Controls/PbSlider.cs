@@ -5,8 +5,8 @@ using Sellaza.OledDalneLio.Interfaces;
 namespace Sellaza.OledDalneLio.Controls
 {
     /// <summary>
-    /// Slider whose step size, _minValue, is one hundredth of the range, and whose maximum is the
-    /// range itself. Value starts at half the range.
+    /// Slider whose step size, _minValue, is one hundredth of the range (at least 1), and whose
+    /// maximum is the range itself. Value starts at half the range.
     /// </summary>
     public class PbSlider : IControl, IControlable
     {
@@ -36,7 +36,7 @@ namespace Sellaza.OledDalneLio.Controls
                 num2 *= 100f;
             }
 
-            this._minValue = (int)num2 / 100;
+            this._minValue = Math.Max(1, (int)num2 / 100);
             this._maxValue = (int)num2;
             this.Value = (int)num2 / 2;
         }
