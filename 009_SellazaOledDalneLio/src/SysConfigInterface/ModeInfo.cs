@@ -1,7 +1,7 @@
 namespace Sellaza.OledDalneLio.SysConfigInterface
 {
     /// <summary>
-    /// Mode settings edited on the MODE SETUP page. IsUpdated marks a changed version or domain.
+    /// Mode settings edited on the MODE SETUP page. IsUpdated marks a changed version, domain or master mode.
     /// </summary>
     public class ModeInfo
     {

@@ -154,8 +154,8 @@ namespace Sellaza.OledDalneLio.Pages.PageManagers {
         /// </summary>
         /// <returns><c>true</c>, if mode was saved, <c>false</c> otherwise.</returns>
         private bool SaveMode() {
-            // The provider's info is replaced only when a version or domain was chosen. A
-            // master-mode change alone does not set IsUpdated.
+            // The provider's info is replaced only when a version, domain or master mode was
+            // chosen.
             if (_currentsessionInfo.IsUpdated) {
                 _provider.CurModeInfo = _currentsessionInfo;
             }
@@ -175,6 +175,7 @@ namespace Sellaza.OledDalneLio.Pages.PageManagers {
         private void SetMasterMode(int index) {
             // Index 0 sets master off; any other index turns it on.
             _currentsessionInfo.IsMaster = (index != 0);
+            _currentsessionInfo.IsUpdated = true;
         }
         /// <summary>
         /// Versions the selected.
