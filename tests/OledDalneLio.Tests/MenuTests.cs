@@ -117,5 +117,19 @@ namespace OledDalneLio.Tests
             Assert.Equal("11.0.0.5", _provider.NetworkInfos[0].Ipaddress.ToString());
             Assert.Equal("Lan1", _provider.NetworkInfos[0].AdapterName);
         }
+
+        [Fact]
+        public void SavingOnlyAMasterOrMosaicChoiceHandsItToTheProvider()
+        {
+            // Status, main menu, MODE, SETUP; past version and domain to CLIENT, MASTER chosen,
+            // on to SAVE.
+            Do("p", "4", "p", "2", "p", "3", "p", "1", "p");
+            Assert.True(_provider.SavedMode.IsMaster);
+
+            // Back to the main menu, OUTPUT, SETUP; past the resolution to MOSAIC, chosen, on to SET.
+            Do("-1", "p", "-2", "p", "p", "1", "p", "2", "p");
+            Assert.True(_provider.Mosaic);
+            Assert.Equal("1x 1920x1080@60p", _provider.Mode);
+        }
     }
 }

@@ -9,6 +9,8 @@ namespace OledDalneLio.Tests
     {
         public readonly List<NetworkInfo> Saved = new List<NetworkInfo>();
         public string Mode = "1x 1920x1080@60p";
+        public bool Mosaic;
+        public ModeInfo SavedMode;
 
         public TestProvider()
         {
@@ -34,11 +36,11 @@ namespace OledDalneLio.Tests
 
         public ModeInfo CurModeInfo { get; set; } = new ModeInfo { Version = "Pandora 1", Domain = "0" };
         public void InitializeModeConfig() { }
-        public ModeInfo GetCurrentModeInfo() => CurModeInfo;
+        public ModeInfo GetCurrentModeInfo() => new ModeInfo { Version = CurModeInfo.Version, Domain = CurModeInfo.Domain, IsMaster = CurModeInfo.IsMaster };
         public string[] GetAvailableVersions() => new[] { "Pandora 1" };
         public string GetCurrentVersion() => CurModeInfo.Version;
         public string GetCurrentDomain() => CurModeInfo.Domain;
-        public bool SaveModeConfig(ModeInfo mode) => true;
+        public bool SaveModeConfig(ModeInfo mode) { SavedMode = mode; return true; }
         public bool StartPandoraBox() => true;
         public bool ClosePandoraBox() => true;
         public bool GetMode() => CurModeInfo.IsMaster;
@@ -52,7 +54,7 @@ namespace OledDalneLio.Tests
         public string[] GetResolutionArray() => GetAllAvailableResolutions();
         public bool[] GetOutputPorts() => new[] { true, true, false, false };
         public string[] GetAllAvailableResolutions() => new[] { "1x 1920x1080@60p", "1x 1280x720@50p" };
-        public void SetCurrOutputInfo(string resolution, bool isMosaic) => Mode = resolution;
+        public void SetCurrOutputInfo(string resolution, bool isMosaic) { Mode = resolution; Mosaic = isMosaic; }
         public void GetAllOutputInfos() => OutputInfos = new[] { "1920x1080@60p", "1280x720@50p", "DISABLED", "DISABLED" };
         public string GetCurrentResolution() => Mode;
         public bool IsMosaic() => Mode.StartsWith("2x");

@@ -1,7 +1,7 @@
 namespace Sellaza.OledDalneLio.SysConfigInterface
 {
     /// <summary>
-    /// Output settings edited on the OUTPUT setup page. IsUpdated marks a chosen resolution.
+    /// Output settings edited on the OUTPUT setup page. IsUpdated marks a chosen resolution or mosaic mode.
     /// </summary>
     public class OutputInfo
     {

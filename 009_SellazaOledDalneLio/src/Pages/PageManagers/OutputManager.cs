@@ -103,6 +103,7 @@ namespace Sellaza.OledDalneLio.Pages.PageManagers {
             } else {
                 _currentsessionInfo.IsMosaic = false;
             }
+            _currentsessionInfo.IsUpdated = true;
         }
         /// <summary>
         /// Outs the put setup pressed.
@@ -137,7 +138,7 @@ namespace Sellaza.OledDalneLio.Pages.PageManagers {
         /// </summary>
         /// <returns><c>true</c>, if output resolution was set, <c>false</c> otherwise.</returns>
         private bool SetOutputResolution() {
-            // Only a resolution choice sets IsUpdated, so changing only mosaic mode is not written
+            // A resolution choice or a mosaic mode change sets IsUpdated, so either is written
             // to the config. The save handler still runs.
             if (_currentsessionInfo.IsUpdated) {
                 _outputConfig.SetCurrOutputInfo(_currentsessionInfo.Resolution, _currentsessionInfo.IsMosaic);
