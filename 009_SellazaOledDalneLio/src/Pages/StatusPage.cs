@@ -16,14 +16,14 @@ namespace Sellaza.OledDalneLio.Pages {
         /// </summary>
         private readonly StatusPageLayoutSpec _spec;
         /// <summary>
-        /// Filled only by the provider constructor; Paint and GetStatusFieldValues index into it
-        /// directly, so they rely on that constructor having been used.
+        /// Filled by both non-default constructors; Paint and GetStatusFieldValues index into it
+        /// directly.
         /// </summary>
         private readonly PbLabel[] _pbLabel;
         private readonly Func<bool> _pressHandler;
         private readonly ISystemConfigProvider _provider;
         /// <summary>
-        /// Set only by the label-array constructor; Paint does not read it.
+        /// Set only by the label-array constructor, whose labels Paint draws.
         /// </summary>
         internal PbLabel[] Labels { get; set; }
 
@@ -60,10 +60,11 @@ namespace Sellaza.OledDalneLio.Pages {
         }
         
         /// <summary>
-        /// This overload sets neither the provider nor the label array that Paint uses.
+        /// This overload sets no provider; Paint draws the given labels as they are.
         /// </summary>
         public StatusPage(int screenMode, PbLabel[] textLabels, Func<bool> pressHandler) {
             Labels = textLabels;
+            _pbLabel = textLabels;
             _pressHandler = pressHandler;
             _spec = new StatusPageLayoutSpec(screenMode);
         }
@@ -81,9 +82,11 @@ namespace Sellaza.OledDalneLio.Pages {
                 Alignment = StringAlignment.Near,
                 LineAlignment = StringAlignment.Near
             };
-            // Values are refreshed from the provider on every paint, so the screen always shows
-            // current state.
-            GetStatusFieldValues();
+            // When a provider is set, values are refreshed from it on every paint, so the screen
+            // always shows current state.
+            if (_provider != null) {
+                GetStatusFieldValues();
+            }
             
             using (var g = Graphics.FromImage(bitmap)) {
                 for (var i = 0; i < MenuCount.StatusMenuCount; i++) {
