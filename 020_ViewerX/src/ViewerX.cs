@@ -18,7 +18,8 @@ namespace ViewerX {
     /// Event view of the control's dispatch source interface. Each DispId must stay equal to the
     /// dispatch ID the control uses for that event.
     /// </summary>
-    [TypeLibType(TypeLibTypeFlags.FHidden), 
+    [ComEventInterface(typeof(_INorneLorVNCViewerEvents), typeof(_INorneLorVNCViewerEvents_EventProvider)),
+     TypeLibType(TypeLibTypeFlags.FHidden), 
      InterfaceType(ComInterfaceType.InterfaceIsIDispatch)]
     public interface _INorneLorVNCViewerEvents_Event {
 
