@@ -23,8 +23,7 @@ public class EdidDetailedTiming
         timing.mPixelClock10k = ((int)(*(data + 1)) << 8) | (int)(*data);
         byte b2;
         // The top bit of byte 17 marks an interlaced mode.
-        bool flag = ((int)(*(data + 17)) >> 7) != 0;
-        timing.mInterlaced = flag;
+        timing.mInterlaced = ((int)(*(data + 17)) >> 7) != 0;
         // Each active size is 12 bits: the low 8 bits come from bytes 2 and 5, the high 4 from the
         // upper nibbles of bytes 4 and 7. For example, 0x80 with a nibble of 7 gives 1920.
         timing.mActive = new Size((((int)(*(data + 4)) & 0xF0) << 4) | (int)(*(data + 2)), (((int)(*(data + 7)) & 0xF0) << 4) | (int)(*(data + 5)));
@@ -43,7 +42,7 @@ public class EdidDetailedTiming
     {
         get
         {
-            return (int)this.mActive.Width;
+            return this.mActive.Width;
         }
     }
 
@@ -51,7 +50,7 @@ public class EdidDetailedTiming
     {
         get
         {
-            return (int)this.mActive.Height;
+            return this.mActive.Height;
         }
     }
 
@@ -59,7 +58,7 @@ public class EdidDetailedTiming
     {
         get
         {
-            return (int)this.mActive.Width;
+            return this.mActive.Width;
         }
     }
 
@@ -69,17 +68,16 @@ public class EdidDetailedTiming
         // frame height.
         get
         {
-            int num;
+            int fields;
             if (!this.IsInterlaced)
             {
-                num = 1;
+                fields = 1;
             }
             else
             {
-                num = 2;
+                fields = 2;
             }
-            int num2 = num;
-            return (int)this.mActive.Height * num2;
+            return this.mActive.Height * fields;
         }
     }
 
@@ -100,11 +98,8 @@ public class EdidDetailedTiming
         {
             // The multiplication is done in int before widening, so it overflows past about 214
             // MHz pixel clock.
-            double num2 = this.mPixelClock10k * 10000;
-            var num4 = this.mBlanking;
-            var num3 = this.mActive;
-            double num5 = num2 / (double)((int)(num3.Height + num4.Height) * (int)(num3.Width + num4.Width));
-            return num5;
+            double pixelClock = this.mPixelClock10k * 10000;
+            return pixelClock / ((this.mActive.Height + this.mBlanking.Height) * (this.mActive.Width + this.mBlanking.Width));
         }
     }
 }
@@ -197,21 +192,21 @@ public partial class Edid : IEquatable<Edid>
         Edid result;
         // At least one full 128-byte block is required as hex. An odd length makes the last
         // Substring throw, and non-hex characters make Convert throw.
-        if (hexData != null && hexData.Length >= (int)(EDID_SIZE_BLOCK * 2))
+        if (hexData != null && hexData.Length >= EDID_SIZE_BLOCK * 2)
         {
             byte[] array = new byte[EDID_SIZE_TOTAL];
             array[0] = 0;
-            int num = 0;
-            int num2 = 0;
-            while (hexData.Length > num2)
+            int byteIndex = 0;
+            int hexIndex = 0;
+            while (hexData.Length > hexIndex)
             {
-                byte b = Convert.ToByte(hexData.Substring(num2, 2), 16);
-                array[num] = b;
-                num++;
-                num2 += 2;
+                byte b = Convert.ToByte(hexData.Substring(hexIndex, 2), 16);
+                array[byteIndex] = b;
+                byteIndex++;
+                hexIndex += 2;
                 // Input beyond 512 bytes is ignored; shorter input leaves the remaining bytes
                 // zero.
-                if (num2 >= EDID_SIZE_TOTAL * 2)
+                if (hexIndex >= EDID_SIZE_TOTAL * 2)
                 {
                     break;
                 }
@@ -246,8 +241,8 @@ public partial class Edid : IEquatable<Edid>
     /// </summary>
     public byte[] ToBinary()
     {
-        byte[] array = new byte[(int)Edid.EDID_SIZE_TOTAL];
-        for (int j = 0; j < (int)m_data.Length; ++j)
+        byte[] array = new byte[Edid.EDID_SIZE_TOTAL];
+        for (int j = 0; j < m_data.Length; ++j)
         {
             if (j < array.Length)
             {
@@ -322,11 +317,11 @@ public partial class Edid : IEquatable<Edid>
         // Valid indexes are 0 to 3; any other index returns null.
         if (detailedTimingIndex >= 0 && detailedTimingIndex < 0x04)
         {
-            int num = Edid.EDID_DATA_OFFSET_TIMING_GROUPS[detailedTimingIndex];
+            int offset = Edid.EDID_DATA_OFFSET_TIMING_GROUPS[detailedTimingIndex];
             byte[] data = m_data;
             // Same 12-bit active-size decoding as EdidDetailedTiming.FromBinary, read from the
             // selected descriptor's offset.
-            result = new Size((((int)data[num + 4] & 0xF0) << 4) | (int)data[num + 2], (((int)data[num + 7] & 0xF0) << 4) | (int)data[num + 5]);
+            result = new Size((((int)data[offset + 4] & 0xF0) << 4) | (int)data[offset + 2], (((int)data[offset + 7] & 0xF0) << 4) | (int)data[offset + 5]);
             return result;
         }
         return null;
