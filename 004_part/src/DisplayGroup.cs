@@ -38,11 +38,11 @@ public class DisplayGroup
 	public override string ToString()
 	{
 		string format = "DisplayGroup count<{0}>  res<{1}x{2}@{3}{8}> offset<{4}/{5}> grid_size<{6}x{7}>";
-		int num = Displays.Length;
+		int displayCount = Displays.Length;
 		int width = Width;
 		int height = Height;
 		// Converts millihertz back to hertz for display.
-		var num2 = (double)RefreshRate1K / 1000.0;
+		var refreshRate = RefreshRate1K / 1000.0;
 		int offsetX = OffsetX;
 		int offsetY = OffsetY;
 		int displayCols = DisplayCols;
@@ -54,10 +54,10 @@ public class DisplayGroup
 			arg = "p";
 		return string.Format(format, new object[]
 		{
-			num,
+			displayCount,
 			width,
 			height,
-			num2,
+			refreshRate,
 			offsetX,
 			offsetY,
 			displayCols,

@@ -22,9 +22,9 @@ public partial class Driver
 
 	public static GpuInfo[] GetGpuInfo()
 	{
-		int num;
+		int displayIndex;
 		Display[] displays;
-		int num2;
+		int gpuIndex;
 		Gpu[] physicalGpus;
 		Locky locky = new Locky();
 		try
@@ -32,28 +32,28 @@ public partial class Driver
 			new Driver();
 			physicalGpus = Driver.GetPhysicalGpus();
 			List<GpuInfo> list = new List<GpuInfo>(physicalGpus.Length);
-			num2 = 0;
+			gpuIndex = 0;
 			if (0 < physicalGpus.Length)
 			{
 				do
 				{
-					displays = physicalGpus[num2].GetDisplays();
+					displays = physicalGpus[gpuIndex].GetDisplays();
 					GpuInfo gpuInfo = new GpuInfo();
 					gpuInfo.DisplaysConnected = new bool[displays.Length];
-					num = 0;
+					displayIndex = 0;
 					if (0 < displays.Length)
 					{
 						do
 						{
-							gpuInfo.DisplaysConnected[num] = displays[num].IsConnected;
-							num++;
+							gpuInfo.DisplaysConnected[displayIndex] = displays[displayIndex].IsConnected;
+							displayIndex++;
 						}
-						while (num < displays.Length);
+						while (displayIndex < displays.Length);
 					}
 					list.Add(gpuInfo);
-					num2++;
+					gpuIndex++;
 				}
-				while (num2 < physicalGpus.Length);
+				while (gpuIndex < physicalGpus.Length);
 			}
 			return list.ToArray();
 		}
@@ -96,8 +96,8 @@ public partial class Driver
 	public static Display[] GetAllDisplays()
 	{
 		Display display;
-		int num;
-		int num2;
+		int gpuIndex;
+		int displayIndex;
 		Display[] displays;
 		Locky locky = new Locky();
 		Display[] result;
@@ -105,41 +105,40 @@ public partial class Driver
 		{
 			List<Display> list = new List<Display>();
 			Gpu[] physicalGpus = Driver.GetPhysicalGpus();
-			num = 0;
+			gpuIndex = 0;
 			if (0 < physicalGpus.Length)
 			{
 				do
 				{
-					Gpu gpu = physicalGpus[num];
+					Gpu gpu = physicalGpus[gpuIndex];
 					// Deduplicates per GPU by location. A later connected display replaces an
 					// earlier entry, while a disconnected one never replaces an existing entry.
 					Dictionary<int, Display> dictionary = new Dictionary<int, Display>();
 					displays = gpu.GetDisplays();
-					num2 = 0;
+					displayIndex = 0;
 					if (0 < displays.Length)
 					{
 						do
 						{
-							display = displays[num2];
+							display = displays[displayIndex];
 							int locationKey = display.GetLocation();
-							bool flag = dictionary.ContainsKey(locationKey);
-							if (!flag || display.IsConnected)
+							if (!dictionary.ContainsKey(locationKey) || display.IsConnected)
 							{
 								int key = display.GetLocation();
 								dictionary[key] = display;
 							}
-							num2++;
+							displayIndex++;
 						}
-						while (num2 < displays.Length);
+						while (displayIndex < displays.Length);
 					}
 					// Each GPU's displays are sorted by location, but GPUs keep the order returned
 					// by GetPhysicalGpus.
 					list.AddRange(from d in dictionary.Values
 						orderby d.GetLocation()
 						select d);
-					num++;
+					gpuIndex++;
 				}
-				while (num < physicalGpus.Length);
+				while (gpuIndex < physicalGpus.Length);
 			}
 			result = list.ToArray();
 		}
@@ -158,23 +157,23 @@ public partial class Driver
 	public static bool OpenNvidiaControlPanel()
 	{
 		Locky locky = new Locky();
-		string text;
+		string x86FileName;
 		string fileName;
 		try
 		{
 			fileName = "C:\\Program Files\\NVidia Corporation\\Control Panel Client\\nvcplui.exe";
-			text = "C:\\Program Files (x86)\\NVidia Corporation\\Control Panel Client\\nvcplui.exe";
+			x86FileName = "C:\\Program Files (x86)\\NVidia Corporation\\Control Panel Client\\nvcplui.exe";
 			// The 64-bit Program Files path is tried first, then the x86 path.
 			if (File.Exists(fileName))
 			{
 				Process.Start(fileName);
 				return true;
 			}
-			if (!File.Exists(text))
+			if (!File.Exists(x86FileName))
 			{
 				return false;
 			}
-			Process.Start(text);
+			Process.Start(x86FileName);
 			return true;
 		}
 		finally
@@ -189,10 +188,10 @@ public partial class Driver
 		try
 		{
 			// Major version 5 selects the older rundll32 way of opening the display settings.
-			bool flag = (Environment.OSVersion.Version.Major == 5);
+			bool useRundll32 = (Environment.OSVersion.Version.Major == 5);
 			try
 			{
-				if (flag)
+				if (useRundll32)
 				{
 					Process.Start("rundll32.exe", "shell32.dll, Control_RunDLL desk.cpl, , 3");
 					return true;

@@ -22,19 +22,19 @@ public class ScreenConfig : IEquatable<ScreenConfig>
     public static ScreenConfig[] GetCommonConfigs(ScreenConfig[] displayConfigsA, ScreenConfig[] displayConfigsB)
     {
         List<ScreenConfig> list = new List<ScreenConfig>();
-        int num = 0;
+        int index = 0;
         if (0 < displayConfigsA.Length)
         {
             do
             {
-                ScreenConfig screenConfig = displayConfigsA[num];
+                ScreenConfig screenConfig = displayConfigsA[index];
                 if (Array.IndexOf<ScreenConfig>(displayConfigsB, screenConfig) >= 0)
                 {
                     list.Add(screenConfig);
                 }
-                num++;
+                index++;
             }
-            while (num < displayConfigsA.Length);
+            while (index < displayConfigsA.Length);
         }
         return list.ToArray();
     }
@@ -47,19 +47,19 @@ public class ScreenConfig : IEquatable<ScreenConfig>
     {
         int i;
         ScreenConfig[] result;
-        int num = displayConfigArrays.Length;
-        if (num == 0)
+        int count = displayConfigArrays.Length;
+        if (count == 0)
         {
             result = new ScreenConfig[0];
             return result;
         }
-        if (num == 1)
+        if (count == 1)
             return displayConfigArrays[0];
-        if (num == 2)
+        if (count == 2)
             return ScreenConfig.GetCommonConfigs(displayConfigArrays[0], displayConfigArrays[1]);
         result = displayConfigArrays[0];
         i = 1;
-        if (1 < num)
+        if (1 < count)
         {
             do
             {
