@@ -30,15 +30,15 @@ namespace Sellaza.OledDalneLio.Controls
             this._isSelected = false;
             // Example: min 0 and max 200 give a range of 200, a step of 2, a maximum of 200 and a
             // start value of 100.
-            var num2 = maxVal - minVal;
-            if (num2 < 0.0)
+            var range = maxVal - minVal;
+            if (range < 0.0)
             {
-                num2 *= 100f;
+                range *= 100f;
             }
 
-            this._minValue = Math.Max(1, (int)num2 / 100);
-            this._maxValue = (int)num2;
-            this.Value = (int)num2 / 2;
+            this._minValue = Math.Max(1, (int)range / 100);
+            this._maxValue = (int)range;
+            this.Value = (int)range / 2;
         }
 
         public void Draw(Graphics graphics, Pen pen, Font font, StringFormat stringFormat, int xCoordinate, int yCoordinate, int width, int height)
