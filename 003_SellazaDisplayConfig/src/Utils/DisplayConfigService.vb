@@ -37,15 +37,15 @@ Namespace Utils
                 ' Only connected displays take part, so both the EDID upload and the Mosaic skip
                 ' empty outputs.
                 Dim displays As Display() = sourceDisplays.Where(Function(d) d.IsConnected).ToArray()
-                Dim tInfo As IDisplayInfo = vm.TwoGpuDisplayInfo
+                Dim twoGpuInfo As IDisplayInfo = vm.TwoGpuDisplayInfo
 
-                Dim config As Models.DisplayConfiguration = tInfo.SelectedConfiguration
+                Dim config As Models.DisplayConfiguration = twoGpuInfo.SelectedConfiguration
 
                 'Attempt to set the EDID.
-                If tInfo.FixEdid Then
+                If twoGpuInfo.FixEdid Then
                     ' The same EDID is written to every connected display, so they all report an
                     ' identical mode list before the Mosaic is built.
-                    Dim fixedEdid As Edid = Edid.FromHex(tInfo.SelectedConfiguration.EdidString)
+                    Dim fixedEdid As Edid = Edid.FromHex(twoGpuInfo.SelectedConfiguration.EdidString)
                     If fixedEdid IsNot Nothing Then
                         fixedEdid.MakeCoo()
                     End If
@@ -80,7 +80,7 @@ Namespace Utils
                     Return
                 End If
 
-                Dim d As New List(Of Display)()
+                Dim enabledDisplays As New List(Of Display)()
                 Dim cfgs As New List(Of ScreenConfig)()
 
                 For Each info As DisplayInfo In displayInfos
@@ -89,7 +89,7 @@ Namespace Utils
                     If info.SelectedConfiguration.IsDisableOption Then
                         displays.FirstOrDefault(Function(di) di.DisplayId = info.DisplayId)?.ClearEdid()
                     Else
-                        d.Add(displays.FirstOrDefault(Function(di) di.DisplayId = info.DisplayId))
+                        enabledDisplays.Add(displays.FirstOrDefault(Function(di) di.DisplayId = info.DisplayId))
 
                         'Generate the configuration.
                         Dim cfgEdid As Edid = Edid.FromHex(info.SelectedConfiguration.EdidString)
@@ -114,7 +114,7 @@ Namespace Utils
                 If isCustomMosaic Then
                     ' The Mosaic takes its size and rate from the first enabled entry only; the
                     ' other entries' modes are not used.
-                    Driver.SetMosaic(d.ToArray(), cfgs(0).Width, cfgs(0).Height, cfgs(0).RefreshRate1k)
+                    Driver.SetMosaic(enabledDisplays.ToArray(), cfgs(0).Width, cfgs(0).Height, cfgs(0).RefreshRate1k)
                 Else
                     ' Any existing Mosaic is cleared first so the displays can be set one by one.
                     Driver.ClearMosaic()
@@ -204,8 +204,8 @@ Namespace Utils
             Dim edidPath As String = GetEdidPath()
             If edidPath IsNot Nothing Then
                 For Each filePath In Directory.EnumerateFiles(edidPath)
-                    Dim info As Match = Regex.Match(Path.GetFileName(filePath), "(?:[0-9]+_)?([0-9]+)x([0-9]+)@([0-9]+)(?:_([a-zA-Z0-9 @_\-\.]+))?\.edid")
-                    If info.Success Then
+                    Dim nameMatch As Match = Regex.Match(Path.GetFileName(filePath), "(?:[0-9]+_)?([0-9]+)x([0-9]+)@([0-9]+)(?:_([a-zA-Z0-9 @_\-\.]+))?\.edid")
+                    If nameMatch.Success Then
                         Dim edidContent = Nothing
 
                         Try
@@ -218,23 +218,23 @@ Namespace Utils
                         Dim loadedEdid As Edid = If(edidContent Is Nothing, Nothing, Edid.FromXml(edidContent))
                         If loadedEdid IsNot Nothing Then
                             'Legit Edid.
-                            Dim displayX As Integer = Integer.Parse(info.Groups(1).ToString())
-                            Dim displayY As Integer = Integer.Parse(info.Groups(2).ToString())
-                            Dim refresh As Integer = Integer.Parse(info.Groups(3).ToString())
+                            Dim width As Integer = Integer.Parse(nameMatch.Groups(1).ToString())
+                            Dim height As Integer = Integer.Parse(nameMatch.Groups(2).ToString())
+                            Dim refresh As Integer = Integer.Parse(nameMatch.Groups(3).ToString())
 
                             Dim edidName As String = ""
                             ' Groups.Count is fixed by the pattern at 5, so group 4 is always
                             ' read. When no name part matched, it yields an empty string.
-                            If info.Groups.Count > 4 Then
-                                edidName = info.Groups(4).ToString()
+                            If nameMatch.Groups.Count > 4 Then
+                                edidName = nameMatch.Groups(4).ToString()
                             End If
 
                             'Create a config for this file
-                            Dim tcfg As New Models.DisplayConfiguration(displayX, displayY, refresh, False, edidName)
-                            tcfg.EdidString = loadedEdid.ToHex()
+                            Dim edidConfig As New Models.DisplayConfiguration(width, height, refresh, False, edidName)
+                            edidConfig.EdidString = loadedEdid.ToHex()
 
                             'Add it to the list.
-                            Yield tcfg
+                            Yield edidConfig
                         End If
                     End If
                 Next
@@ -302,7 +302,7 @@ Namespace Utils
                     Dim modes As ScreenConfig() = Driver.GetDisplayModes(currentDisplay)
                     For Each config As ScreenConfig In modes
                         ' Example: 59940 becomes 59.94 Hz.
-                        resConfigs.Add(New Models.DisplayConfiguration(config.Width, config.Height, CDbl(config.RefreshRate1k / PIXEL_CLOCK_LINES_DIVIDER), False, ""))
+                        resConfigs.Add(New Models.DisplayConfiguration(config.Width, config.Height, config.RefreshRate1k / PIXEL_CLOCK_LINES_DIVIDER, False, ""))
                     Next
                 End If
                 Dim edidConfigs As New List(Of Models.DisplayConfiguration)
@@ -315,7 +315,7 @@ Namespace Utils
                     For Each grp As DisplayGroup In displayGroups
                         Dim dc As DisplayConfiguration = grp.Displays.FirstOrDefault(Function(d) d.Display.Equals(currentDisplay))
                         If dc IsNot Nothing Then
-                            dispInfo.CurrentConfiguration = New Models.DisplayConfiguration(dc.Width, dc.Height, CDbl(grp.RefreshRate1K / PIXEL_CLOCK_LINES_DIVIDER), True, "")
+                            dispInfo.CurrentConfiguration = New Models.DisplayConfiguration(dc.Width, dc.Height, grp.RefreshRate1K / PIXEL_CLOCK_LINES_DIVIDER, True, "")
                             Exit For
                         End If
                     Next
@@ -356,20 +356,20 @@ Namespace Utils
             Dim gpuInfo = physicalGpus.Select(Function(g) New With {.Gpu = g, .Displays = g.GetDisplays().ToArray()}).ToArray()
 
             Dim allDisplays As Display() = Driver.GetAllDisplays()
-            Dim dTotal As Integer = allDisplays.Length
+            Dim displayCount As Integer = allDisplays.Length
             ' Reports the connection state of the last 8 displays in driver order, oldest first.
-            Dim data As Boolean() = New Boolean(7) {}
+            Dim portConnected As Boolean() = New Boolean(7) {}
 
-            For index As Integer = dTotal - 8 To dTotal - 1
-                Dim dstIndex As Integer = index - (dTotal - 8)
+            For index As Integer = displayCount - 8 To displayCount - 1
+                Dim dstIndex As Integer = index - (displayCount - 8)
                 If allDisplays(index).IsConnected Then
-                    data(dstIndex) = True
+                    portConnected(dstIndex) = True
                 Else
-                    data(dstIndex) = False
+                    portConnected(dstIndex) = False
                 End If
             Next
 
-            Return data
+            Return portConnected
         End Function
 
 #End Region

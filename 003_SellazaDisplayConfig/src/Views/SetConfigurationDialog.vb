@@ -54,17 +54,17 @@ Namespace Views
             ' The loop is 1-based to build property names: i = 1 binds "DisplayInfo1" to
             ' DisplayControls(0). The array order must match.
             For i As Integer = 1 To DisplayControls.Length
-                Dim db As New Binding("DisplayInfo", _viewModel, "DisplayInfo" + i.ToString, True, DataSourceUpdateMode.OnPropertyChanged)
-                DisplayControls(i - 1).DataBindings.Add(db)
+                Dim displayInfoBinding As New Binding("DisplayInfo", _viewModel, "DisplayInfo" + i.ToString, True, DataSourceUpdateMode.OnPropertyChanged)
+                DisplayControls(i - 1).DataBindings.Add(displayInfoBinding)
             Next
 
             lDriverVersion.Text = _viewModel.DriverVersion
             lbCustomEdids.DataSource = _viewModel.CustomEdids
 
-            Dim ds As Binding = New Binding("Checked", _viewModel, "IsInMosaic", True)
-            ds.ControlUpdateMode = ControlUpdateMode.OnPropertyChanged
-            ds.DataSourceUpdateMode = DataSourceUpdateMode.OnPropertyChanged
-            cboxMosaic.DataBindings.Add(ds)
+            Dim mosaicBinding As Binding = New Binding("Checked", _viewModel, "IsInMosaic", True)
+            mosaicBinding.ControlUpdateMode = ControlUpdateMode.OnPropertyChanged
+            mosaicBinding.DataSourceUpdateMode = DataSourceUpdateMode.OnPropertyChanged
+            cboxMosaic.DataBindings.Add(mosaicBinding)
 
             'Bind the Data of the GPU2 to the formular
             TwoGpuDisplayControl.DataBindings.Add(New Binding("DisplayInfo", _viewModel, "TwoGpuDisplayInfo", True, DataSourceUpdateMode.OnPropertyChanged))
@@ -94,17 +94,17 @@ Namespace Views
             RaiseEvent DisplayConfigChanging(Me, New EventArgs)
 
             ' Created unstarted and started only after the continuation chain is built.
-            Dim task1 As Task = New Task(action)
+            Dim actionTask As Task = New Task(action)
 
-            Dim task2 = task1
+            Dim actionAndReloadTask = actionTask
             If doUiRefresh Then
-                task2 = task1.ContinueWith(Sub() Reload())
+                actionAndReloadTask = actionTask.ContinueWith(Sub() Reload())
             End If
 
             ' Continuations run whether the action succeeds or fails, so the dialog is always
             ' re-enabled. The 2000 ms pause runs on a pool thread, and Invoke moves the final
             ' steps onto the UI thread.
-            task2.ContinueWith(Sub() Task.Delay(2000).Wait()).ContinueWith(
+            actionAndReloadTask.ContinueWith(Sub() Task.Delay(2000).Wait()).ContinueWith(
                 Sub(t)
                     Me.Invoke(
                         Sub()
@@ -115,7 +115,7 @@ Namespace Views
                         End Sub)
                 End Sub)
 
-            task1.Start()
+            actionTask.Start()
         End Sub
         Private Sub Reload()
             ' The view model is reloaded on the UI thread because its changes flow through data
