@@ -14,8 +14,8 @@ namespace Sellaza.Job.Impl {
         public ContextWorker(T job) {
             Job = job;
 
-            var ctx = _cts.Token;
-            _task = Task.Run(() => job.Run(ctx), ctx);
+            var ct = _cts.Token;
+            _task = Task.Run(() => job.Run(ct), ct);
         }
 
         private Task _task;
