@@ -25,7 +25,7 @@ namespace Sellaza.Metadata
                 // A build number is kept only when it is 1 or a commit count follows.
                 // "2.0.0-beta.3+14" gives "2.0.0 beta3.14", and "2.0.0-beta.3" gives "2.0.0 beta
                 // release".
-                if (buildGroup.Value.ToString().Equals("1") || commitGroup.Success)
+                if (buildGroup.Value.Equals("1") || commitGroup.Success)
                     version += buildGroup.Value;
             }
                 
