@@ -33,27 +33,27 @@ namespace Sellaza.Net.Protocol.NetLink
                     var configMsg = new NetLinkConfigMessage(msgString);
                     // A config reply can carry several lines separated by CRLF; each line sets one
                     // part of the same message.
-                    var configArray = msgString.Split(new string[] { "\r\n" }, StringSplitOptions.None);
-                    foreach (var s in configArray)
+                    var lines = msgString.Split(new string[] { "\r\n" }, StringSplitOptions.None);
+                    foreach (var line in lines)
                     {
-                        if (!string.IsNullOrEmpty(s))
+                        if (!string.IsNullOrEmpty(line))
                         {
                             // Drops the first four characters of the line, for example "CV1:", and
                             // splits the rest on dots.
-                            var message = s.Substring(4).Split(new[] { '.' });
+                            var fields = line.Substring(4).Split(new[] { '.' });
                             // The tests use Contains, not StartsWith, and run in this order, so a
                             // line matching two tags is handled by the first.
-                            if (s.Contains("CV1"))
+                            if (line.Contains("CV1"))
                             {
-                                configMsg.AnalogBus1State = message[2].Equals("00") ? NetLinkBusState.None : NetLinkBusState.Input;
+                                configMsg.AnalogBus1State = fields[2].Equals("00") ? NetLinkBusState.None : NetLinkBusState.Input;
                             }
-                            else if (s.Contains("CV2"))
+                            else if (line.Contains("CV2"))
                             {
-                                configMsg.AnalogBus2State = message[2].Equals("00") ? NetLinkBusState.None : NetLinkBusState.Input;
+                                configMsg.AnalogBus2State = fields[2].Equals("00") ? NetLinkBusState.None : NetLinkBusState.Input;
                             }
-                            else if (s.Contains("CV3"))
+                            else if (line.Contains("CV3"))
                             {
-                                switch (message[0])
+                                switch (fields[0])
                                 {
                                     case "02": configMsg.DigitalBus1State = NetLinkBusState.Input; break;
                                     case "03": configMsg.DigitalBus1State = NetLinkBusState.Output; break;
@@ -62,55 +62,55 @@ namespace Sellaza.Net.Protocol.NetLink
 
                                 // A third field of "00" marks the bus as unused and overrides the
                                 // type chosen above.
-                                if (message[2].Equals("00"))
+                                if (fields[2].Equals("00"))
                                 {
                                     configMsg.DigitalBus1State = NetLinkBusState.None;
                                 }
                                 else
                                 {
-                                    configMsg.DigitalBus1UnitCount = int.Parse(message[4]);
+                                    configMsg.DigitalBus1UnitCount = int.Parse(fields[4]);
                                 }
                             }
-                            else if (s.Contains("CV4"))
+                            else if (line.Contains("CV4"))
                             {
-                                switch (message[0])
+                                switch (fields[0])
                                 {
                                     case "02": configMsg.DigitalBus2State = NetLinkBusState.Input; break;
                                     case "03": configMsg.DigitalBus2State = NetLinkBusState.Output; break;
                                     case "05": configMsg.DigitalBus2State = NetLinkBusState.Encoder; break;
                                 }
 
-                                if (message[2].Equals("00"))
+                                if (fields[2].Equals("00"))
                                 {
                                     configMsg.DigitalBus2State = NetLinkBusState.None;
                                 }
                                 else
                                 {
-                                    configMsg.DigitalBus2UnitCount = int.Parse(message[4]);
+                                    configMsg.DigitalBus2UnitCount = int.Parse(fields[4]);
                                 }
                             }
-                            else if (s.Contains("EN3"))
+                            else if (line.Contains("EN3"))
                             {
                                 // Encoder lines are taken only with exactly four fields; other
                                 // lengths are skipped without a log entry.
-                                if (message.Length == 4)
+                                if (fields.Length == 4)
                                 {
                                     // Each raw value is divided by four with integer division, for
                                     // example 1003 becomes 250.
-                                    configMsg.DigitalBus1Encoder1 = int.Parse(message[0]) / 4;
-                                    configMsg.DigitalBus1Encoder2 = int.Parse(message[1]) / 4;
-                                    configMsg.DigitalBus1Encoder3 = int.Parse(message[2]) / 4;
-                                    configMsg.DigitalBus1Encoder4 = int.Parse(message[3]) / 4;
+                                    configMsg.DigitalBus1Encoder1 = int.Parse(fields[0]) / 4;
+                                    configMsg.DigitalBus1Encoder2 = int.Parse(fields[1]) / 4;
+                                    configMsg.DigitalBus1Encoder3 = int.Parse(fields[2]) / 4;
+                                    configMsg.DigitalBus1Encoder4 = int.Parse(fields[3]) / 4;
                                 }
                             }
-                            else if (s.Contains("EN4"))
+                            else if (line.Contains("EN4"))
                             {
-                                if (message.Length == 4)
+                                if (fields.Length == 4)
                                 {
-                                    configMsg.DigitalBus2Encoder1 = int.Parse(message[0]) / 4;
-                                    configMsg.DigitalBus2Encoder2 = int.Parse(message[1]) / 4;
-                                    configMsg.DigitalBus2Encoder3 = int.Parse(message[2]) / 4;
-                                    configMsg.DigitalBus2Encoder4 = int.Parse(message[3]) / 4;
+                                    configMsg.DigitalBus2Encoder1 = int.Parse(fields[0]) / 4;
+                                    configMsg.DigitalBus2Encoder2 = int.Parse(fields[1]) / 4;
+                                    configMsg.DigitalBus2Encoder3 = int.Parse(fields[2]) / 4;
+                                    configMsg.DigitalBus2Encoder4 = int.Parse(fields[3]) / 4;
                                 }
                             }
                             else
@@ -141,13 +141,13 @@ namespace Sellaza.Net.Protocol.NetLink
                             // 2-character values and a trailer.
                             if (e.Data.Length == 23)
                             {
-                                int[] data = new int[8];
+                                int[] values = new int[8];
                                 // Each value is two ASCII digits offset by '0', high digit second:
                                 // bytes '3','1' give (1*32)+3 = 35.
                                 for (int i = 0; i < 8; i++)
-                                    data[i] = ((e.Data[2 * i + 6] - 48) * 32) + (e.Data[2 * i + 5] - 48);
+                                    values[i] = ((e.Data[2 * i + 6] - 48) * 32) + (e.Data[2 * i + 5] - 48);
 
-                                OnData(new NetLinkDataMessage(inputSrc, data));
+                                OnData(new NetLinkDataMessage(inputSrc, values));
                             }
                             break;
                         case NetLinkInputSourceEnum.DigitalBus1:

@@ -116,28 +116,28 @@ namespace Sellaza.Net.Protocol.NetLink
                 {
                     if (_commandQueue.Count > 0)
                     {
-                        var msg = _commandQueue.Dequeue();
+                        var command = _commandQueue.Dequeue();
 
                         // Clears the flag and arms the retry timer before sending, so only a reply
                         // that comes later counts.
-                        if (msg == Encoder.StartDataCommand)
+                        if (command == Encoder.StartDataCommand)
                         {
                             _dataStartedTimer.Enabled = true;
                             _isDataStarted = false;
                         }
-                        if (msg == Encoder.ConfiqRequestCommand)
+                        if (command == Encoder.ConfiqRequestCommand)
                         {
                             _configTimer.Enabled = true;
                             _isConfigReceived = false;
                         }
-                        if (msg == Encoder.StopDataCommand)
+                        if (command == Encoder.StopDataCommand)
                         {
                             _dataStopedTimer.Enabled = true;
                             _isDataStoped = true;
                         }
                         // Timers and public methods enqueue from other threads while this loop
                         // dequeues; Queue<T> has no locking of its own.
-                        Connection.Send(msg);
+                        Connection.Send(command);
                     }
                 }
                 catch (Exception) when (ct.IsCancellationRequested)

@@ -31,8 +31,8 @@ namespace Sellaza.Net.Protocol.NetLink
         }
         public string GetChangeRouterIpCommand(IPAddress ip) 
         {
-            var pathes = ip.ToString().Split(new[] { '.' });
-            var subnet = pathes[0] + ".255.255.255";
+            var octets = ip.ToString().Split(new[] { '.' });
+            var subnet = octets[0] + ".255.255.255";
 
             return "CX3:" + subnet + ":"+"\r\n"; 
         }

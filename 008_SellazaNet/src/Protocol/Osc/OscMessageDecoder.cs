@@ -34,8 +34,8 @@ namespace Sellaza.Net.Protocol.Osc
                 return;
             }
 
-            OscMessage m = new OscMessage();
-            m.Address = address;
+            OscMessage message = new OscMessage();
+            message.Address = address;
 
             var typeStr = e.AsOscString(beginIndex, ref beginIndex);
             if(typeStr == null || !typeStr.StartsWith(",", StringComparison.InvariantCulture))
@@ -43,7 +43,7 @@ namespace Sellaza.Net.Protocol.Osc
                 return;
             }
 
-            m.TypeString = typeStr.Substring(1);
+            message.TypeString = typeStr.Substring(1);
 
             List<object> messageItems = new List<object>();
 
@@ -72,8 +72,8 @@ namespace Sellaza.Net.Protocol.Osc
                         }
                 }
             }
-            m.Data = messageItems.ToArray();
-            OnData(m);
+            message.Data = messageItems.ToArray();
+            OnData(message);
         }
     }
 
@@ -90,7 +90,6 @@ namespace Sellaza.Net.Protocol.Osc
         }
         public static string AsOscString(this byte[] bytes, int startIndex, ref int incrementByBytesRead)
         {
-            var strStart = startIndex;
             var zeroIndex = -1;
 
             for (var pos = startIndex; pos < bytes.Length; pos++)
@@ -108,7 +107,7 @@ namespace Sellaza.Net.Protocol.Osc
             var strLen = zeroIndex - startIndex;
             // +4 to have a multiple of 4 offset. 
             incrementByBytesRead += (strLen + (4 - (strLen % 4)));
-            return Encoding.UTF8.GetString(bytes, strStart, strLen);
+            return Encoding.UTF8.GetString(bytes, startIndex, strLen);
         }
     }
 

@@ -17,8 +17,8 @@ namespace Sellaza.Net.Protocol.PbMuPresence
         {
             if (e.Length < 4)
                 return;
-            var msgLength = 0;
-            var size = e.AsNetworkInt32(0, ref msgLength);
+            var byteOffset = 0;
+            var size = e.AsNetworkInt32(0, ref byteOffset);
             
             if (e.Length < size)
             {
@@ -29,17 +29,17 @@ namespace Sellaza.Net.Protocol.PbMuPresence
             try
             {
                 PbMuPresenceMessage msg = new PbMuPresenceMessage();
-                var type = e.AsNetworkVeryShortString(msgLength, ref msgLength);
-                var reliability = e.AsNetworkInt8(msgLength, ref msgLength);
-                msg.AppVersion = e.AsNetworkInt32(msgLength, ref msgLength);
-                msg.Domain = e.AsNetworkInt32(msgLength, ref msgLength);
-                msg.IPAddress = new IPAddress(e.AsNetworkUInt32(msgLength, ref msgLength));
-                msg.IsLeader = e.AsNetworkInt8(msgLength, ref msgLength) != 0;
-                msg.ProjectName = e.AsNetworkString(msgLength, ref msgLength);
-                var icon = e.AsNetworkInt8(msgLength, ref msgLength);
-                var versionSuffix = e.AsNetworkInt8(msgLength, ref msgLength);
-                msg.HostName = e.AsNetworkString(msgLength, ref msgLength);
-                msg.Description = e.AsNetworkString(msgLength, ref msgLength);
+                var type = e.AsNetworkVeryShortString(byteOffset, ref byteOffset);
+                var reliability = e.AsNetworkInt8(byteOffset, ref byteOffset);
+                msg.AppVersion = e.AsNetworkInt32(byteOffset, ref byteOffset);
+                msg.Domain = e.AsNetworkInt32(byteOffset, ref byteOffset);
+                msg.IPAddress = new IPAddress(e.AsNetworkUInt32(byteOffset, ref byteOffset));
+                msg.IsLeader = e.AsNetworkInt8(byteOffset, ref byteOffset) != 0;
+                msg.ProjectName = e.AsNetworkString(byteOffset, ref byteOffset);
+                var icon = e.AsNetworkInt8(byteOffset, ref byteOffset);
+                var versionSuffix = e.AsNetworkInt8(byteOffset, ref byteOffset);
+                msg.HostName = e.AsNetworkString(byteOffset, ref byteOffset);
+                msg.Description = e.AsNetworkString(byteOffset, ref byteOffset);
 
                 OnData(msg);
             }
