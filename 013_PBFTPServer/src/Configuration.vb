@@ -61,16 +61,16 @@ Public Class Configuration
             ' The key is the Name column (SubItems(1)), not the ID column, because the collection
             ' is looked up by user name. With no row selected, SelectedItems(0) throws and the
             ' empty Catch turns the click into a no-op.
-            Dim uid As String = CStr(listViewUser.SelectedItems(0).SubItems(1).Text)
+            Dim userName As String = listViewUser.SelectedItems(0).SubItems(1).Text
             Dim editUserForm As New EditUser
-            editUserForm.txtName.Text = CType(MainProg.UserCollection(uid), UserInfo).UserName
-            editUserForm.txtPassword.Text = CType(MainProg.UserCollection(uid), UserInfo).Password
-            editUserForm.txtPath.Text = CType(MainProg.UserCollection(uid), UserInfo).UserDirectory
-            editUserForm.cbxCreateDir.Checked = CType(MainProg.UserCollection(uid), UserInfo).AllowCreateDirectories
-            editUserForm.cbxDeleteFiles.Checked = CType(MainProg.UserCollection(uid), UserInfo).AllowDeleteFiles
-            editUserForm.cbxDownload.Checked = CType(MainProg.UserCollection(uid), UserInfo).AllowDownload
-            editUserForm.cbxRenameFiles.Checked = CType(MainProg.UserCollection(uid), UserInfo).AllowRenameMoveFiles
-            editUserForm.cbxUpload.Checked = CType(MainProg.UserCollection(uid), UserInfo).AllowUpload
+            editUserForm.txtName.Text = CType(MainProg.UserCollection(userName), UserInfo).UserName
+            editUserForm.txtPassword.Text = CType(MainProg.UserCollection(userName), UserInfo).Password
+            editUserForm.txtPath.Text = CType(MainProg.UserCollection(userName), UserInfo).UserDirectory
+            editUserForm.cbxCreateDir.Checked = CType(MainProg.UserCollection(userName), UserInfo).AllowCreateDirectories
+            editUserForm.cbxDeleteFiles.Checked = CType(MainProg.UserCollection(userName), UserInfo).AllowDeleteFiles
+            editUserForm.cbxDownload.Checked = CType(MainProg.UserCollection(userName), UserInfo).AllowDownload
+            editUserForm.cbxRenameFiles.Checked = CType(MainProg.UserCollection(userName), UserInfo).AllowRenameMoveFiles
+            editUserForm.cbxUpload.Checked = CType(MainProg.UserCollection(userName), UserInfo).AllowUpload
 
             editUserForm.Location = New System.Drawing.Point(Cursor.Position.X - editUserForm.Size.Width / 2, Cursor.Position.Y - editUserForm.Size.Height / 2)
 
@@ -88,9 +88,9 @@ Public Class Configuration
     Private Sub btnDeleteUser_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDeleteUser.Click
         Try
             ' The key is the user name, as in edit; with nothing selected the click does nothing.
-            Dim uid As String = CStr(listViewUser.SelectedItems(0).SubItems(1).Text)
-            If MainProg.UserCollection.Contains(uid) Then
-                MainProg.UserCollection.Remove(uid)
+            Dim userName As String = listViewUser.SelectedItems(0).SubItems(1).Text
+            If MainProg.UserCollection.Contains(userName) Then
+                MainProg.UserCollection.Remove(userName)
             End If
             RefreshUserList()
         Catch ex As Exception
@@ -150,8 +150,8 @@ Public Class Configuration
     ''' </summary>
     Private Sub Configuration_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         cmbNics.Items.Clear()
-        For Each aStr As String In MainProg.IPList
-            cmbNics.Items.Add(aStr)
+        For Each ipAddress As String In MainProg.IPList
+            cmbNics.Items.Add(ipAddress)
         Next
         cmbNics.Text = MainProg.FTPIPString
     End Sub

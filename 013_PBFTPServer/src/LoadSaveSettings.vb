@@ -11,12 +11,12 @@ Module LoadSaveSettings
             MainProg.FTPPort = loadfile.ReadLine()
             MainProg.FTPRoot = loadfile.ReadLine()
             MainProg.FTPIPString = loadfile.ReadLine()
-            Dim userlines As Integer = loadfile.ReadLine()
+            Dim userCount As Integer = loadfile.ReadLine()
             'Clears collection before loading into it
             MainProg.UserCollection.Clear()
 
             Dim i As Integer
-            For i = 1 To userlines
+            For i = 1 To userCount
                 'Creates UserInfo Structure
                 Dim tmpuser As New UserInfo
                 tmpuser.UserName = loadfile.ReadLine()

@@ -46,7 +46,7 @@ Public Class MainProg
         Dskin.SetRootPathStr(Application.StartupPath & "\Skin")
 
         Dskin.LoadUIS("PB_Dark\\PB_Dark.uis")
-        If My.Computer.Info.OSFullName.ToString.Contains("Windows XP") = True Then Dskin.UxThemeEmulation(True)
+        If My.Computer.Info.OSFullName.Contains("Windows XP") = True Then Dskin.UxThemeEmulation(True)
         Dskin.ForceSystemColours(True)
         Dskin.SetVersionExpected(107)
         Dskin.SetVersionExpected(139)
@@ -420,7 +420,7 @@ Public Class MainProg
     Public Sub GetIPlist()
 
         Try
-            Dim MyNetworkAdapter As NetworkInterface() = NetworkInterface.GetAllNetworkInterfaces()
+            Dim networkInterfaces As NetworkInterface() = NetworkInterface.GetAllNetworkInterfaces()
 
             IPList.Clear()
             IPAdapterList.Clear()
@@ -428,7 +428,7 @@ Public Class MainProg
             IPAdapterIPv4List.Clear()
             IPAdapterNameList.Clear()
 
-            For Each MyCard As NetworkInterface In MyNetworkAdapter
+            For Each MyCard As NetworkInterface In networkInterfaces
                 Dim NetDev As NetworkAdapter
                 Try
                     If Not MyCard.NetworkInterfaceType = NetworkInterfaceType.Tunnel _
@@ -499,18 +499,18 @@ Public Class MainProg
 
         Next
 
-        For Each seltest As NetworkAdapter In IPAdapterMacList
-            If Not seltest.IPv4 = "" Then
-                If IPAdapterIPv4List.Contains(seltest.IPv4) = False Then
-                    IPAdapterIPv4List.Add(seltest, seltest.IPv4)
+        For Each adapter As NetworkAdapter In IPAdapterMacList
+            If Not adapter.IPv4 = "" Then
+                If IPAdapterIPv4List.Contains(adapter.IPv4) = False Then
+                    IPAdapterIPv4List.Add(adapter, adapter.IPv4)
                 End If
             End If
-            If Not seltest.Name = "" Then
-                If IPAdapterNameList.Contains(seltest.Name) = False Then
-                    IPAdapterNameList.Add(seltest, seltest.Name)
+            If Not adapter.Name = "" Then
+                If IPAdapterNameList.Contains(adapter.Name) = False Then
+                    IPAdapterNameList.Add(adapter, adapter.Name)
                 End If
-                If IPAdapterList.Contains(seltest.Name) = False Then
-                    IPAdapterList.Add(seltest.Name)
+                If IPAdapterList.Contains(adapter.Name) = False Then
+                    IPAdapterList.Add(adapter.Name)
 
                 End If
             End If
@@ -518,15 +518,15 @@ Public Class MainProg
         Next
 
 
-        Dim loop_net As New NetworkAdapter
-        loop_net.Name = "Loopback Adapter"
-        loop_net.IPv4 = "127.0.0.1"
+        Dim loopbackAdapter As New NetworkAdapter
+        loopbackAdapter.Name = "Loopback Adapter"
+        loopbackAdapter.IPv4 = "127.0.0.1"
 
         If IPAdapterIPv4List.Contains("127.0.0.1") = False Then
-            IPAdapterIPv4List.Add(loop_net, "127.0.0.1")
+            IPAdapterIPv4List.Add(loopbackAdapter, "127.0.0.1")
         End If
         If IPAdapterNameList.Contains("Loopback Adapter") = False Then
-            IPAdapterNameList.Add(loop_net, "Loopback Adapter")
+            IPAdapterNameList.Add(loopbackAdapter, "Loopback Adapter")
         End If
         If IPAdapterList.Contains("Loopback Adapter") = False Then
             IPAdapterList.Add("Loopback Adapter")

@@ -39,17 +39,17 @@ Public Class NewUser
     End Sub
 
     Private Sub btnPath_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPath.Click
-        Dim NewPath As New FolderBrowserDialog
-        NewPath.SelectedPath = MainProg.FTPRoot
-        If NewPath.ShowDialog = DialogResult.OK Then
-            If Not MainProg.PathStartWith(NewPath.SelectedPath, MainProg.FTPRoot, False) Then
+        Dim folderBrowser As New FolderBrowserDialog
+        folderBrowser.SelectedPath = MainProg.FTPRoot
+        If folderBrowser.ShowDialog = DialogResult.OK Then
+            If Not MainProg.PathStartWith(folderBrowser.SelectedPath, MainProg.FTPRoot, False) Then
                 MyMessageBox.Show("Please choose a subfolder of the FTP root only.", MyMessageBox.Mode.Ok)
                 txtPath.Text = ""
             Else
                 Try
                     ' The path is stored relative to the FTP root. For example, "C:\ftp\docs"
                     ' under root "C:\ftp" gives "\docs", and picking the root itself gives "".
-                    txtPath.Text = NewPath.SelectedPath.Substring(MainProg.FTPRoot.Length)
+                    txtPath.Text = folderBrowser.SelectedPath.Substring(MainProg.FTPRoot.Length)
                 Catch ex As Exception
 
                 End Try
