@@ -38,14 +38,14 @@ Module Desktoptool
     ''' SW_SHOW and SW_HIDE commands.
     ''' </summary>
     Sub deskicon(ByRef show As Boolean)
-        Dim h As Integer
+        Dim progmanHwnd As Integer
         'following code is a little strange
         'SysListView32 unable to obtain from above code.
-        h = FindWindowEx(0, 0, "Progman", vbNullString)
+        progmanHwnd = FindWindowEx(0, 0, "Progman", vbNullString)
         If show = True Then
-            ShowWindow(h, 5)
+            ShowWindow(progmanHwnd, 5)
         Else
-            ShowWindow(h, 0)
+            ShowWindow(progmanHwnd, 0)
         End If
     End Sub
 #End Region

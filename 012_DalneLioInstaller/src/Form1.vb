@@ -22,15 +22,15 @@ Public Class Form1
 
     Private Sub btnUninstall_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnUninstall.Click
 
-        Dim value As String = Uninstall()
+        Dim uninstallResult As String = Uninstall()
         ' These branches compare against the exact strings returned by Uninstall, so changing any
         ' of those texts in Uninstall silently breaks this handler and the auto install.
-        If value = "Uninstall Completed!" Then
+        If uninstallResult = "Uninstall Completed!" Then
 
 
-        ElseIf value = "Please exit PB Menu first!" Then
+        ElseIf uninstallResult = "Please exit PB Menu first!" Then
             lblWarning.Text = "Please exit PB Menu first!"
-        ElseIf value = "Uninstall Error!" Then
+        ElseIf uninstallResult = "Uninstall Error!" Then
             lblWarning.Text = "Uninstall Error!"
         End If
 
@@ -479,7 +479,7 @@ Public Class Form1
 
         ' Matches any OS name containing "Windows 8.1". All other versions get only the
         ' Startup-folder shortcut.
-        If My.Computer.Info.OSFullName.ToString.Contains("Windows 8.1") Then
+        If My.Computer.Info.OSFullName.Contains("Windows 8.1") Then
 
             'Add DalneLio to Autostart by registry
             Try
@@ -488,9 +488,7 @@ Public Class Form1
                 Dim rkApp As RegistryKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\Wow6432Node\Microsoft\Windows\CurrentVersion\Run", True)
 
                 'Add the value in the registry so that the application runs at startup
-                Dim autorunstring As String
-                autorunstring = "C:\system\LCD_Menu\DalneLio.exe"
-                rkApp.SetValue("DalneLio", autorunstring)
+                rkApp.SetValue("DalneLio", "C:\system\LCD_Menu\DalneLio.exe")
 
             Catch ex As Exception
 

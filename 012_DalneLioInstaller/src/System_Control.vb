@@ -43,13 +43,12 @@ Module System_Control
 	''' Forces restart on system computer
 	''' </summary>
 	Public Sub System_Restart()
-		Dim OS As PlatformID
 		' Only NT-based systems need the shutdown privilege, so other platforms call ExitWindowsEx
 		' directly.
 		Select Case Environment.OSVersion.Platform
-			Case OS.Win32NT
-				Dim myToken As TOKEN_PRIVILEGES
-				Dim BufferNeeded As Integer
+			Case PlatformID.Win32NT
+				Dim previousState As TOKEN_PRIVILEGES
+				Dim returnLength As Integer
 				Dim newToken As TOKEN_PRIVILEGES
 				Dim hProcess As IntPtr
 				Dim tLuid As LUID
@@ -66,7 +65,7 @@ Module System_Control
 				newToken.Attributes = 2
 				' The buffer length is the size of the previous-state structure, 4 + 8 + 4 = 16
 				' bytes.
-				AdjustTokenPrivileges(hToken, False, newToken, Marshal.SizeOf(myToken), myToken, BufferNeeded)
+				AdjustTokenPrivileges(hToken, False, newToken, Marshal.SizeOf(previousState), previousState, returnLength)
 				ExitWindowsEx(EWX_REBOOT + EWX_FORCE, &HFFFF)
 			Case Else
 				ExitWindowsEx(EWX_REBOOT + EWX_FORCE + EWX_SHUTDOWN, &HFFFF)
@@ -79,11 +78,10 @@ Module System_Control
 	''' Forces shutdown on system computer
 	''' </summary>
 	Public Sub System_ShutDown()
-		Dim OS As PlatformID
 		Select Case Environment.OSVersion.Platform
-			Case OS.Win32NT
-				Dim myToken As TOKEN_PRIVILEGES
-				Dim BufferNeeded As Integer
+			Case PlatformID.Win32NT
+				Dim previousState As TOKEN_PRIVILEGES
+				Dim returnLength As Integer
 				Dim newToken As TOKEN_PRIVILEGES
 				Dim hProcess As IntPtr
 				Dim tLuid As LUID
@@ -94,7 +92,7 @@ Module System_Control
 				newToken.PrivilegeCount = 1
 				newToken.Privileges = tLuid
 				newToken.Attributes = 2
-				AdjustTokenPrivileges(hToken, False, newToken, Marshal.SizeOf(myToken), myToken, BufferNeeded)
+				AdjustTokenPrivileges(hToken, False, newToken, Marshal.SizeOf(previousState), previousState, returnLength)
 				ExitWindowsEx(EWX_SHUTDOWN + EWX_FORCE, &HFFFF)
 			Case Else
 				ExitWindowsEx(EWX_SHUTDOWN + EWX_FORCE, &HFFFF)
