@@ -129,7 +129,7 @@ namespace Sellaza.OledDalneLio.Controls
             // size.
             if (nav == Nav.select)
             {
-                if (screenMode == 2)
+                if (screenMode == (int)ScreenModeEnum.ScreenMode256x64)
                 {
                     lineCoordinates[0] = new Point(xCoordinate + 4, yCoordinate + height / 2 + 2);
                     lineCoordinates[1] = new Point(xCoordinate + width / 2 - 3, yCoordinate + height / 2 + 5);
@@ -146,7 +146,7 @@ namespace Sellaza.OledDalneLio.Controls
             }
             else if (nav == Nav.cancel)
             {
-                if (screenMode == 2)
+                if (screenMode == (int)ScreenModeEnum.ScreenMode256x64)
                 {
                     lineCoordinates[0] = new Point(xCoordinate + 6, yCoordinate + 3);
                     lineCoordinates[1] = new Point(xCoordinate + width - 5, yCoordinate + height - 3);
@@ -165,7 +165,7 @@ namespace Sellaza.OledDalneLio.Controls
             {
                 // Every nav value other than select and cancel draws a left-pointing chevron.
                 // Points 0 and 2 are the same left tip.
-                if (screenMode == 2)
+                if (screenMode == (int)ScreenModeEnum.ScreenMode256x64)
                 {
                     lineCoordinates[0] = new Point(xCoordinate + 7, yCoordinate + height / 2);
                     lineCoordinates[1] = new Point(xCoordinate + width - 9, yCoordinate + 3);

@@ -67,36 +67,36 @@ namespace Sellaza.OledDalneLio.Controls
             }
 
             var points = new Point[3];
-            int width2;
+            int arrowBoxWidth;
             // Narrow controls scale the arrow box to a fifth of the width. For example, width 40
             // gives an 8-pixel box; from width 50 up, the box is fixed at 10 pixels.
             if (width / 5 < 10)
             {
-                width2 = width / 5;
+                arrowBoxWidth = width / 5;
                 points[0] = new Point(xCoordinate + width - (width / 5) + (width / 10) - (width / 20), yCoordinate + (width / 20));
                 points[1] = new Point(xCoordinate + width - (width / 5) + (width / 10) + (width / 20), yCoordinate + (width / 20));
                 points[2] = new Point(xCoordinate + width - (width / 5) + (width / 10), yCoordinate + (width / 10));
             }
             else
             {
-                width2 = 10;
+                arrowBoxWidth = 10;
                 points[0] = new Point(xCoordinate + width - 2, yCoordinate + 2);
                 points[1] = new Point(xCoordinate + width - 7, yCoordinate + 2);
                 points[2] = new Point(xCoordinate + width - 5, yCoordinate + 5);
             }
 
-            graphics.DrawRectangle(pen, xCoordinate + width - width2, yCoordinate, width2, height);
+            graphics.DrawRectangle(pen, xCoordinate + width - arrowBoxWidth, yCoordinate, arrowBoxWidth, height);
             graphics.DrawPolygon(pen, points);
 
             if (this.IsFocused)
             {
-                graphics.FillRectangle(pen.Brush, xCoordinate, yCoordinate, width - width2, height + 1);
+                graphics.FillRectangle(pen.Brush, xCoordinate, yCoordinate, width - arrowBoxWidth, height + 1);
                 // Text is drawn in black over the filled focus rectangle so it stays readable.
                 pen = new Pen(Brushes.Black);
             }
             else
             {
-                graphics.DrawRectangle(pen, xCoordinate, yCoordinate, width - width2, height);
+                graphics.DrawRectangle(pen, xCoordinate, yCoordinate, width - arrowBoxWidth, height);
             }
 
             if (stringFormat.Alignment == StringAlignment.Center)
@@ -111,7 +111,7 @@ namespace Sellaza.OledDalneLio.Controls
             // The inner rectangle marks the list as pressed, which means it is in edit mode.
             if (this.IsPressdFlag)
             {
-                graphics.DrawRectangle(pen, xCoordinate + 1, yCoordinate + 1, width - width2 - 2, height - 2);
+                graphics.DrawRectangle(pen, xCoordinate + 1, yCoordinate + 1, width - arrowBoxWidth - 2, height - 2);
             }
         }
 

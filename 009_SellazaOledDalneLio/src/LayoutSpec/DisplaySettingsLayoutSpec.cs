@@ -1,5 +1,6 @@
 namespace Sellaza.OledDalneLio.LayoutSpec {
     using Constants;
+    using Enums;
 
     /// <summary>
     /// Display settings spec.
@@ -17,7 +18,7 @@ namespace Sellaza.OledDalneLio.LayoutSpec {
         /// <param name="screenMode">Screen mode.</param>
         public DisplaySettingsLayoutSpec(int screenMode) : base(screenMode) {
             // Mode 2 selects the 256x64 sizes; every other value falls back to 200x64.
-            if (screenMode == 2) {
+            if (screenMode == (int)ScreenModeEnum.ScreenMode256x64) {
                 DisplayLabelWidth = Screen256X64.DisplayLabelWidth;
             } else {
                 DisplayLabelWidth = Screen200X64.DisplayLabelWidth;

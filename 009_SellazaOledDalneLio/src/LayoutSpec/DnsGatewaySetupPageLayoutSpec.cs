@@ -1,5 +1,6 @@
 namespace Sellaza.OledDalneLio.LayoutSpec {
     using Constants;
+    using Enums;
 
     /// <summary>
     /// Dns gateway setup page layout spec.
@@ -36,7 +37,7 @@ namespace Sellaza.OledDalneLio.LayoutSpec {
         public DnsGatewaySetupPageLayoutSpec(int screenMode) : base(screenMode) {
             // Mode 2 selects the 256x64 sizes. Any other value, including unknown ones, gets the
             // 200x64 sizes.
-            if (screenMode == 2) {
+            if (screenMode == (int)ScreenModeEnum.ScreenMode256x64) {
                 NetworkGatewayLabelWidth = Screen256X64.NetworkGatewayLabelWidth;
                 NetworkComboListWidth = Screen256X64.NetworkComboListWidth;
                 NetworkControlHeight = Screen256X64.NetworkControlHeight;

@@ -1,5 +1,6 @@
 namespace Sellaza.OledDalneLio.LayoutSpec {
     using Constants;
+    using Enums;
 
 
     /// <summary>
@@ -101,7 +102,7 @@ namespace Sellaza.OledDalneLio.LayoutSpec {
         /// </summary>
         public LayoutSpec(int screenMode) {
             // Only mode 2 selects 256x64; every other value, including unknown modes, gets 200x64.
-            if (screenMode == 2) {
+            if (screenMode == (int)ScreenModeEnum.ScreenMode256x64) {
                 ScreenWidth = Screen256X64.ScreenWidth;
                 ScreenHeight = Screen256X64.ScreenHeight;
                 HeaderFontsize = Screen256X64.HeaderFontSize;

@@ -1,5 +1,6 @@
 namespace Sellaza.OledDalneLio.LayoutSpec {
     using Constants;
+    using Enums;
 
 
 
@@ -30,7 +31,7 @@ namespace Sellaza.OledDalneLio.LayoutSpec {
         /// </summary>
         public MainMenuLayoutSpec(int screenMode) : base(screenMode) {
             // Mode 2 selects 256x64; any other value falls back to 200x64.
-            if (screenMode == 2) {
+            if (screenMode == (int)ScreenModeEnum.ScreenMode256x64) {
                 MainMenuButtonWidth = Screen256X64.MainMenuButtonWidth;
                 MainMenuButtonHeight = Screen256X64.MainMenuButtonHeight;
                 // The margin comes from ButtonMargin on the 256x64 screen but from

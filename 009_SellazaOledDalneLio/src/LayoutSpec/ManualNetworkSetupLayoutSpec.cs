@@ -1,5 +1,6 @@
 namespace Sellaza.OledDalneLio.LayoutSpec {
     using Constants;
+    using Enums;
 
     /// <summary>
     /// Sizes for the manual IP and subnet setup page.
@@ -20,7 +21,7 @@ namespace Sellaza.OledDalneLio.LayoutSpec {
         public int NetworkComboListWidth { get; private set; }
         public ManualNetworkSetupLayoutSpec(int screenMode) : base(screenMode) {
             // Mode 2 selects the 256x64 sizes; every other value falls back to 200x64.
-            if (screenMode == 2) {
+            if (screenMode == (int)ScreenModeEnum.ScreenMode256x64) {
                 NetworkLabelWidth = Screen256X64.NetworkLabelWidth;
                 NetworkLabelHeight = Screen256X64.NetworkLabelHeight;
                 NetworkLabelValueWidth = Screen256X64.NetworkLabelValueWidth;

@@ -1,4 +1,5 @@
 using Sellaza.OledDalneLio.Constants;
+using Sellaza.OledDalneLio.Enums;
 
 // ReSharper disable once CheckNamespace
 namespace Sellaza.OledDalneLio.LayoutSpec
@@ -21,13 +22,13 @@ namespace Sellaza.OledDalneLio.LayoutSpec
         /// <summary>
         /// constructor
         /// </summary>
-        /// <param name="screenMode">256*jobNumber or 200*jobNumber</param>
+        /// <param name="screenMode">256*64 or 200*64</param>
         public MenuLayoutSpec(int screenMode)
             : base(screenMode)
         {
             // Only screen mode 2 selects the 256-wide sizes; every other value, including unknown
             // modes, falls back to the 200-wide sizes.
-            if (screenMode == 2)
+            if (screenMode == (int)ScreenModeEnum.ScreenMode256x64)
             {
                 // Both the width and the margin come from the same screen class, so the buttons
                 // and the gaps between them are sized for one screen width.

@@ -1,4 +1,5 @@
 using Sellaza.OledDalneLio.Constants;
+using Sellaza.OledDalneLio.Enums;
 
 // ReSharper disable once CheckNamespace
 namespace Sellaza.OledDalneLio.LayoutSpec
@@ -31,13 +32,13 @@ namespace Sellaza.OledDalneLio.LayoutSpec
         /// <summary>
         /// constructor
         /// </summary>
-        /// <param name="screenMode">256*jobNumber or 200*jobNumber</param>
+        /// <param name="screenMode">256*64 or 200*64</param>
         public MessagePageLayoutSpec(int screenMode)
             : base(screenMode)
         {
             // Mode 2 picks the 256-wide message sizes; any other mode value gets the 200-wide
             // ones, so there is no error for an unexpected mode.
-            if (screenMode == 2)
+            if (screenMode == (int)ScreenModeEnum.ScreenMode256x64)
             {
                 // All four sizes come from the same screen class, so a message page never mixes
                 // button and text sizes from two screen widths.

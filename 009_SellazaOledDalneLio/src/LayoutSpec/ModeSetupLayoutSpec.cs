@@ -1,4 +1,5 @@
 using Sellaza.OledDalneLio.Constants;
+using Sellaza.OledDalneLio.Enums;
 
 // ReSharper disable once CheckNamespace
 namespace Sellaza.OledDalneLio.LayoutSpec
@@ -46,13 +47,13 @@ namespace Sellaza.OledDalneLio.LayoutSpec
         /// <summary>
         /// constructor
         /// </summary>
-        /// <param name="screenMode">256*jobNumber or 200*jobNumber</param>
+        /// <param name="screenMode">256*64 or 200*64</param>
         public ModeSetupLayoutSpec(int screenMode)
             : base(screenMode)
         {
             // Mode 2 selects the 256-wide sizes; any other value uses the 200-wide sizes. Both
             // branches must set all seven properties, because an unset int property stays 0.
-            if (screenMode == 2)
+            if (screenMode == (int)ScreenModeEnum.ScreenMode256x64)
             {
                 ModeLabelWidth = Screen256X64.ModeLabelWidth;
                 ModeListWidth = Screen256X64.ModeListWidth;

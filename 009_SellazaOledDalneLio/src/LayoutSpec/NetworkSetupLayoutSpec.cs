@@ -1,4 +1,5 @@
 using Sellaza.OledDalneLio.Constants;
+using Sellaza.OledDalneLio.Enums;
 
 // ReSharper disable once CheckNamespace
 namespace Sellaza.OledDalneLio.LayoutSpec
@@ -56,14 +57,14 @@ namespace Sellaza.OledDalneLio.LayoutSpec
         /// <summary>
         /// constructor
         /// </summary>
-        /// <param name="screenMode">256*jobNumber or 200*jobNumber</param>
+        /// <param name="screenMode">256*64 or 200*64</param>
         public NetworkSetupLayoutSpec(int screenMode)
             : base(screenMode)
         {
             // Mode 2 selects the 256-wide sizes and every other value the 200-wide ones. Each
             // branch has to assign all nine properties, because any property it skips stays 0 and
             // that control would be drawn with no width or height.
-            if (screenMode == 2)
+            if (screenMode == (int)ScreenModeEnum.ScreenMode256x64)
             {
                 NetworkLabelWidth = Screen256X64.NetworkLabelWidth;
                 NetworkSubLabelWidth = Screen256X64.NetworkSubLabelWidth;

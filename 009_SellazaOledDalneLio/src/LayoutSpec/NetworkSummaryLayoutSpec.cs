@@ -1,4 +1,5 @@
 using Sellaza.OledDalneLio.Constants;
+using Sellaza.OledDalneLio.Enums;
 
 // ReSharper disable once CheckNamespace
 namespace Sellaza.OledDalneLio.LayoutSpec
@@ -31,12 +32,12 @@ namespace Sellaza.OledDalneLio.LayoutSpec
         /// <summary>
         /// constructor
         /// </summary>
-        /// <param name="screenMode">256*jobNumber or 200*jobNumber</param>
+        /// <param name="screenMode">256*64 or 200*64</param>
         public NetworkSummaryLayoutSpec(int screenMode)
             : base(screenMode)
         {
             // Mode 2 selects the 256-wide sizes; any other mode uses the 200-wide table.
-            if (screenMode == 2)
+            if (screenMode == (int)ScreenModeEnum.ScreenMode256x64)
             {
                 NetworkSummaryLabelWidth = Screen256X64.NetworkSummaryLabelWidth;
                 NetworkSummaryValueLabelWidth = Screen256X64.NetworkSummaryValueLabelWidth;

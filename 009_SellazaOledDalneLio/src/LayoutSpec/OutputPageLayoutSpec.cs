@@ -1,4 +1,5 @@
 using Sellaza.OledDalneLio.Constants;
+using Sellaza.OledDalneLio.Enums;
 
 // ReSharper disable once CheckNamespace
 namespace Sellaza.OledDalneLio.LayoutSpec
@@ -66,13 +67,13 @@ namespace Sellaza.OledDalneLio.LayoutSpec
         /// <summary>
         /// constructor
         /// </summary>
-        /// <param name="screenMode">256*jobNumber or 200*jobNumber</param>
+        /// <param name="screenMode">256*64 or 200*64</param>
         public OutputPageLayoutSpec(int screenMode)
             : base(screenMode)
         {
             // Mode 2 selects the 256-wide sizes and every other value the 200-wide ones. All
             // eleven properties are set in both branches; a property left out would stay 0.
-            if (screenMode == 2)
+            if (screenMode == (int)ScreenModeEnum.ScreenMode256x64)
             {
                 OutputLabelWidth = Screen256X64.OutputLabelWidth;
                 OutputButtonWidth = Screen256X64.OutputButtonWidth;

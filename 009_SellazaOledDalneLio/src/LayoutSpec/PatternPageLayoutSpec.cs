@@ -1,4 +1,5 @@
 using Sellaza.OledDalneLio.Constants;
+using Sellaza.OledDalneLio.Enums;
 
 // ReSharper disable once CheckNamespace
 namespace Sellaza.OledDalneLio.LayoutSpec
@@ -36,13 +37,13 @@ namespace Sellaza.OledDalneLio.LayoutSpec
         /// <summary>
         /// constructor
         /// </summary>
-        /// <param name="screenMode">256*jobNumber or 200*jobNumber</param>
+        /// <param name="screenMode">256*64 or 200*64</param>
         public PatternPageLayoutSpec(int screenMode)
             : base(screenMode)
         {
             // Mode 2 picks the 256-wide sizes; any other mode, including unexpected values, gets
             // the 200-wide sizes.
-            if (screenMode == 2)
+            if (screenMode == (int)ScreenModeEnum.ScreenMode256x64)
             {
                 PatternLabelWidth = Screen256X64.PatternLabelWidth;
                 PatternButtonWidth = Screen256X64.PatternButtonWidth;

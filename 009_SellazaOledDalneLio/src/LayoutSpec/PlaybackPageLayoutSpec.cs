@@ -1,4 +1,5 @@
 using Sellaza.OledDalneLio.Constants;
+using Sellaza.OledDalneLio.Enums;
 
 // ReSharper disable once CheckNamespace
 namespace Sellaza.OledDalneLio.LayoutSpec
@@ -36,12 +37,12 @@ namespace Sellaza.OledDalneLio.LayoutSpec
         /// <summary>
         /// constructor
         /// </summary>
-        /// <param name="screenMode">256*jobNumber or 200*jobNumber</param>
+        /// <param name="screenMode">256*64 or 200*64</param>
         public PlaybackPageLayoutSpec(int screenMode)
             : base(screenMode)
         {
             // Mode 2 picks the 256-wide sizes; every other mode value uses the 200-wide sizes.
-            if (screenMode == 2)
+            if (screenMode == (int)ScreenModeEnum.ScreenMode256x64)
             {
                 // The constants are spelled PlayBack while the properties here are spelled
                 // Playback.

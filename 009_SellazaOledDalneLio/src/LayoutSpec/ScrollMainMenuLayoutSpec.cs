@@ -1,4 +1,5 @@
 using Sellaza.OledDalneLio.Constants;
+using Sellaza.OledDalneLio.Enums;
 
 // ReSharper disable once CheckNamespace
 namespace Sellaza.OledDalneLio.LayoutSpec
@@ -21,13 +22,13 @@ namespace Sellaza.OledDalneLio.LayoutSpec
         /// <summary>
         /// constructor
         /// </summary>
-        /// <param name="screenMode">256*jobNumber or 200*jobNumber</param>
+        /// <param name="screenMode">256*64 or 200*64</param>
         public ScrollMainMenuLayoutSpec(int screenMode)
             : base(screenMode)
         {
             // Mode 2 selects the 256-wide main menu sizes; any other value selects the 200-wide
             // sizes.
-            if (screenMode == 2)
+            if (screenMode == (int)ScreenModeEnum.ScreenMode256x64)
             {
                 MainMenuButtonWidth = Screen256X64.ScrollMainMenuButtonWidth;
                 // The margin is the same ButtonMargin constant used by the other menu layouts, so

@@ -1,4 +1,5 @@
 using Sellaza.OledDalneLio.Constants;
+using Sellaza.OledDalneLio.Enums;
 
 // ReSharper disable once CheckNamespace
 namespace Sellaza.OledDalneLio.LayoutSpec
@@ -21,12 +22,12 @@ namespace Sellaza.OledDalneLio.LayoutSpec
         /// <summary>
         /// constructor
         /// </summary>
-        /// <param name="screenMode">256*jobNumber or 200*jobNumber</param>
+        /// <param name="screenMode">256*64 or 200*64</param>
         public ScrollMenuLayoutSpec(int screenMode)
             : base(screenMode)
         {
             // Mode 2 selects the 256-wide sizes; all other values fall back to the 200-wide sizes.
-            if (screenMode == 2)
+            if (screenMode == (int)ScreenModeEnum.ScreenMode256x64)
             {
                 MenuButtonWidth = Screen256X64.ScrollMenuButtonWidth;
                 // The property is named MainMenuButtonMargin but takes the shared ButtonMargin

@@ -1,4 +1,5 @@
 using Sellaza.OledDalneLio.Constants;
+using Sellaza.OledDalneLio.Enums;
 
 // ReSharper disable once CheckNamespace
 namespace Sellaza.OledDalneLio.LayoutSpec
@@ -21,12 +22,12 @@ namespace Sellaza.OledDalneLio.LayoutSpec
         /// <summary>
         /// constructor
         /// </summary>
-        /// <param name="screenMode">256*jobNumber or 200*jobNumber</param>
+        /// <param name="screenMode">256*64 or 200*64</param>
         public StatusPageLayoutSpec(int screenMode)
             : base(screenMode)
         {
             // Mode 2 selects the 256-wide status sizes; any other mode uses the 200-wide ones.
-            if (screenMode == 2)
+            if (screenMode == (int)ScreenModeEnum.ScreenMode256x64)
             {
                 StatusPageLabelWidth = Screen256X64.StatusPageLabelWidth;
                 // The font size is chosen per screen width together with the label width, so the

@@ -60,7 +60,7 @@ namespace Sellaza.OledDalneLio.Pages
         /// <summary>True where Controls[0] is the back button drawn in the top left corner.</summary>
         protected virtual bool IsBackButton => true;
 
-        protected int ScreenMode => _spec.ScreenWidth == 256 ? 2 : 1;
+        protected int ScreenMode => _spec.ScreenWidth == Screen256X64.ScreenWidth ? (int)ScreenModeEnum.ScreenMode256x64 : (int)ScreenModeEnum.ScreenMode200x64;
 
         protected abstract void PaintBody(Graphics g, Pen pen, Font font, StringFormat format);
 

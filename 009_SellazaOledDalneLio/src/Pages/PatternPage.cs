@@ -22,8 +22,7 @@ namespace Sellaza.OledDalneLio.Pages
             : this(new PatternPageLayoutSpec(screenMode), name)
         {
             _provider = provider;
-            var patterns = provider.GetPatterns();
-            _patterns = new PbList(patterns, () => provider.CurrPattern = _patterns.ValueText);
+            _patterns = new PbList(provider.GetPatterns(), () => provider.CurrPattern = _patterns.ValueText);
             Controls = new IControlable[] { new PbButton("", back), _patterns, new PbButton("", () => provider.SavePattern(provider.CurrPattern)) };
             ResetPage();
         }

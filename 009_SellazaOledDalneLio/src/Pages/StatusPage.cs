@@ -6,6 +6,7 @@ namespace Sellaza.OledDalneLio.Pages {
     using Controls;
     using Constants;
     using Interfaces;
+    using Enums;
 
     /// <summary>
     /// Status page showing network, host, output and disk information.
@@ -130,10 +131,10 @@ namespace Sellaza.OledDalneLio.Pages {
             // In mosaic mode the four output slots show one combined resolution instead of one
             // line per port.
             if (_provider.IsMosaic()) {
-                _pbLabel[5].ValueText = "All Output";
-                _pbLabel[6].ValueText = _provider.GetCurrOutputInfo().Resolution;
-                _pbLabel[7].ValueText = "In Mosaic Mode";
-                _pbLabel[8].ValueText = "";
+                _pbLabel[(int)SatusPageEnum.OutPut1].ValueText = "All Output";
+                _pbLabel[(int)SatusPageEnum.OutPut2].ValueText = _provider.GetCurrOutputInfo().Resolution;
+                _pbLabel[(int)SatusPageEnum.OutPut3].ValueText = "In Mosaic Mode";
+                _pbLabel[(int)SatusPageEnum.OutPut4].ValueText = "";
             } else {
                 for (var i = 5; i < 9; i++) {
                     // Maps label slots 5 to 8 onto outputs 0 to 3, shown as Out1 to Out4.
@@ -141,7 +142,7 @@ namespace Sellaza.OledDalneLio.Pages {
                 }
             }
             _pbLabel[4].ValueText = _provider.GetHostName();
-            _pbLabel[9].ValueText = "Disk:" + _provider.GetDiskSize() + "GB";
+            _pbLabel[(int)SatusPageEnum.DiskSize].ValueText = "Disk:" + _provider.GetDiskSize() + "GB";
         }
 
         /// <summary>

@@ -200,8 +200,7 @@ namespace Sellaza.OledDalneLio.Pages.PageManagers {
         /// </summary>
         /// <returns><c>true</c>, if pressed was backed, <c>false</c> otherwise.</returns>
         private bool BackPressed() {
-            var page = CreateModeMenuPage();
-            FocusedPage = page;
+            FocusedPage = CreateModeMenuPage();
             FocusedPage.FocusIndex = FocusIndex;
             return true;
         }

@@ -62,8 +62,7 @@ namespace Sellaza.OledDalneLio.Pages.PageManagers {
             _networkConfig = config;
             _backHandler = backHandler;
             _saveHandler = saveHandler;
-            var page = CreateNetworkMenuPage();
-            FocusedPage = page;
+            FocusedPage = CreateNetworkMenuPage();
         }
 
         /// <summary>
@@ -175,10 +174,10 @@ namespace Sellaza.OledDalneLio.Pages.PageManagers {
             // Reads from the buffer rather than from _ip, so edits made earlier to other octets
             // are kept.
             _ip = _currentsessionInfo.Ipaddress;
-            var ipoptions = _ip.ToString().Split('.');
-            ipoptions[index] = list.ValueText;
+            var octets = _ip.ToString().Split('.');
+            octets[index] = list.ValueText;
             // IPAddress.Parse throws if the chosen value is not a valid octet.
-            _ip = IPAddress.Parse(ipoptions[0] + "." + ipoptions[1] + "." + ipoptions[2] + "." + ipoptions[3]);
+            _ip = IPAddress.Parse(octets[0] + "." + octets[1] + "." + octets[2] + "." + octets[3]);
             _currentsessionInfo.Ipaddress = _ip;
         }
         /// <summary>

@@ -52,8 +52,7 @@ namespace Sellaza.OledDalneLio.Pages.PageManagers {
             _backHandler = backHandler;
             _saveHandler = saveHandler;
             _resetHandler = resetHandeler;
-            var page = CreateOutputMenuPage();
-            FocusedPage = page;
+            FocusedPage = CreateOutputMenuPage();
         }
         /// <summary>
         /// Creates the output menu page.
@@ -110,8 +109,7 @@ namespace Sellaza.OledDalneLio.Pages.PageManagers {
         /// </summary>
         /// <returns><c>true</c>, if put setup pressed was outed, <c>false</c> otherwise.</returns>
         private bool OutPutSetupPressed() {
-            var page = CreateOutputSetupPage();
-            FocusedPage = page;
+            FocusedPage = CreateOutputSetupPage();
             return true;
         }
         /// <summary>
@@ -119,8 +117,7 @@ namespace Sellaza.OledDalneLio.Pages.PageManagers {
         /// </summary>
         /// <returns><c>true</c>, if pressed was backed, <c>false</c> otherwise.</returns>
         private bool BackPressed() {
-            var page = CreateOutputMenuPage();
-            FocusedPage = page;
+            FocusedPage = CreateOutputMenuPage();
             return true;
         }
         /// <summary>
