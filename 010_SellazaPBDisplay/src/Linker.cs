@@ -2,6 +2,7 @@ using System;
 using Sellaza.Device.Coousb;
 using Sellaza.Device.Coousb.Device;
 using Sellaza.DisplayConfig;
+using Sellaza.OledDalneLio.Enums;
 using Sellaza.OledDalneLio.Pages;
 using Sellaza.OledDalneLio.Pages.PageManagers;
 using Sellaza.OledDalneLio.SysConfigInterface;
@@ -103,7 +104,7 @@ namespace Sellaza.PBDisplay
 
             // Display type 2 is the 256x64 panel; the splash is drawn 200 pixels wide at x 28 on a
             // 256x64 canvas, centring it with 28 pixels of margin on each side.
-            if (Devicemanager.DisplayDevice.DisplayType == 2)
+            if (Devicemanager.DisplayDevice.DisplayType == (int)ScreenModeEnum.ScreenMode256x64)
             {
                 //变换图片的尺寸
                 var newBitmap = new Bitmap(256, 64);
@@ -126,7 +127,7 @@ namespace Sellaza.PBDisplay
             var img = new Bitmap(Resources.pb_system_shutdown);
 
             // Same 256x64 centring as the splash screen: 200 pixels wide at x 28.
-            if (Devicemanager.DisplayDevice.DisplayType == 2)
+            if (Devicemanager.DisplayDevice.DisplayType == (int)ScreenModeEnum.ScreenMode256x64)
             {
                 //变换图片的尺寸
                 var newBitmap = new Bitmap(256, 64);
@@ -189,12 +190,10 @@ namespace Sellaza.PBDisplay
 
                 using (var image = PageManager.FocusedPage.Paint())
                 {
-                    var temp = stopWatch.ElapsedMilliseconds;
-                    _log.Trace("PaintTime {0}", temp);
+                    _log.Trace("PaintTime {0}", stopWatch.ElapsedMilliseconds);
                     stopWatch.Restart();
                     Devicemanager.DisplayDevice.DrawOnScreen(image);
-                    temp = stopWatch.ElapsedMilliseconds;
-                    _log.Trace("Drawtime {0}", temp);
+                    _log.Trace("Drawtime {0}", stopWatch.ElapsedMilliseconds);
                 }
             }
         }
