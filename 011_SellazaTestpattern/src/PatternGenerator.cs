@@ -27,8 +27,7 @@ namespace Sellaza.Testpattern
         /// <summary>Generates testpattern according to parameters</summary>
         public static Bitmap Generate(int width, int height, PatternKind kind)
         {
-            var g = new PatternGenerator(width, height);
-            return g.Generate(kind);
+            return new PatternGenerator(width, height).Generate(kind);
         }
 
         /// <summary>Generates pattern containig all given screens</summary>
@@ -51,8 +50,7 @@ namespace Sellaza.Testpattern
 
             foreach (var screen in screens)
             {
-                var pg = new PatternGenerator(screen.Width, screen.Height);
-                var screenMap = pg.Generate(kind);
+                var screenMap = new PatternGenerator(screen.Width, screen.Height).Generate(kind);
                 g.DrawImageUnscaled(screenMap, screen.X - minX, screen.Y - minY, screen.Width, screen.Height);
                 screenMap.Dispose();
                 // Each screen's bitmap is full size. Finalizing and collecting here releases
@@ -256,29 +254,29 @@ namespace Sellaza.Testpattern
             g.InterpolationMode = mode;
         }
 
-        private void DrawCenterCircles(Graphics g, Pen c)
+        private void DrawCenterCircles(Graphics g, Pen pen)
         {
-            g.DrawEllipse(c, _info.Center100Rect);
-            g.DrawEllipse(c, _info.Center66Rect);
-            g.DrawEllipse(c, _info.Center33Rect);
+            g.DrawEllipse(pen, _info.Center100Rect);
+            g.DrawEllipse(pen, _info.Center66Rect);
+            g.DrawEllipse(pen, _info.Center33Rect);
         }
 
-        private void DrawCenterCross(Graphics g, Pen c)
+        private void DrawCenterCross(Graphics g, Pen pen)
         {
             // With an even size the true centre falls between pixels Width / 2 - 1 and Width / 2,
             // so thin pens draw both.
-            if (c.Width <= 1f)
+            if (pen.Width <= 1f)
             {
                 // little hack to make single pixel lines look brighter
-                g.DrawLine(c, _info.Width / 2 - 1, 0, _info.Width / 2 - 1, _info.Height);
-                g.DrawLine(c, _info.Width / 2, 0, _info.Width / 2, _info.Height);
-                g.DrawLine(c, 0, _info.Height / 2 - 1, _info.Width, _info.Height / 2 - 1);
-                g.DrawLine(c, 0, _info.Height / 2, _info.Width, _info.Height / 2);
+                g.DrawLine(pen, _info.Width / 2 - 1, 0, _info.Width / 2 - 1, _info.Height);
+                g.DrawLine(pen, _info.Width / 2, 0, _info.Width / 2, _info.Height);
+                g.DrawLine(pen, 0, _info.Height / 2 - 1, _info.Width, _info.Height / 2 - 1);
+                g.DrawLine(pen, 0, _info.Height / 2, _info.Width, _info.Height / 2);
             }
             else
             {
-                g.DrawLine(c, _info.Width / 2, 0, _info.Width / 2, _info.Height);
-                g.DrawLine(c, 0, _info.Height / 2, _info.Width, _info.Height / 2);
+                g.DrawLine(pen, _info.Width / 2, 0, _info.Width / 2, _info.Height);
+                g.DrawLine(pen, 0, _info.Height / 2, _info.Width, _info.Height / 2);
             }
         }
 
@@ -309,8 +307,8 @@ namespace Sellaza.Testpattern
 
             // For height 1080: hInner is 16, the top block row starts at 376 and is 148 high, and
             // the bottom row starts at 556.
-            var oy1 = _info.Height / 3 + hInner;
-            var oy2 = _info.Height / 2 + hInner;
+            var topBlockY = _info.Height / 3 + hInner;
+            var bottomBlockY = _info.Height / 2 + hInner;
 
             var wBlock = _info.Width / 8 - 2 * wInner;
             var hBlock = _info.Height / 6 - 2 * hInner;
@@ -320,18 +318,18 @@ namespace Sellaza.Testpattern
             {
                 // The top blocks step in 8s from 56 down to 0 on black. Near-black levels stay
                 // distinguishable only when they are reproduced.
-                var s = (7 - i) * 8;
-                var shade = new SolidBrush(Color.FromArgb(255, s, s, s));
-                g.FillRectangle(shade, new Rectangle(barWidth * i + wInner, oy1, wBlock, hBlock));
+                var gray = (7 - i) * 8;
+                var shade = new SolidBrush(Color.FromArgb(255, gray, gray, gray));
+                g.FillRectangle(shade, new Rectangle(barWidth * i + wInner, topBlockY, wBlock, hBlock));
             }
 
             g.FillRectangle(Brushes.White, _info.MiddleTwoBarsBottom);
             for (int i = 0; i < 8; i++)
             {
                 // The bottom blocks mirror the top ones, stepping from 199 up to 255 on white.
-                var s = 255 - (7 - i) * 8;
-                var shade = new SolidBrush(Color.FromArgb(255, s, s, s));
-                g.FillRectangle(shade, new Rectangle(barWidth * i + wInner, oy2, wBlock, hBlock));
+                var gray = 255 - (7 - i) * 8;
+                var shade = new SolidBrush(Color.FromArgb(255, gray, gray, gray));
+                g.FillRectangle(shade, new Rectangle(barWidth * i + wInner, bottomBlockY, wBlock, hBlock));
             }
         }
 
@@ -340,19 +338,19 @@ namespace Sellaza.Testpattern
             var x = 0;
             var colorWidth = _info.Width / 8;
             var gap = _info.Height / 6;
-            var y2 = _info.Height / 2;
+            var bottomBarY = _info.Height / 2;
             var h = _info.Height / 3;
             foreach (var c in ColorBarColors)
             {
                 // top bar, white to colored
-                var brush1 = new LinearGradientBrush(new Point(x, gap - 1), new Point(x, gap + h + 1), Color.White, c);
+                var topBrush = new LinearGradientBrush(new Point(x, gap - 1), new Point(x, gap + h + 1), Color.White, c);
                 // This bar is one row taller than h, so it meets the bottom bar even when Height
                 // is not a multiple of 6. Any overlap is overdrawn by the bottom bar.
-                g.FillRectangle(brush1, new Rectangle(x, gap, colorWidth, h + 1));
+                g.FillRectangle(topBrush, new Rectangle(x, gap, colorWidth, h + 1));
 
                 // bottom bar, colored to black
-                var brush2 = new LinearGradientBrush(new Point(x, y2 - 1), new Point(x, y2 + h + 1), c, Color.Black);
-                g.FillRectangle(brush2, new Rectangle(x, y2, colorWidth, h));
+                var bottomBrush = new LinearGradientBrush(new Point(x, bottomBarY - 1), new Point(x, bottomBarY + h + 1), c, Color.Black);
+                g.FillRectangle(bottomBrush, new Rectangle(x, bottomBarY, colorWidth, h));
 
                 x += colorWidth;
             }
@@ -375,19 +373,19 @@ namespace Sellaza.Testpattern
             });
         }
 
-        private void DrawCornerCircles(Graphics g, Pen c)
+        private void DrawCornerCircles(Graphics g, Pen pen)
         {
-            g.DrawEllipse(c, _info.CornerTlRect);
-            g.DrawEllipse(c, _info.CornerTrRect);
-            g.DrawEllipse(c, _info.CornerBlRect);
-            g.DrawEllipse(c, _info.CornerBrRect);
+            g.DrawEllipse(pen, _info.CornerTlRect);
+            g.DrawEllipse(pen, _info.CornerTrRect);
+            g.DrawEllipse(pen, _info.CornerBlRect);
+            g.DrawEllipse(pen, _info.CornerBrRect);
         }
 
-        private void DrawDiagonalCross(Graphics g, Pen c)
+        private void DrawDiagonalCross(Graphics g, Pen pen)
         {
             // Also ends at Width - 1 and Height - 1, so both lines run exactly corner to corner.
-            g.DrawLine(c, 0, 0, _info.Width - 1, _info.Height - 1);
-            g.DrawLine(c, 0, _info.Height - 1, _info.Width - 1, 0);
+            g.DrawLine(pen, 0, 0, _info.Width - 1, _info.Height - 1);
+            g.DrawLine(pen, 0, _info.Height - 1, _info.Width - 1, 0);
         }
 
         private void DrawGrayscale(Graphics g)
@@ -403,60 +401,59 @@ namespace Sellaza.Testpattern
             var barHeight = _info.Height / 3 * 2;
 
             var index = 0;
-            foreach (var gs in GrayscaleShades)
+            foreach (var gray in GrayscaleShades)
             {
                 var bar = new Rectangle(index * barWidth, y, barWidth, barHeight);
-                var shade = new SolidBrush(Color.FromArgb(255, gs, gs, gs));
+                var shade = new SolidBrush(Color.FromArgb(255, gray, gray, gray));
                 g.FillRectangle(shade, bar);
                 index++;
             }
         }
 
-        private void DrawGrid(Graphics g, Pen c, int boxSize)
+        private void DrawGrid(Graphics g, Pen pen, int boxSize)
         {
             foreach (GridRect r in GetGridRects(boxSize, true))
             {
-                g.DrawRectangle(c, r.Rect);
+                g.DrawRectangle(pen, r.Rect);
             }
         }
 
-        private void DrawOutline(Graphics g, Pen c)
+        private void DrawOutline(Graphics g, Pen pen)
         {
-            g.DrawRectangle(c, _info.FullRect);
+            g.DrawRectangle(pen, _info.FullRect);
         }
 
         private void DrawPhase(Graphics g, int boxSize)
         {
-            var psl = PhasePatterns.Length;
-            var sx = 6;
-            var sy = 4;
+            var columns = 6;
+            var rows = 4;
             // Only boxes whose midpoint lies between 5% and 95% across and between 10% and 90%
             // down get a texture. The row whose midpoint rounds to 0.5 is skipped, which keeps the
             // centre line free.
             foreach (var gRect in GetGridRects(boxSize, false).Where(r => r.X > 0.05 && r.X < 0.95 && r.Y > 0.1 && r.Y < 0.9 && Math.Round(r.Y, 1) != 0.5))
             {
-                var gx = (int)Math.Floor(gRect.X * sx);
-                var gy = (int)Math.Floor(gRect.Y * sy);
+                var column = (int)Math.Floor(gRect.X * columns);
+                var row = (int)Math.Floor(gRect.Y * rows);
                 // The screen is split into 6 by 4 regions, and the 12 patterns repeat twice over
-                // them. A midpoint at (0.4, 0.3) gives gx 2 and gy 1, so index (2 + 6) % 12 = 8.
-                var idx = (gx + sx * gy) % psl;
+                // them. A midpoint at (0.4, 0.3) gives column 2 and row 1, so index (2 + 6) % 12 = 8.
+                var idx = (column + columns * row) % PhasePatterns.Length;
                 var pattern = PhasePatterns[idx];
                 var texture = new TextureBrush(pattern, WrapMode.Tile, new Rectangle(0, 0, pattern.Width, pattern.Height));
                 g.FillRectangle(texture, gRect.Rect);
             }
         }
 
-        private void DrawResolution(Graphics g, Rectangle r, Brush c, Brush bg = null)
+        private void DrawResolution(Graphics g, Rectangle r, Brush textBrush, Brush bg = null)
         {
-            DrawText(g, r, _info.Width + " x " + _info.Height + " PIXEL", c, bg);
+            DrawText(g, r, _info.Width + " x " + _info.Height + " PIXEL", textBrush, bg);
         }
 
-        private void DrawResolutionShadow(Graphics g, Rectangle r, Brush c, Brush bg)
+        private void DrawResolutionShadow(Graphics g, Rectangle r, Brush textBrush, Brush bg)
         {
-            DrawTextShadow(g, r, _info.Width + " x " + _info.Height + " PIXEL", c, bg);
+            DrawTextShadow(g, r, _info.Width + " x " + _info.Height + " PIXEL", textBrush, bg);
         }
 
-        private void DrawText(Graphics g, Rectangle r, string text, Brush c, Brush bg = null)
+        private void DrawText(Graphics g, Rectangle r, string text, Brush textBrush, Brush bg = null)
         {
             // Text height is 5% of the image height in pixels, for example 54 pixels at height
             // 1080.
@@ -472,10 +469,10 @@ namespace Sellaza.Testpattern
                 // The background box is centred on r, the same centre the string is drawn around.
                 g.FillRectangle(bg, new Rectangle(r.Left + r.Width / 2 - textSize.Width / 2, r.Top + r.Height / 2 - textSize.Height / 2, textSize.Width, textSize.Height));
             }
-            g.DrawString(text, font, c, r.X + r.Width / 2f, r.Y + r.Height / 2f, format);
+            g.DrawString(text, font, textBrush, r.X + r.Width / 2f, r.Y + r.Height / 2f, format);
         }
 
-        private void DrawTextShadow(Graphics g, Rectangle r, string text, Brush c, Brush bg)
+        private void DrawTextShadow(Graphics g, Rectangle r, string text, Brush textBrush, Brush bg)
         {
             var size = (float)(_info.Height * 0.05);
             var font = new Font(FontFamily.GenericSansSerif, size, GraphicsUnit.Pixel);
@@ -486,7 +483,7 @@ namespace Sellaza.Testpattern
                 // covers it.
                 g.DrawString(text, font, bg, r.X + r.Width / 2f + 2f, r.Y + r.Height / 2f + 2f, format);
             }
-            g.DrawString(text, font, c, r.X + r.Width / 2f, r.Y + r.Height / 2f, format);
+            g.DrawString(text, font, textBrush, r.X + r.Width / 2f, r.Y + r.Height / 2f, format);
         }
 
         private Bitmap GeneratePixelRaster(int level)
@@ -536,7 +533,7 @@ namespace Sellaza.Testpattern
         private IEnumerable<GridRect> GetGridRects(int boxSize, bool reducedRect = false)
         {
             // reduce size on rectangles, when needed to give a better visual result
-            var s = reducedRect ? 1 : 0;
+            var shrink = reducedRect ? 1 : 0;
 
             // Box sizes are in pixels. With reducedRect, each box is drawn one pixel smaller so
             // outlines of neighbours do not double up.
@@ -554,7 +551,7 @@ namespace Sellaza.Testpattern
                     // X and Y are the box midpoint as a fraction of the image size. Boxes that
                     // hang past the left or top edge give values below 0, and boxes past the
                     // bottom give values above 1.
-                    yield return new GridRect((x + halfBoxSize) / (float)_info.Width, (y + halfBoxSize) / (float)_info.Height, new Rectangle(x, y, boxSize - s, boxSize - s));
+                    yield return new GridRect((x + halfBoxSize) / (float)_info.Width, (y + halfBoxSize) / (float)_info.Height, new Rectangle(x, y, boxSize - shrink, boxSize - shrink));
                 }
             }
         }

@@ -96,20 +96,20 @@ namespace Sellaza.Testpattern
             // smallest first.
             int outerFactor = level == 0 ? 1 : PrimeFactors(Height).Take(level).Aggregate((a, b) => a*b);
             List<int> allFactors = PrimeFactors(Height).ToList();
-            int divisorSum = PrimeFactors(Width).Where(i => allFactors.Remove(i)).Reverse().Aggregate((a, b) => a*b);
+            int boxSize = PrimeFactors(Width).Where(i => allFactors.Remove(i)).Reverse().Aggregate((a, b) => a*b);
 
-            int boxSide = Height/12 - 1;
+            int minBoxSide = Height/12 - 1;
 
             // Multiplies in Height-only factors, largest first, until reaching Height/12-1.
             foreach (int factor in ((IEnumerable<int>)allFactors).Reverse())
             {
-                if (divisorSum >= boxSide)
+                if (boxSize >= minBoxSide)
                     break;
                 else
-                    divisorSum = divisorSum*factor;
+                    boxSize = boxSize*factor;
             }
-            divisorSum = divisorSum/outerFactor;
-            return divisorSum;
+            boxSize = boxSize/outerFactor;
+            return boxSize;
         }
 
         /// <summary>
