@@ -81,13 +81,13 @@ Module LCD_coousb
     'Funktion zur Anbindung des Displays
     Public Sub ConnectDisplay()
 
-        Dim err As Int32
+        Dim deviceNumber As Int32
         ' Device numbers 0 to 255 are tried in order, and devices of the wrong type are closed
         ' again. An exception at one number is swallowed so the scan continues. If nothing
         ' matches, myhandle keeps the last value returned.
-        For err = 0 To 255
+        For deviceNumber = 0 To 255
             Try
-                If coousb_open(err, myhandle) Then
+                If coousb_open(deviceNumber, myhandle) Then
                     If coousb_is_display(myhandle) Then
                         Exit For
                     Else : coousb_close(myhandle)
@@ -96,7 +96,7 @@ Module LCD_coousb
             Catch ex As Exception
 
             End Try
-        Next err
+        Next deviceNumber
 
     End Sub
     'Funktion zum zur Trennung des Displays
@@ -217,15 +217,15 @@ Module LCD_coousb
     End Sub
     'Funktion zur Anbindung des SDI Prozessors
     Public Function ConnectSDIProcessor() As Boolean
-        Dim temp As Boolean = False
-        Dim err As Int32
+        Dim found As Boolean = False
+        Dim deviceNumber As Int32
         ' Returns True only when an SDI processor was found; its handle then stays open in
         ' mySDIProcHandle.
-        For err = 0 To 255
+        For deviceNumber = 0 To 255
             Try
-                If coousb_open(err, mySDIProcHandle) Then
+                If coousb_open(deviceNumber, mySDIProcHandle) Then
                     If coousb_is_sdiprozessor(mySDIProcHandle) Then
-                        temp = True
+                        found = True
                         Exit For
                     Else : coousb_close(mySDIProcHandle)
                     End If
@@ -233,27 +233,27 @@ Module LCD_coousb
             Catch ex As Exception
 
             End Try
-        Next err
-        Return temp
+        Next deviceNumber
+        Return found
     End Function
     'Funktion zur Anbindung des SDI Prozessors und Ausgabe der installierten DLL Version
     Public Function CheckConnectSDIProcessor() As Boolean
-        Dim temp As Boolean = False
-        Dim err As Int32
-        Dim tempversion As Int32
+        Dim found As Boolean = False
+        Dim deviceNumber As Int32
+        Dim dllVersion As Int32
         Dim firmwareversion1 As Int32
         Dim firmwareversion2 As Int32
         Dim firmwareversion As String
         Dim devicefirmwareversion As UInt16
-        For err = 0 To 255
+        For deviceNumber = 0 To 255
             Try
-                If coousb_open(err, mySDIProcHandle) Then
+                If coousb_open(deviceNumber, mySDIProcHandle) Then
                     If coousb_is_sdiprozessor(mySDIProcHandle) Then
-                        tempversion = coousb_version()
+                        dllVersion = coousb_version()
                         ' The version word packs major in the high byte and minor in the low byte.
                         ' 515 (&H0203) becomes "2.3".
-                        firmwareversion1 = tempversion \ 256
-                        firmwareversion2 = tempversion Mod 256
+                        firmwareversion1 = dllVersion \ 256
+                        firmwareversion2 = dllVersion Mod 256
                         firmwareversion = firmwareversion1.ToString & "." & firmwareversion2.ToString
                         ' The string is stored in a Double field through implicit conversion.
                         mySDIProcDLLversion = firmwareversion
@@ -265,7 +265,7 @@ Module LCD_coousb
                         ' The handle is closed after reading the versions, so ConnectSDIProcessor
                         ' must run before any register access.
                         coousb_close(mySDIProcHandle)
-                        temp = True
+                        found = True
                         Exit For
                     Else : coousb_close(mySDIProcHandle)
                     End If
@@ -273,18 +273,18 @@ Module LCD_coousb
             Catch ex As Exception
 
             End Try
-        Next err
-        Return temp
+        Next deviceNumber
+        Return found
     End Function
     'Funktion zur Anbindung des DVI Prozessors
     Public Function ConnectDVIProcessor() As Boolean
-        Dim temp As Boolean = False
-        Dim err As Int32
-        For err = 0 To 255
+        Dim found As Boolean = False
+        Dim deviceNumber As Int32
+        For deviceNumber = 0 To 255
             Try
-                If coousb_open(err, myDVIProcHandle) Then
+                If coousb_open(deviceNumber, myDVIProcHandle) Then
                     If coousb_is_dviprozessor(myDVIProcHandle) Then
-                        temp = True
+                        found = True
                         Exit For
                     Else : coousb_close(myDVIProcHandle)
                     End If
@@ -292,25 +292,25 @@ Module LCD_coousb
             Catch ex As Exception
 
             End Try
-        Next err
-        Return temp
+        Next deviceNumber
+        Return found
     End Function
     'Funktion zur Anbinung des DVI Prozessors und Ausgabe der installierten DLL Version
     Public Function CheckConnectDVIProcessor() As Boolean
-        Dim temp As Boolean = False
-        Dim err As Int32
-        Dim tempversion As Int32
+        Dim found As Boolean = False
+        Dim deviceNumber As Int32
+        Dim dllVersion As Int32
         Dim firmwareversion1 As Int32
         Dim firmwareversion2 As Int32
         Dim firmwareversion As String
         Dim devicefirmwareversion As UInt16
-        For err = 0 To 255
+        For deviceNumber = 0 To 255
             Try
-                If coousb_open(err, myDVIProcHandle) Then
+                If coousb_open(deviceNumber, myDVIProcHandle) Then
                     If coousb_is_dviprozessor(myDVIProcHandle) Then
-                        tempversion = coousb_version()
-                        firmwareversion1 = tempversion \ 256
-                        firmwareversion2 = tempversion Mod 256
+                        dllVersion = coousb_version()
+                        firmwareversion1 = dllVersion \ 256
+                        firmwareversion2 = dllVersion Mod 256
                         firmwareversion = firmwareversion1.ToString & "." & firmwareversion2.ToString
                         myDVIProcDLLversion = firmwareversion
                         coousb_device_version(myDVIProcHandle, devicefirmwareversion)
@@ -321,7 +321,7 @@ Module LCD_coousb
                         ' The handle is closed again here; ConnectDVIProcessor must follow before
                         ' any register access.
                         coousb_close(myDVIProcHandle)
-                        temp = True
+                        found = True
                         Exit For
                     Else : coousb_close(myDVIProcHandle)
                     End If
@@ -329,8 +329,8 @@ Module LCD_coousb
             Catch ex As Exception
 
             End Try
-        Next err
-        Return temp
+        Next deviceNumber
+        Return found
     End Function
     'Funktion zum Schreiben des neuen Bildes
     Public Sub WriteImage(ByRef data() As Byte)
@@ -378,9 +378,8 @@ Module LCD_coousb
     End Sub
     Public Sub ReadGenum1StatusRegister()
         Dim regwerte(63) As Byte
-        Dim okok As Boolean
 
-        okok = coousb_dviprozessor_fpgaregister_read(myDVIProcHandle, &H11000, regwerte(0), 64)
+        coousb_dviprozessor_fpgaregister_read(myDVIProcHandle, &H11000, regwerte(0), 64)
 
 
         regwerte(0) = regwerte(0)
@@ -831,13 +830,13 @@ Module LCD_coousb
         End Try
     End Sub
     Public Function ConnectEDIDLink() As Boolean
-        Dim temp As Boolean = False
-        Dim err As Int32
-        For err = 0 To 255
+        Dim found As Boolean = False
+        Dim deviceNumber As Int32
+        For deviceNumber = 0 To 255
             Try
-                If coousb_open(err, myEDIDLinkHandle) Then
+                If coousb_open(deviceNumber, myEDIDLinkHandle) Then
                     If coousb_is_edidlink(myEDIDLinkHandle) Then
-                        temp = True
+                        found = True
                         Exit For
                     Else : coousb_close(myEDIDLinkHandle)
                     End If
@@ -845,24 +844,24 @@ Module LCD_coousb
             Catch ex As Exception
 
             End Try
-        Next err
-        Return temp
+        Next deviceNumber
+        Return found
     End Function
     Public Function CheckConnectEDIDLink() As Boolean
-        Dim temp As Boolean = False
-        Dim err As Int32
-        Dim tempversion As Int32
+        Dim found As Boolean = False
+        Dim deviceNumber As Int32
+        Dim dllVersion As Int32
         Dim firmwareversion1 As Int32
         Dim firmwareversion2 As Int32
         Dim firmwareversion As String
         Dim devicefirmwareversion As UInt16
-        For err = 0 To 255
+        For deviceNumber = 0 To 255
             Try
-                If coousb_open(err, myEDIDLinkHandle) Then
+                If coousb_open(deviceNumber, myEDIDLinkHandle) Then
                     If coousb_is_edidlink(myEDIDLinkHandle) Then
-                        tempversion = coousb_version()
-                        firmwareversion1 = tempversion \ 256
-                        firmwareversion2 = tempversion Mod 256
+                        dllVersion = coousb_version()
+                        firmwareversion1 = dllVersion \ 256
+                        firmwareversion2 = dllVersion Mod 256
                         firmwareversion = firmwareversion1.ToString & "." & firmwareversion2.ToString
                         myEDIDLinkDLLversion = firmwareversion
                         coousb_device_version(myEDIDLinkHandle, devicefirmwareversion)
@@ -873,7 +872,7 @@ Module LCD_coousb
                         ' The handle is closed again here; ConnectEDIDLink must follow before
                         ' reading or writing presets.
                         coousb_close(myEDIDLinkHandle)
-                        temp = True
+                        found = True
                         Exit For
                     Else : coousb_close(myEDIDLinkHandle)
                     End If
@@ -881,8 +880,8 @@ Module LCD_coousb
             Catch ex As Exception
 
             End Try
-        Next err
-        Return temp
+        Next deviceNumber
+        Return found
     End Function
     Public Sub ReadEDIDLink(ByVal PresetNum As Int32, ByRef data() As Byte)
         ' PresetNum is narrowed to UInt16 for the call. Exactly 128 bytes are transferred, so data
@@ -956,33 +955,33 @@ Module LCD_coousb
     End Sub
     Public Sub ReadEdid(ByVal port As Byte, ByRef EDIDBuffer() As Byte)
 
-        Dim temp(255) As Byte
-        Dim tempinp(0) As Byte
-        Dim tempoutp(0) As Byte
+        Dim edidData(255) As Byte
+        Dim statusByte(0) As Byte
+        Dim requestByte(0) As Byte
         Dim state As Byte
 
         ' Only ports 0 to 3 are accepted; any other value returns with EDIDBuffer unchanged.
         If port > 3 Then Exit Sub
 
-        coousb_dviprozessor_fpgaregister_read(myDVIProcHandle, EDIDOUT_STATUS, tempinp(0), 1)
+        coousb_dviprozessor_fpgaregister_read(myDVIProcHandle, EDIDOUT_STATUS, statusByte(0), 1)
         ' Polls for bit &H80 to clear. There is no timeout, so this loop never returns if the bit
         ' stays set.
-        While tempinp(0) And &H80 'Wait until inactive
-            coousb_dviprozessor_fpgaregister_read(myDVIProcHandle, EDIDOUT_STATUS, tempinp(0), 1)
+        While statusByte(0) And &H80 'Wait until inactive
+            coousb_dviprozessor_fpgaregister_read(myDVIProcHandle, EDIDOUT_STATUS, statusByte(0), 1)
         End While
 
         'Send get-request
-        tempoutp(0) = port Or &H80
+        requestByte(0) = port Or &H80
         ' The request byte is the port number with bit &H80 set. Port 2 sends &H82.
-        coousb_dviprozessor_fpgaregister_write(myDVIProcHandle, EDIDOUT_CTRL, tempoutp(0), 1)
+        coousb_dviprozessor_fpgaregister_write(myDVIProcHandle, EDIDOUT_CTRL, requestByte(0), 1)
 
         'Wait until active again
-        coousb_dviprozessor_fpgaregister_read(myDVIProcHandle, EDIDOUT_STATUS, tempinp(0), 1)
-        While tempinp(0) And &H80
-            coousb_dviprozessor_fpgaregister_read(myDVIProcHandle, EDIDOUT_STATUS, tempinp(0), 1)
+        coousb_dviprozessor_fpgaregister_read(myDVIProcHandle, EDIDOUT_STATUS, statusByte(0), 1)
+        While statusByte(0) And &H80
+            coousb_dviprozessor_fpgaregister_read(myDVIProcHandle, EDIDOUT_STATUS, statusByte(0), 1)
         End While
 
-        state = tempinp(0)
+        state = statusByte(0)
         ' Bit &H20 takes priority over &H10. On error, and also when neither bit is set,
         ' EDIDBuffer is left unchanged.
         If state And &H20 Then 'Error?
@@ -991,24 +990,24 @@ Module LCD_coousb
             System.Threading.Thread.Sleep(100)
             ' 256 bytes are read, but only the first 128 are copied. EDIDBuffer must hold at least
             ' 128 bytes.
-            coousb_dviprozessor_fpgaregister_read(myDVIProcHandle, EDIDOUT_DATA, temp(0), 256)
+            coousb_dviprozessor_fpgaregister_read(myDVIProcHandle, EDIDOUT_DATA, edidData(0), 256)
             Dim i As Int32
             For i = 0 To 127
-                EDIDBuffer(i) = temp(i)
+                EDIDBuffer(i) = edidData(i)
             Next
         End If
 
     End Sub
     Public Sub WriteEEProm()
         'Save welnoza eeprom
-        Dim temp(127) As Byte
-        Dim temp2(127) As Byte
+        Dim eepromData(127) As Byte
+        Dim readBack(127) As Byte
 
         ' Only the first byte is set; the other 127 are written as zero.
-        temp(0) = &H21
-        coousb_eeprom_set(myDVIProcHandle, temp(0), 128)
-        ' The read-back into temp2 is neither compared nor returned.
-        coousb_eeprom_get(myDVIProcHandle, temp2(0), 128)
+        eepromData(0) = &H21
+        coousb_eeprom_set(myDVIProcHandle, eepromData(0), 128)
+        ' The read-back into readBack is neither compared nor returned.
+        coousb_eeprom_get(myDVIProcHandle, readBack(0), 128)
 
     End Sub
 End Module
