@@ -94,7 +94,6 @@ Public Class MainProg
         Me.DSkin1.SetRootPathStr(Application.StartupPath & "\Skin")
 
         Me.DSkin1.LoadUIS("PB_Dark_Skin\\" & "PB_Dark_Skin.uis")
-        Dim str As String = My.Computer.Info.OSFullName.ToString
         If My.Computer.Info.OSFullName.ToString.Contains("Windows XP") Then
             Me.DSkin1.UxThemeEmulation(True)
             WindowsVersion = WindowsVersions.WinXP
@@ -301,13 +300,13 @@ Public Class MainProg
         End If
 
         If MenuMode = MenuModes.welnoza Then
-            Dim j As Integer
-            Dim i As Integer
-            j = My.Computer.Screen.Bounds.Width
-            i = My.Computer.Screen.Bounds.Height
+            Dim screenWidth As Integer
+            Dim screenHeight As Integer
+            screenWidth = My.Computer.Screen.Bounds.Width
+            screenHeight = My.Computer.Screen.Bounds.Height
 
             If MySystemQT7EulaAccepted = False Then
-                If j < 1024 Or i < 768 Then
+                If screenWidth < 1024 Or screenHeight < 768 Then
                     QT7Eula.Location = New Point(0, 0)
                 Else
                     QT7Eula.Location = New Point((1024 / 2) - (QT7Eula.Width / 2), (768 / 2) - (QT7Eula.Height / 2))
@@ -316,7 +315,7 @@ Public Class MainProg
             End If
             If MySystemWinEulaAccepted = False Then
                 If WindowsVersion = WindowsVersions.WinXP Then
-                    If j < 1024 Or i < 768 Then
+                    If screenWidth < 1024 Or screenHeight < 768 Then
                         WinXPEula.Location = New Point(0, 0)
                     Else
                         WinXPEula.Location = New Point((1024 / 2) - (WinXPEula.Width / 2), (768 / 2) - (WinXPEula.Height / 2))
@@ -324,7 +323,7 @@ Public Class MainProg
                     WinXPEula.Show()
                 End If
                 If WindowsVersion = WindowsVersions.Win7 Then
-                    If j < 1024 Or i < 768 Then
+                    If screenWidth < 1024 Or screenHeight < 768 Then
                         Win7Eula.Location = New Point(0, 0)
                     Else
                         Win7Eula.Location = New Point((1024 / 2) - (Win7Eula.Width / 2), (768 / 2) - (Win7Eula.Height / 2))
@@ -333,7 +332,7 @@ Public Class MainProg
                 End If
 
                 If WindowsVersion = WindowsVersions.Win8_1 Then
-                    If j < 1024 Or i < 768 Then
+                    If screenWidth < 1024 Or screenHeight < 768 Then
                         Win8_1Eula.Location = New Point(0, 0)
                     Else
                         Win8_1Eula.Location = New Point((1024 / 2) - (Win8_1Eula.Width / 2), (768 / 2) - (Win8_1Eula.Height / 2))
@@ -398,7 +397,6 @@ Public Class MainProg
     End Sub
 
     Private Sub tCheckStates_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tCheckStates.Tick
-        Dim Test As Boolean = True
         LCD_coousb.CheckButtonStates()
 
         Select Case (DalneLio.Menu.btn1State)
@@ -407,7 +405,7 @@ Public Class MainProg
                     Firebtn1()
                     LCD_coousb.btn1switch = False
                 End If
-            Case Test
+            Case True
                 LCD_coousb.btn1switch = True
                 DalneLio.Menu.btn1State = False
         End Select
@@ -418,7 +416,7 @@ Public Class MainProg
                     Firebtn2()
                     LCD_coousb.btn2switch = False
                 End If
-            Case Test
+            Case True
                 LCD_coousb.btn2switch = True
                 DalneLio.Menu.btn2State = False
         End Select
@@ -429,7 +427,7 @@ Public Class MainProg
                     Firebtn3()
                     LCD_coousb.btn3switch = False
                 End If
-            Case Test
+            Case True
                 LCD_coousb.btn3switch = True
                 DalneLio.Menu.btn3State = False
         End Select
@@ -440,7 +438,7 @@ Public Class MainProg
                     Firebtn4()
                     LCD_coousb.btn4switch = False
                 End If
-            Case Test
+            Case True
                 LCD_coousb.btn4switch = True
                 DalneLio.Menu.btn4State = False
 
@@ -664,11 +662,11 @@ Public Class MainProg
 
                 Dim IP As String = msg(19) & "." & msg(18) & "." & msg(17) & "." & msg(16)
 
-                Dim byIPv As Byte() = New Byte(3) {}
-                byIPv(0) = msg(29)
-                byIPv(1) = msg(28)
-                byIPv(2) = msg(27)
-                byIPv(3) = msg(26)
+                Dim smemBytes As Byte() = New Byte(3) {}
+                smemBytes(0) = msg(29)
+                smemBytes(1) = msg(28)
+                smemBytes(2) = msg(27)
+                smemBytes(3) = msg(26)
 
                 Dim byVMEMv As Byte() = New Byte(3) {}
                 byVMEMv(0) = msg(25)
@@ -681,7 +679,7 @@ Public Class MainProg
                 byFv(1) = msg(20)
 
 
-                Dim iIPv As Int32 = BitConverter.ToInt32(byIPv, 0)
+                Dim smem As Int32 = BitConverter.ToInt32(smemBytes, 0)
                 Dim iVMEMv As Int32 = BitConverter.ToInt32(byVMEMv, 0)
                 Dim iFv As Int16 = BitConverter.ToInt16(byFv, 0)
 
@@ -689,13 +687,13 @@ Public Class MainProg
                     CType(PB_HealthIPCol(IP), PB_HeathIPitem).TimeStamp = Now
                     CType(PB_HealthIPCol(IP), PB_HeathIPitem).FPS = iFv
                     CType(PB_HealthIPCol(IP), PB_HeathIPitem).VMem = iVMEMv
-                    CType(PB_HealthIPCol(IP), PB_HeathIPitem).SMem = iIPv
+                    CType(PB_HealthIPCol(IP), PB_HeathIPitem).SMem = smem
                 Else
                     Dim tmpitem As New PB_HeathIPitem                                        ' Add new IP
                     tmpitem.TimeStamp = Now
                     tmpitem.IP = IP
                     tmpitem.VMem = iVMEMv
-                    tmpitem.SMem = iIPv
+                    tmpitem.SMem = smem
                     tmpitem.FPS = iFv
 
                     PB_HealthIPCol.Add(tmpitem, IP)         ' Add IP Adress
@@ -760,11 +758,11 @@ Public Class MainProg
                 End Try
             Case "SetTime"
                 Try
-                    Dim cche() As String
-                    cche = arg.Split(CChar("/"))
+                    Dim fields() As String
+                    fields = arg.Split(CChar("/"))
                     ' The remote sends local time; SetTime takes UTC, as in DateTimeSetupDialog.
-                    Dim d2 As DateTime = New DateTime(CInt(cche(0)), CInt(cche(1)), CInt(cche(2)), CInt(cche(3)), CInt(cche(4)), CInt(cche(5))).ToUniversalTime()
-                    TimeZoneInfo.SetTime(CUShort(d2.Year), CUShort(d2.Month), CUShort(d2.Day), CUShort(d2.Hour), CUShort(d2.Minute), CUShort(d2.Second))
+                    Dim utcTime As DateTime = New DateTime(CInt(fields(0)), CInt(fields(1)), CInt(fields(2)), CInt(fields(3)), CInt(fields(4)), CInt(fields(5))).ToUniversalTime()
+                    TimeZoneInfo.SetTime(CUShort(utcTime.Year), CUShort(utcTime.Month), CUShort(utcTime.Day), CUShort(utcTime.Hour), CUShort(utcTime.Minute), CUShort(utcTime.Second))
                 Catch ex As Exception
 
                 End Try

@@ -1226,15 +1226,15 @@ Module Nvidia
 
     Function RegisterCustomModeWin81(ByVal filename As String) As Boolean
         Try
-            Dim VideoX As RegistryKey
+            Dim videoDeviceMap As RegistryKey
             ' Opening for write under HKLM needs elevated rights. A refused open, a missing key or
             ' entry, or an entry shorter than 24 characters all end in the outer Catch and return
             ' False.
-            VideoX = Registry.LocalMachine.OpenSubKey("HARDWARE\DEVICEMAP\VIDEO", True)
-            Dim s As String = CStr(VideoX.GetValue("\Device\Video0"))
+            videoDeviceMap = Registry.LocalMachine.OpenSubKey("HARDWARE\DEVICEMAP\VIDEO", True)
+            Dim video0Entry As String = CStr(videoDeviceMap.GetValue("\Device\Video0"))
             ' The part of the Video0 entry after its first 24 characters, prefixed with "SYSTEM",
             ' names the HKLM key that receives the value.
-            Dim pathString As String = s.Substring(24)
+            Dim pathString As String = video0Entry.Substring(24)
             Dim MainKey As RegistryKey = Registry.LocalMachine.OpenSubKey("SYSTEM" & pathString, True)
             ' The old value is deleted before the file is read. An empty filename or an unreadable
             ' file therefore leaves no custom mode at all, and the function still returns False.
@@ -1276,10 +1276,10 @@ Module Nvidia
     End Function
     Function DeleteRegistryCustomModeWin81() As Boolean
         Try
-            Dim VideoX As RegistryKey
-            VideoX = Registry.LocalMachine.OpenSubKey("HARDWARE\DEVICEMAP\VIDEO", True)
-            Dim s As String = CStr(VideoX.GetValue("\Device\Video0"))
-            Dim pathString As String = s.Substring(24)
+            Dim videoDeviceMap As RegistryKey
+            videoDeviceMap = Registry.LocalMachine.OpenSubKey("HARDWARE\DEVICEMAP\VIDEO", True)
+            Dim video0Entry As String = CStr(videoDeviceMap.GetValue("\Device\Video0"))
+            Dim pathString As String = video0Entry.Substring(24)
             Dim MainKey As RegistryKey = Registry.LocalMachine.OpenSubKey("SYSTEM" & pathString, True)
             ' DeleteValue throws when the value does not exist, so False means either a failure or
             ' that nothing was stored.
@@ -1298,11 +1298,11 @@ Module Nvidia
     Function RegisterCustomMode(ByVal filename As String) As Boolean
 
         Try
-            Dim VideoX As RegistryKey
+            Dim videoDeviceMap As RegistryKey
 
-            VideoX = Registry.LocalMachine.OpenSubKey("HARDWARE\DEVICEMAP\VIDEO", True)
-            Dim s As String = CStr(VideoX.GetValue("\Device\Video0"))
-            Dim pathString As String = s.Substring(24)
+            videoDeviceMap = Registry.LocalMachine.OpenSubKey("HARDWARE\DEVICEMAP\VIDEO", True)
+            Dim video0Entry As String = CStr(videoDeviceMap.GetValue("\Device\Video0"))
+            Dim pathString As String = video0Entry.Substring(24)
 
             Dim MainKey As RegistryKey = Registry.LocalMachine.OpenSubKey("SYSTEM" & pathString, True)
 
@@ -1354,10 +1354,10 @@ Module Nvidia
         Try
 
 
-            Dim VideoX As RegistryKey
-            VideoX = Registry.LocalMachine.OpenSubKey("HARDWARE\DEVICEMAP\VIDEO", True)
-            Dim s As String = CStr(VideoX.GetValue("\Device\Video0"))
-            Dim pathString As String = s.Substring(24)
+            Dim videoDeviceMap As RegistryKey
+            videoDeviceMap = Registry.LocalMachine.OpenSubKey("HARDWARE\DEVICEMAP\VIDEO", True)
+            Dim video0Entry As String = CStr(videoDeviceMap.GetValue("\Device\Video0"))
+            Dim pathString As String = video0Entry.Substring(24)
             Dim MainKey As RegistryKey = Registry.LocalMachine.OpenSubKey("SYSTEM" & pathString, True)
 
             ' As in DeleteRegistryCustomModeWin81, False also comes back when CUST_MODE was never

@@ -91,23 +91,17 @@ Module Status
                     freespace = My.Computer.FileSystem.GetDriveInfo("C").AvailableFreeSpace
                     ' 9.31322575e-10 is 1/1024^3, so bytes become binary gigabytes: 5,368,709,120
                     ' bytes give 5.00.
-                    Dim fs As Double = freespace * 9.31322575 * 1.0E-10
-                    fs = Math.Round(fs, 2)
-                    DriveSpace = fs
+                    DriveSpace = Math.Round(freespace * 9.31322575 * 1.0E-10, 2)
                 End If
             Else
                 freespace = My.Computer.FileSystem.GetDriveInfo("C").AvailableFreeSpace
-                Dim fs As Double = freespace * 9.31322575 * 1.0E-10
-                fs = Math.Round(fs, 2)
-                DriveSpace = fs
+                DriveSpace = Math.Round(freespace * 9.31322575 * 1.0E-10, 2)
             End If
         Catch ex As Exception
             ' The fallback repeats the drive C query; if that fails too, DriveSpace keeps its value.
             Try
                 freespace = My.Computer.FileSystem.GetDriveInfo("C").AvailableFreeSpace
-                Dim fs As Double = freespace * 9.31322575 * 1.0E-10
-                fs = Math.Round(fs, 2)
-                DriveSpace = fs
+                DriveSpace = Math.Round(freespace * 9.31322575 * 1.0E-10, 2)
             Catch
             End Try
         End Try
@@ -120,21 +114,17 @@ Module Status
         Dim freeToCaller As Long
         Dim Dtot As Double
         Dim rc As Integer
-        Dim tsize As String
-        Dim fspace As String
 
         ' Uses the third output, free bytes of the whole volume, not the per-caller amount. A zero
         ' return means failure and yields -1.
         rc = GetDiskFreeSpaceEx(mDrive, freeToCaller, totsize, freespace)
         If rc Then
-            tsize = Format(freespace, "###,###,##") & " bytes )"
             Dim dSpace As Double = 0
             Dtot = freespace
 
             ' 10,737,418,240 bytes / 1024 / 1024 / 1024 = 10.00.
             dSpace = Dtot / 1024 / 1024 / 1024
             dSpace = Math.Round(dSpace, 2)
-            fspace = Format(dSpace, "###,###,##") & " MB free"
             Return dSpace
         Else
             Return -1
@@ -411,7 +401,6 @@ Module Status
     End Function
 
     Public Sub setNewIp1ConfigByVal(ByVal IP As String, ByVal Mask As String, ByVal isDHCP As Boolean)
-        Dim DHCP As Boolean = True
         ' Leaves without any change while a process with either engine process name is running.
         Dim processlist() As Process = Process.GetProcesses
         For Each process As Process In processlist
@@ -443,7 +432,7 @@ Module Status
                     Shell("cmd.exe /C netsh interface ip set address ""Lan"" static " & IPaddress1(0) & " " & Mask1(0), AppWinStyle.MinimizedFocus)
                 End If
             Else
-                If isDHCP = DHCP Then
+                If isDHCP Then
                     Shell("cmd.exe /C netsh interface ip set address ""Lan"" dhcp", AppWinStyle.MinimizedFocus)
                 End If
             End If
@@ -456,7 +445,6 @@ Module Status
     ''' running-process check.
     ''' </summary>
     Public Sub setNewIp2ConfigByVal(ByVal IP As String, ByVal Mask As String, ByVal isDHCP As Boolean)
-        Dim DHCP As Boolean = True
         Dim Maskarray() As String
 
         Try
@@ -471,7 +459,7 @@ Module Status
                     Shell("cmd.exe /C netsh interface ip set address ""Lan2"" static " & IPaddress2(0) & " " & Mask2(0), AppWinStyle.MinimizedFocus)
                 End If
             Else
-                If isDHCP = DHCP Then
+                If isDHCP Then
                     Shell("cmd.exe /C netsh interface ip set address ""Lan2"" dhcp", AppWinStyle.MinimizedFocus)
                 End If
             End If
@@ -481,11 +469,10 @@ Module Status
     End Sub
 
     ''' <summary>
-    ''' Applies the values stored for slot 1. Case DHCP matches True, so DHCPenabled1 picks the dhcp
+    ''' Applies the values stored for slot 1. DHCPenabled1 picks the dhcp
     ''' or the static form. Mask1(0) is normalised in place.
     ''' </summary>
     Public Sub setNewIpConfig()
-        Dim DHCP As Boolean = True
         Dim Maskarray() As String
         Try
             Select Case DHCPenabled1
@@ -500,7 +487,7 @@ Module Status
                     If IsSafeAddressText(IPaddress1(0)) AndAlso IsSafeAddressText(Mask1(0)) Then
                         Shell("cmd.exe /C netsh interface ip set address ""Lan"" static " & IPaddress1(0) & " " & Mask1(0), AppWinStyle.MinimizedFocus)
                     End If
-                Case DHCP
+                Case True
                     Shell("cmd.exe /C netsh interface ip set address ""Lan"" dhcp", AppWinStyle.MinimizedFocus)
             End Select
         Catch
@@ -511,7 +498,6 @@ Module Status
     ''' Slot-2 counterpart of setNewIpConfig, acting on the adapter named "Lan2".
     ''' </summary>
     Public Sub setNewIpConfig2()
-        Dim DHCP As Boolean = True
         Dim Maskarray() As String
         Try
             Select Case DHCPenabled2
@@ -527,7 +513,7 @@ Module Status
                     If IsSafeAddressText(IPaddress2(0)) AndAlso IsSafeAddressText(Mask2(0)) Then
                         Shell("cmd.exe /C netsh interface ip set address ""Lan2"" static " & IPaddress2(0) & " " & Mask2(0), AppWinStyle.MinimizedFocus)
                     End If
-                Case DHCP
+                Case True
                     Shell("cmd.exe /C netsh interface ip set address ""Lan2"" dhcp", AppWinStyle.MinimizedFocus)
             End Select
         Catch
@@ -1022,7 +1008,7 @@ Module Status
     Public Sub GetIPlist()
         Dim IPAdapter As NetworkAdapter
 
-        Dim str1 As String
+        Dim wmiMac As String
         Dim nicconfigs As System.Net.NetworkInformation.NetworkInterface()
         Try
             nicconfigs = System.Net.NetworkInformation.NetworkInterface.GetAllNetworkInterfaces()
@@ -1061,9 +1047,9 @@ Module Status
         Dim sMac As String
 
         For Each mo As Management.ManagementObject In oMoc
-            str1 = CStr(mo.Item("MacAddress"))
-            If Not str1 Is Nothing Then
-                Dim aryMac() As String = Split(str1, ":")
+            wmiMac = CStr(mo.Item("MacAddress"))
+            If Not wmiMac Is Nothing Then
+                Dim aryMac() As String = Split(wmiMac, ":")
                 Dim sTmp As New Text.StringBuilder
                 For i = 0 To aryMac.Length - 1
                     sTmp.Append(aryMac(i))
@@ -1071,13 +1057,13 @@ Module Status
                 sMac = sTmp.ToString
                 If IPAdapterMacList.Contains(sMac) Then
 
-                    Dim DHCPIsEnabled As Boolean
-                    DHCPIsEnabled = CBool(mo.Item("IPEnabled"))
+                    Dim ipEnabled As Boolean
+                    ipEnabled = CBool(mo.Item("IPEnabled"))
 
 
                     ' Adapters whose IPEnabled is false keep no caption, DHCP flag, address or
                     ' mask.
-                    If Not DHCPIsEnabled Then Continue For
+                    If Not ipEnabled Then Continue For
 
                     DirectCast(IPAdapterMacList.Item(sMac), NetworkAdapter).Caption = CStr(mo.Item("Caption"))
                     DirectCast(IPAdapterMacList.Item(sMac), NetworkAdapter).DHCPEnabled = CBool(mo.Item("DHCPEnabled"))

@@ -42,26 +42,26 @@ Module System_Control
 #End Region
 #Region "ReStart"
     Public Sub System_Restart()
-        Dim PID As IntPtr
-        Dim current As TOKEN_PRIVILEGES
-        Dim pint As Integer
+        Dim processHandle As IntPtr
+        Dim previousState As TOKEN_PRIVILEGES
+        Dim returnLength As Integer
         Dim tp As TOKEN_PRIVILEGES
         Dim hToken As IntPtr
-        Dim tokensid As LUID
+        Dim shutdownLuid As LUID
 
         ' Only the NT platform has process tokens; other platforms call ExitWindowsEx directly.
         Select Case Environment.OSVersion.Platform
             Case PlatformID.Win32NT
-                PID = GetCurrentProcess()
-                OpenProcessToken(PID, &H28, hToken)
-                LookupPrivilegeValue("", "SeShutdownPrivilege", tokensid)
+                processHandle = GetCurrentProcess()
+                OpenProcessToken(processHandle, &H28, hToken)
+                LookupPrivilegeValue("", "SeShutdownPrivilege", shutdownLuid)
                 ' The count must match the single LUID and Attributes pair in the structure.
                 tp.PrivilegeCount = 1
-                tp.Privileges = tokensid
+                tp.Privileges = shutdownLuid
                 tp.Attributes = 2
                 ' The shutdown privilege must be enabled on this token before ExitWindowsEx, or
                 ' Windows refuses the reboot.
-                AdjustTokenPrivileges(hToken, 0, tp, Marshal.SizeOf(current), current, pint)
+                AdjustTokenPrivileges(hToken, 0, tp, Marshal.SizeOf(previousState), previousState, returnLength)
                 ExitWindowsEx(EWX_FORCE Or EWX_REBOOT, &HFFFF)
 
             Case Else
@@ -71,24 +71,24 @@ Module System_Control
 #End Region
 #Region "Shut Down"
     Public Sub System_ShutDown()
-        Dim PID As IntPtr
-        Dim current As TOKEN_PRIVILEGES
-        Dim pint As Integer
+        Dim processHandle As IntPtr
+        Dim previousState As TOKEN_PRIVILEGES
+        Dim returnLength As Integer
         Dim tp As TOKEN_PRIVILEGES
         Dim hToken As IntPtr
-        Dim tokensid As LUID
+        Dim shutdownLuid As LUID
 
         Select Case Environment.OSVersion.Platform
             Case PlatformID.Win32NT
-                PID = GetCurrentProcess()
-                OpenProcessToken(PID, &H28, hToken)
-                LookupPrivilegeValue("", "SeShutdownPrivilege", tokensid)
+                processHandle = GetCurrentProcess()
+                OpenProcessToken(processHandle, &H28, hToken)
+                LookupPrivilegeValue("", "SeShutdownPrivilege", shutdownLuid)
                 tp.PrivilegeCount = 1
-                tp.Privileges = tokensid
+                tp.Privileges = shutdownLuid
                 tp.Attributes = 2
                 ' Same token steps as System_Restart; only the flags passed to ExitWindowsEx
                 ' differ.
-                AdjustTokenPrivileges(hToken, 0, tp, Marshal.SizeOf(current), current, pint)
+                AdjustTokenPrivileges(hToken, 0, tp, Marshal.SizeOf(previousState), previousState, returnLength)
                 ExitWindowsEx(EWX_FORCE Or EWX_SHUTDOWN, &HFFFF)
             Case Else
 

@@ -17,9 +17,8 @@ Public Class TestPatternDisplay
 
 
     Sub SetAsBottomMost()
-        ' IntPtr(1) sends the window to the bottom of the Z order; flags 1 Or 2 Or 16 equal
-        ' SWP_NOSIZE, SWP_NOMOVE and SWP_NOACTIVATE.
-        SetWindowPos(Me.Handle, New IntPtr(1), 0, 0, 0, 0, 1 Or 2 Or 16)
+        ' IntPtr(1) sends the window to the bottom of the Z order.
+        SetWindowPos(Me.Handle, New IntPtr(1), 0, 0, 0, 0, SWP_NOSIZE Or SWP_NOMOVE Or SWP_NOACTIVATE)
     End Sub
 
     Private m_Pattern As Bitmap 'the bitmap used for drawing the pattern

@@ -59,13 +59,13 @@ Module UDPSender
             m_PBMode = GetCurrentPBMode()
             strDiscSpace = DriveSpace.ToString(Globalization.CultureInfo.InvariantCulture) & " GB"
 
-            Dim gg7 = Microsoft.DirectX.Direct3D.Manager.Adapters
-            Dim dadapter As Microsoft.DirectX.Direct3D.AdapterDetails = gg7(0)
-            Dim aInfo As Microsoft.DirectX.Direct3D.AdapterInformation = dadapter.Information
-            Dim m7g As String = aInfo.Description
-            m7g = m7g.Replace("(", "[")
-            m7g = m7g.Replace(")", "]")
-            m7g = m7g.Replace(",", " ")
+            Dim adapters = Microsoft.DirectX.Direct3D.Manager.Adapters
+            Dim adapter As Microsoft.DirectX.Direct3D.AdapterDetails = adapters(0)
+            Dim aInfo As Microsoft.DirectX.Direct3D.AdapterInformation = adapter.Information
+            Dim gpuName As String = aInfo.Description
+            gpuName = gpuName.Replace("(", "[")
+            gpuName = gpuName.Replace(")", "]")
+            gpuName = gpuName.Replace(",", " ")
             Dim macadd1 As String = FormatMacAddress(MacAddress1)
             Dim macadd2 As String = FormatMacAddress(MacAddress2)
             Dim macadd3 As String = FormatMacAddress(MacAddress3)
@@ -82,7 +82,7 @@ Module UDPSender
                 _out2 = Nvidia.Out2Res
             End If
             _outMode = GetOutputInfo.OutMode
-            m_message = "(PBRemoting," & DNSHostName & "," & IPaddress1(0) & "," & macadd1 & "," & IPaddress2(0) & "," & macadd2 & "," & _out1 & "," & _out2 & "," & Nvidia.Out2Enabled & "," & m_PBMode & "," & m7g & "," & FTPServerStarted() & "," & strOS & "," & strDiscSpace & "," & MainProg.Revision & "," & IPaddress3(0) & "," & macadd3 & "," & IPaddress4(0) & "," & macadd4 & "," & IPaddress5(0) & "," & macadd5 & "," & IPaddress6(0) & "," & macadd6 & "," & IPaddress7(0) & "," & macadd7 & "," & IPaddress8(0) & "," & macadd8 & "," & _out3 & "," & _out4 & "," & _outMode & ")"
+            m_message = "(PBRemoting," & DNSHostName & "," & IPaddress1(0) & "," & macadd1 & "," & IPaddress2(0) & "," & macadd2 & "," & _out1 & "," & _out2 & "," & Nvidia.Out2Enabled & "," & m_PBMode & "," & gpuName & "," & FTPServerStarted() & "," & strOS & "," & strDiscSpace & "," & MainProg.Revision & "," & IPaddress3(0) & "," & macadd3 & "," & IPaddress4(0) & "," & macadd4 & "," & IPaddress5(0) & "," & macadd5 & "," & IPaddress6(0) & "," & macadd6 & "," & IPaddress7(0) & "," & macadd7 & "," & IPaddress8(0) & "," & macadd8 & "," & _out3 & "," & _out4 & "," & _outMode & ")"
             UDPSend(m_message, 49998)
 
         End If
