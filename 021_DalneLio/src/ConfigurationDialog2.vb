@@ -104,7 +104,7 @@ Public Class ConfigurationDialog2
 
     End Sub
 
-    Private Sub ServiceDialog_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
+    Private Sub ConfigurationDialog2_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
 
         ' Restores the toggle text from the shared flag, since this form may be recreated while
         ' the taskbar state persists.
@@ -170,7 +170,7 @@ Public Class ConfigurationDialog2
 
     End Sub
 
-    Private Sub ServiceDialog_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
+    Private Sub ConfigurationDialog2_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
 
         ' No fill until Load has created the brush.
         If Not GradientBrush Is Nothing Then
@@ -183,7 +183,7 @@ Public Class ConfigurationDialog2
 
     End Sub
 
-    Private Sub ServiceDialog_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub ConfigurationDialog2_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
 
         Me.Hide()
         ' Cancelling keeps the form alive so it can be shown again; closing only ever hides it.
@@ -268,7 +268,7 @@ Public Class ConfigurationDialog2
     ''' Stop then Start restarts the full ten-second countdown. This also keeps the OSD's timer
     ''' alive. The event fires only over the form's own surface, not over its buttons or labels.
     ''' </summary>
-    Private Sub ServiceDialog2_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseMove
+    Private Sub ConfigurationDialog2_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseMove
         MainProg.OSD.tAliveTimer.Stop()
         MainProg.OSD.tAliveTimer.Start()
         tAliveTimer.Stop()

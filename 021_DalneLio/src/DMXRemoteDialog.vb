@@ -2,7 +2,7 @@ Public Class DMXRemoteDialog
 
 
     Private m_DMXEnabledState As Boolean
-    Private Sub AutoLoadDialog_Load(ByVal sender As Object, ByVal e As System.EventArgs) _
+    Private Sub DMXRemoteDialog_Load(ByVal sender As Object, ByVal e As System.EventArgs) _
         Handles Me.Load
 
         ' Without a device the box loads unchecked, so saving from this dialog then stores the

@@ -28,11 +28,11 @@ Public Class DateTimeSetupDialog
         End Try
         Try
             ' An invalid day, such as 31 in April, throws here and no time is set.
-            Dim dt1 As New DateTime(Convert.ToInt32(nYear.Value), Convert.ToInt32(nMonth.Value), Convert.ToInt32(nDay.Value), Convert.ToInt32(nHour.Value), Convert.ToInt32(nMinute.Value), Convert.ToInt32(nSec.Value))
+            Dim localTime As New DateTime(Convert.ToInt32(nYear.Value), Convert.ToInt32(nMonth.Value), Convert.ToInt32(nDay.Value), Convert.ToInt32(nHour.Value), Convert.ToInt32(nMinute.Value), Convert.ToInt32(nSec.Value))
 
             ' SetTime gets UTC: 10:00 entered at UTC+2 passes 08:00.
-            Dim d2 As DateTime = dt1.ToUniversalTime()
-            TimeZoneInfo.SetTime(CUShort(d2.Year), CUShort(d2.Month), CUShort(d2.Day), CUShort(d2.Hour), CUShort(d2.Minute), CUShort(d2.Second))
+            Dim utcTime As DateTime = localTime.ToUniversalTime()
+            TimeZoneInfo.SetTime(CUShort(utcTime.Year), CUShort(utcTime.Month), CUShort(utcTime.Day), CUShort(utcTime.Hour), CUShort(utcTime.Minute), CUShort(utcTime.Second))
         Catch ex As Exception
         End Try
         Me.Close()

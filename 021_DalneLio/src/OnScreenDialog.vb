@@ -48,16 +48,16 @@ Public Class OnScreenDialog
                 TaskManager()
             Case "REBOOT"
             Case Else
-                Dim b As String = ""
-                ' Any other buttonID leaves b empty, so the start below fails and the catch
+                Dim action As String = ""
+                ' Any other buttonID leaves action empty, so the start below fails and the catch
                 ' swallows it.
                 Select Case buttonID
                     Case 1
-                        b = MainProg.MyB1Action
+                        action = MainProg.MyB1Action
                     Case 2
-                        b = MainProg.MyB2Action
+                        action = MainProg.MyB2Action
                     Case 3
-                        b = MainProg.MyB3Action
+                        action = MainProg.MyB3Action
                 End Select
                 Try
                     Dim p As New Process
@@ -66,8 +66,8 @@ Public Class OnScreenDialog
                     ' The path is split so the folder becomes the working directory and only the
                     ' last segment is started. For example "C:\Tools\app.exe" gives
                     ' WorkingDirectory "C:\Tools\" and FileName "app.exe".
-                    If (b.Contains("\")) Then
-                        Dim split() As String = b.Split("\"c)
+                    If (action.Contains("\")) Then
+                        Dim split() As String = action.Split("\"c)
                         For i As Integer = 0 To split.Length - 1
                             If Not (i = split.Length - 1) Then
                                 path += split(i) + "\"
@@ -81,7 +81,7 @@ Public Class OnScreenDialog
                     Else
                         ' Without a backslash the value is handed to the shell as is, so a bare
                         ' program name, document or URL also works.
-                        Process.Start(b)
+                        Process.Start(action)
                     End If
 
                 Catch ex As Exception
@@ -383,9 +383,9 @@ Public Class OnScreenDialog
         ShutDownDialog()
     End Sub
     Public Sub ShutDownDialog()
-        Dim a As New ShutdownDialog
-        a.Location = New Point(150, 5)
-        a.Show()
+        Dim dialog As New ShutdownDialog
+        dialog.Location = New Point(150, 5)
+        dialog.Show()
 
     End Sub
     Public Sub Shutdown()

@@ -77,51 +77,42 @@ Public Class ServiceDialog
     End Sub
 
     Private Sub btnVersionMode_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnVersionMode.Click
-        Dim ns As New ModeDialog
-        ns.Show()
+        Dim dialog As New ModeDialog
+        dialog.Show()
         ' A new dialog opens on each click and is placed at (150, 5), the same spot as this menu.
-        ns.Location = New Point(150, 5)
+        dialog.Location = New Point(150, 5)
         Me.Hide()
 
     End Sub
 
     Private Sub btnWDSetup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnWDSetup.Click
-        Dim ns As New WDModeDialog
-        ns.Show()
-        ns.Location = New Point(150, 5)
+        Dim dialog As New WDModeDialog
+        dialog.Show()
+        dialog.Location = New Point(150, 5)
         Me.Hide()
 
     End Sub
 
     Private Sub btnTaskbar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnTaskbar.Click
         Me.Hide()
-        Dim themeState As Boolean
         ' The button text holds the taskbar state. Any text other than these two exact strings
         ' does nothing.
         If btnTaskbar.Text = "TASKBAR ON" Then
-            themeState = True
-            Call Desktoptool.StartButton(themeState)
-            themeState = True
-            Call Desktoptool.StartOrb(themeState)
-            themeState = True
-            Call Desktoptool.taskbar(themeState)
+            Call Desktoptool.StartButton(True)
+            Call Desktoptool.StartOrb(True)
+            Call Desktoptool.taskbar(True)
             MainProg.isTaskbarShown = True
-            themeState = True
-            Call Desktoptool.deskicon(themeState)
+            Call Desktoptool.deskicon(True)
             btnTaskbar.Text = "TASKBAR OFF"
             ' OSD dragging is allowed only while the taskbar is shown.
             MainProg.OSD.DragEnabled = True
         ElseIf btnTaskbar.Text = "TASKBAR OFF" Then
-            themeState = False
-            Call Desktoptool.StartButton(themeState)
-            themeState = False
-            Call Desktoptool.StartOrb(themeState)
-            themeState = False
+            Call Desktoptool.StartButton(False)
+            Call Desktoptool.StartOrb(False)
             ' When hiding, the desktop icons go before the taskbar. When showing, the order is
             ' reversed.
-            Call Desktoptool.deskicon(themeState)
-            themeState = False
-            Call Desktoptool.taskbar(themeState)
+            Call Desktoptool.deskicon(False)
+            Call Desktoptool.taskbar(False)
             MainProg.isTaskbarShown = False
             MainProg.OSD.DragEnabled = False
             ' With dragging off, the OSD is pinned back to the corner.

@@ -99,20 +99,20 @@ Public Class ServiceDialog2
     Private Sub btnVersionMode_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnVersionMode.Click
 
         Hide()
-        Dim modeDialog As ModeDialog = New ModeDialog
-        modeDialog.Show()
+        Dim dialog As ModeDialog = New ModeDialog
+        dialog.Show()
         ' Centres the dialog on a point 320 right and 240 down from this form. With this form at
         ' (150, 5) and a 200 x 100 dialog, the dialog lands at (370, 195).
-        modeDialog.Location = New Point(Me.Location.X + 320 - modeDialog.Width / 2, Me.Location.Y + 240 - modeDialog.Height / 2)
+        dialog.Location = New Point(Me.Location.X + 320 - dialog.Width / 2, Me.Location.Y + 240 - dialog.Height / 2)
 
     End Sub
 
     Private Sub btnWDSetup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnWDSetup.Click
 
         Hide()
-        Dim ModeDialog As WDModeDialog = New WDModeDialog
-        ModeDialog.Show()
-        ModeDialog.Location = New Point(Me.Location.X + 320 - ModeDialog.Width / 2, Me.Location.Y + 240 - ModeDialog.Height / 2)
+        Dim dialog As WDModeDialog = New WDModeDialog
+        dialog.Show()
+        dialog.Location = New Point(Me.Location.X + 320 - dialog.Width / 2, Me.Location.Y + 240 - dialog.Height / 2)
 
     End Sub
 

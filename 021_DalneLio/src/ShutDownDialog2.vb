@@ -31,7 +31,7 @@ Public Class ShutDownDialog2
         Me.Close()
     End Sub
 
-    Private Sub ToolsDialog_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
+    Private Sub ShutDownDialog2_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
         If Not GradientBrush Is Nothing Then e.Graphics.FillRectangle(GradientBrush, Me.ClientRectangle)
 
         ' Width - 1 and Height - 1 keep the outline inside the 130 x 126 form.
@@ -57,7 +57,7 @@ Public Class ShutDownDialog2
         Me.Hide()
     End Sub
 
-    Private Sub ToolsDialog2_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseMove
+    Private Sub ShutDownDialog2_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseMove
 
         ' Mouse activity restarts both this pop-up's 3000 ms hide timer and the OSD's timer, so
         ' neither hides while the pop-up is in use.

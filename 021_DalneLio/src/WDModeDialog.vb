@@ -7,14 +7,13 @@ Public Class WDModeDialog
                 ' Only folders whose path contains "Widget" or "WD" are listed. SaveMode relies on
                 ' this same filter and order.
                 If Folder.Contains("Widget") Or Folder.Contains("WD") Then
-                    Dim tempstr As String = DalneLio.Menu.cooluxlocation
                     Me.cbxMode.Items.Add(IO.Path.GetFileName(Folder))
                 End If
             Next
-            Dim TempWD As Object = MainProg.MyWDPath
-            If TempWD <> "" Then
-                If TempWD.Contains("Widget") Or TempWD.Contains("WD") Then
-                    Me.cbxMode.Text = IO.Path.GetFileName(TempWD)
+            Dim wdPath As Object = MainProg.MyWDPath
+            If wdPath <> "" Then
+                If wdPath.Contains("Widget") Or wdPath.Contains("WD") Then
+                    Me.cbxMode.Text = IO.Path.GetFileName(wdPath)
                 End If
             End If
         Else
@@ -154,7 +153,6 @@ Public Class WDModeDialog
             If DalneLio.Menu.WD_VersionRoot.Length > 0 Then
                 For Each Folder In DalneLio.Menu.WD_VersionRoot
                     If Folder.Contains("Widget") Or Folder.Contains("WD") Then
-                        Dim tempstr As String = DalneLio.Menu.cooluxlocation
                         Me.cbxMode.Items.Add(IO.Path.GetFileName(Folder))
                     End If
                 Next
@@ -180,13 +178,13 @@ Public Class WDModeDialog
         Me.rb3.Checked = False
         Me.rb4.Checked = False
         If Me.cbxMode.Text.Contains("Rev") Then
-            Dim u As String = Me.cbxMode.Text
+            Dim modeText As String = Me.cbxMode.Text
             Dim FromRev As Boolean = False
             Dim Rev As String = ""
-            For i = 0 To u.Length - 1
-                If i + 2 < u.Length - 1 Then
-                    If u(i).ToString.ToLower = "r" And
-                        u(i + 1) = "e" And u(i + 2) = "v" Then
+            For i = 0 To modeText.Length - 1
+                If i + 2 < modeText.Length - 1 Then
+                    If modeText(i).ToString.ToLower = "r" And
+                        modeText(i + 1) = "e" And modeText(i + 2) = "v" Then
                         FromRev = True
                         ' Skips to the "v". The loop's own step then moves past it, so collection
                         ' starts after "Rev".
@@ -196,14 +194,14 @@ Public Class WDModeDialog
                 End If
                 If FromRev Then
                     ' Every non-space character after "Rev" is appended, not only digits.
-                    If u(i) <> " " Then
-                        Rev = Rev + u(i)
+                    If modeText(i) <> " " Then
+                        Rev = Rev + modeText(i)
                     End If
                 End If
             Next
             If IsNumeric(Rev) Then
-                Dim tempint As Integer = Rev
-                If tempint > 500 Then
+                Dim revisionNumber As Integer = Rev
+                If revisionNumber > 500 Then
                     Me.rb1.Enabled = True
                     Me.rb2.Enabled = True
                     Me.rb3.Enabled = True

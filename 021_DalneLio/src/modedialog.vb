@@ -6,17 +6,16 @@ Public Class ModeDialog
         DalneLio.Menu.GetVersions(DalneLio.Menu.cooluxlocation)
 
         If DalneLio.Menu.VersionRoot.Length > 0 Then
-            Dim temp As Object
+            Dim systemPath As Object
             For Each thisversion As String In DalneLio.Menu.VersionRoot
                 If thisversion.Contains("Pandora") = True Or thisversion.Contains("Pandora") = True Then
-                    Dim dummy As String = DalneLio.Menu.cooluxlocation
                     cbxMode.Items.Add(System.IO.Path.GetFileName(thisversion))
                 End If
             Next thisversion
-            temp = MainProg.MySystemPath
-            If temp = "" = False Then
-                If temp.Contains("Pandora") Or temp.Contains("Pandora") Then
-                    cbxMode.Text = System.IO.Path.GetFileName(temp)
+            systemPath = MainProg.MySystemPath
+            If systemPath = "" = False Then
+                If systemPath.Contains("Pandora") Or systemPath.Contains("Pandora") Then
+                    cbxMode.Text = System.IO.Path.GetFileName(systemPath)
                 End If
             End If
         Else
@@ -165,7 +164,6 @@ Public Class ModeDialog
             If DalneLio.Menu.VersionRoot.Length > 0 Then
                 For Each thisversion As String In DalneLio.Menu.VersionRoot
                     If thisversion.Contains("Pandora") = True Or thisversion.Contains("Pandora") = True Then
-                        Dim dummy As String = DalneLio.Menu.cooluxlocation
                         cbxMode.Items.Add(System.IO.Path.GetFileName(thisversion))
                     End If
                 Next thisversion
