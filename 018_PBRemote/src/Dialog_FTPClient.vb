@@ -116,17 +116,15 @@ Public Class Dialog_FTPClient
     End Sub
     Private Sub TreeFTP_BeforeExpand(ByVal sender As System.Object, ByVal e As System.Windows.Forms.TreeViewCancelEventArgs) Handles tvFTP.BeforeExpand
         'login to ftp server
-        Dim str As String
 
         Try
             AxFtp1.Login(FTP_IP, FTP_User, FTP_Password, "", FTP_Port)
 
             e.Node.Nodes.Clear()
             With e.Node
-                str = .FullPath
                 ' FullPath joins node texts with "\". For example, "data" and "pub" become
                 ' List("\data\pub\").
-                AxFtp1.List("\" + str + "\")
+                AxFtp1.List("\" + .FullPath + "\")
 
                 Dim DirCol As New Collection
                 Dim FileCol As New Collection
@@ -335,9 +333,8 @@ Public Class Dialog_FTPClient
         If e.Data.GetDataPresent("System.Windows.Forms.TreeNode", True) = False Then Exit Sub
 
         Dim selectedTreeviewDrop As System.Windows.Forms.TreeView = sender
-        Dim selectTech As System.Windows.Forms.TreeView = sender
         Dim dropSelection As System.Drawing.Point = New Point(e.X, e.Y) 'screen coordinates
-        dropSelection = selectTech.PointToClient(dropSelection)
+        dropSelection = selectedTreeviewDrop.PointToClient(dropSelection)
 
         Dim destinationNode As System.Windows.Forms.TreeNode = selectedTreeviewDrop.GetNodeAt(dropSelection) ' highlights the node where the mouse points to
         ' The drop check runs only when the pointer moves onto a different node. Otherwise the
@@ -580,10 +577,8 @@ Public Class Dialog_FTPClient
 
             ' With no node selected, the root is listed and the whole tree is rebuilt.
             If tvFTP.SelectedNode IsNot Nothing Then
-                Dim str As String
                 With tvFTP.SelectedNode
-                    str = .FullPath
-                    AxFtp1.List("\" + str + "\")
+                    AxFtp1.List("\" + .FullPath + "\")
                 End With
             Else
                 AxFtp1.List()
@@ -693,7 +688,6 @@ Public Class Dialog_FTPClient
             If DropTargetNode.SelectedImageIndex = 0 Then
                 'directory selected (delete directory)
                 Dim subNode As TreeNode
-                Dim varTarget = target
                 Try
                     AxFtp1.Login(FTP_IP, FTP_User, FTP_Password, "", FTP_Port)
                 Catch ex As Exception
@@ -715,7 +709,7 @@ Public Class Dialog_FTPClient
                 Try
                     ' RemoveDirectory fails while the folder still holds anything, such as
                     ' subfolders that Delete could not remove. That failure brings up the message.
-                    AxFtp1.RemoveDirectory(varTarget)
+                    AxFtp1.RemoveDirectory(target)
                 Catch ex As Exception
                     MessageBox.Show("Please delete subdirectories first!")
                 End Try

@@ -68,9 +68,9 @@ Public Class FTPUpload
 
                 If paths(c) IsNot Nothing Then
                     Dim path As String = paths(c)
-                    Dim parts As String() = path.Split(New [Char]() {Chr(92)})
+                    Dim parts As String() = path.Split({separator(0)})
                     Dim path_id As String = idPaths(c)
-                    Dim ids As String() = path_id.Split(New [Char]() {Chr(92)})
+                    Dim ids As String() = path_id.Split({separator(0)})
 
                     If c = 0 Then
                         NewNode(i) = treeView.Nodes.Add(c.ToString, parts(0))
@@ -756,13 +756,13 @@ Public Class FTPUpload
     End Sub
 
     Private Sub AxFtp1_Progress(sender As System.Object, e As AxDorbeVan._IFtpEvents_ProgressEvent) Handles AxFtp1.Progress
-        If e.status = 0 Then
+        If e.status = StatusConstants.stIdle Then
             'In Progress
             Select Case e.ftpCmd
                 Case CommandConstants.commandDIRECTORY
                 Case Else
             End Select
-        ElseIf e.status = 1 Then
+        ElseIf e.status = StatusConstants.stInTransfer Then
             ' This is Double division, so a size of zero gives Infinity or NaN instead of
             ' throwing. The check below keeps that value out of the progress bar. Example: count
             ' 512000 and size 2048000 give 0.25, shown as 25.

@@ -96,7 +96,7 @@ Public Class FtpBrowserForm
                 ' The division runs before the size check. On Double it yields NaN or Infinity
                 ' instead of throwing, and the check below keeps that out of the bar. Example:
                 ' count 512 of size 2048 gives 0.25, shown as 25.
-                Dim percentage As Double = CDbl(e.count) / CDbl(e.size)
+                Dim percentage As Double = e.count / e.size
                 If (e.size <> 0) Then
                     ProgressBar1.Value = (percentage * 100)
                     ' Transfers block the UI thread, so this pumps messages to repaint the bar and
@@ -398,7 +398,6 @@ Public Class FtpBrowserForm
 
         ' Local target path: the FullPath of the node under the cursor.
         Dim ftpDir As String = NodeOver.FullPath.Replace("/\", "/")
-        Dim locDir As String = System.IO.Path.GetFileName(localDragItem)
 
 
         Try
@@ -601,7 +600,6 @@ Public Class FtpBrowserForm
             End If
 
             If nodeAt.SelectedImageIndex = 0 Then
-                Dim ftpDir As String = ftpPath
                 Try
                     AxFtp1.Login(FTP_IP, FTP_User, FTP_Password, "", FTP_Port)
                 Catch ex As Exception
@@ -617,7 +615,7 @@ Public Class FtpBrowserForm
                     End Try
                 Next
                 Try
-                    AxFtp1.RemoveDirectory(ftpDir)
+                    AxFtp1.RemoveDirectory(ftpPath)
                 Catch ex As Exception
                     MsgBox.Show("Please delete subdirectories first!", Nothing, MessageBoxButtons.OK, MessageBoxIcon.None, MessageBoxDefaultButton.Button1)
                 End Try

@@ -704,9 +704,9 @@ Public Class FtpMediaUploadForm
         ElseIf e.status = StatusConstants.stInTransfer Then
             ' Computed before the size check. Double division by a zero size gives NaN or Infinity
             ' rather than throwing, and the bar is only updated when size is non-zero.
-            Dim percent As Double = CDbl(e.count) / CDbl(e.size)
+            Dim percent As Double = e.count / e.size
             If e.size <> 0 Then
-                ProgressBar1.Value = CInt(percent * CDbl(100))
+                ProgressBar1.Value = CInt(percent * 100)
                 ProgressBar1.Style = ProgressBarStyle.Blocks
                 Me.Invalidate()
                 Application.DoEvents()

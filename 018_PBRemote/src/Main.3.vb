@@ -51,60 +51,59 @@ Partial Public Class Main
         ServerControl1.NewStatusInfo(sender, Info)
 
         'Add PB Status Info to controlcollection objects
-        Dim pack() As String = Info
         ' -1 means neither address is a known agent. Otherwise it holds the field index, 1 or 3,
         ' whose value is the ControlCol key.
         Dim ClientNo As Integer = -1
 
         'Detect if Ip is in agents list
-        If ControlCol.Contains(pack(1)) And pack(1) <> "" Then
+        If ControlCol.Contains(Info(1)) And Info(1) <> "" Then
             ClientNo = 1
         End If
         ' This is checked after the client IP, so when both addresses are known agents the server
         ' IP in field 3 becomes the key.
-        If ControlCol.Contains(pack(3)) And pack(3) <> "" Then
+        If ControlCol.Contains(Info(3)) And Info(3) <> "" Then
             ClientNo = 3
         End If
         If ClientNo = 1 Or ClientNo = 3 Then
 
-            CType(ControlCol(pack(ClientNo)), ControlItem).OS_Name = pack(11)
-            CType(ControlCol(pack(ClientNo)), ControlItem).PB_Mode = pack(8)
-            CType(ControlCol(pack(ClientNo)), ControlItem).GPU_Name = pack(9)
-            CType(ControlCol(pack(ClientNo)), ControlItem).SizeOnDisc = pack(12)
+            CType(ControlCol(Info(ClientNo)), ControlItem).OS_Name = Info(11)
+            CType(ControlCol(Info(ClientNo)), ControlItem).PB_Mode = Info(8)
+            CType(ControlCol(Info(ClientNo)), ControlItem).GPU_Name = Info(9)
+            CType(ControlCol(Info(ClientNo)), ControlItem).SizeOnDisc = Info(12)
         End If
 
         'Add IP to MenuIP List
-        If Not DalneLioIPCol.Contains(pack(1)) Or Not DalneLioIPCol.Contains(pack(3)) Then
-            If pack(1) = "" Or pack(1) = "0.0.0.0" Then
-                If pack(3) <> "" Then
-                    If Not DalneLioIPCol.Contains(pack(3)) Then
+        If Not DalneLioIPCol.Contains(Info(1)) Or Not DalneLioIPCol.Contains(Info(3)) Then
+            If Info(1) = "" Or Info(1) = "0.0.0.0" Then
+                If Info(3) <> "" Then
+                    If Not DalneLioIPCol.Contains(Info(3)) Then
 
                         Dim nMenuIPitem As New MenuIPitem
-                        nMenuIPitem.IP = pack(3)
-                        nMenuIPitem.OS = pack(11)
-                        nMenuIPitem.PBState = pack(8)
+                        nMenuIPitem.IP = Info(3)
+                        nMenuIPitem.OS = Info(11)
+                        nMenuIPitem.PBState = Info(8)
                         nMenuIPitem.LastPacket = Now
-                        DalneLioIPCol.Add(nMenuIPitem, pack(3))
+                        DalneLioIPCol.Add(nMenuIPitem, Info(3))
                     Else
                         ' An existing entry keeps the OS it was first created with. Only its state
                         ' and LastPacket time are refreshed.
-                        CType(DalneLioIPCol(pack(3)), MenuIPitem).PBState = pack(8)
-                        CType(DalneLioIPCol(pack(3)), MenuIPitem).LastPacket = Now
+                        CType(DalneLioIPCol(Info(3)), MenuIPitem).PBState = Info(8)
+                        CType(DalneLioIPCol(Info(3)), MenuIPitem).LastPacket = Now
                     End If
                 End If
 
             Else
-                If Not DalneLioIPCol.Contains(pack(1)) Then
+                If Not DalneLioIPCol.Contains(Info(1)) Then
 
                     Dim nMenuIPitem As New MenuIPitem
-                    nMenuIPitem.IP = pack(1)
-                    nMenuIPitem.OS = pack(11)
-                    nMenuIPitem.PBState = pack(8)
+                    nMenuIPitem.IP = Info(1)
+                    nMenuIPitem.OS = Info(11)
+                    nMenuIPitem.PBState = Info(8)
                     nMenuIPitem.LastPacket = Now
-                    DalneLioIPCol.Add(nMenuIPitem, pack(1))
+                    DalneLioIPCol.Add(nMenuIPitem, Info(1))
                 Else
-                    CType(DalneLioIPCol(pack(1)), MenuIPitem).PBState = pack(8)
-                    CType(DalneLioIPCol(pack(1)), MenuIPitem).LastPacket = Now
+                    CType(DalneLioIPCol(Info(1)), MenuIPitem).PBState = Info(8)
+                    CType(DalneLioIPCol(Info(1)), MenuIPitem).LastPacket = Now
 
                 End If
             End If

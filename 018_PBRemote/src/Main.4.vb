@@ -54,7 +54,7 @@ Partial Public Class Main
 
                 ' The dialog's channel is sent minus one: channel 1 in the dialog goes out as 0,
                 ' and channel 512 as 511. Subnet and universe are sent unchanged.
-                PBAutomation.AutoSetSiteDmxAddressById(1, CInt(Channel - 1), CInt(Subnet), CInt(Universe))
+                PBAutomation.AutoSetSiteDmxAddressById(1, Channel - 1, Subnet, Universe)
                 PBAutomation.AutoSaveProject()
                 ' The connection stays open for 2 seconds after the save request, before it is
                 ' uninitialized.

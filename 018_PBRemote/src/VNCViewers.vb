@@ -30,11 +30,11 @@ Public Class VNCViewerItem
         VNCViewer.Enabled = True
         VNCViewer.Visible = False
 
-        VNCViewer.Encoding = CType(9, ViewerX.VNCEncoding)
+        VNCViewer.Encoding = ViewerX.VNCEncoding.RFB_ULTRA
         VNCViewer.DisconnectedText = "VNC Viewer Disconnected"
         VNCViewer.ConnectingText = "VNC Viewer Connecting ..."
         VNCViewer.ViewOnly = True
-        VNCViewer.StretchMode = CType(2, ViewerX.ScreenStretchMode)
+        VNCViewer.StretchMode = ViewerX.ScreenStretchMode.SSM_ASPECT
         VNCViewer.JPEGCompression = True
         VNCViewer.JPEGCompressionLevel = 1
 
