@@ -53,23 +53,23 @@ Partial Public Class Main
         'Add PB Status Info to controlcollection objects
         ' -1 means neither address is a known agent. Otherwise it holds the field index, 1 or 3,
         ' whose value is the ControlCol key.
-        Dim ClientNo As Integer = -1
+        Dim ipField As Integer = -1
 
         'Detect if Ip is in agents list
         If ControlCol.Contains(Info(1)) And Info(1) <> "" Then
-            ClientNo = 1
+            ipField = 1
         End If
         ' This is checked after the client IP, so when both addresses are known agents the server
         ' IP in field 3 becomes the key.
         If ControlCol.Contains(Info(3)) And Info(3) <> "" Then
-            ClientNo = 3
+            ipField = 3
         End If
-        If ClientNo = 1 Or ClientNo = 3 Then
+        If ipField = 1 Or ipField = 3 Then
 
-            CType(ControlCol(Info(ClientNo)), ControlItem).OS_Name = Info(11)
-            CType(ControlCol(Info(ClientNo)), ControlItem).PB_Mode = Info(8)
-            CType(ControlCol(Info(ClientNo)), ControlItem).GPU_Name = Info(9)
-            CType(ControlCol(Info(ClientNo)), ControlItem).SizeOnDisc = Info(12)
+            CType(ControlCol(Info(ipField)), ControlItem).OS_Name = Info(11)
+            CType(ControlCol(Info(ipField)), ControlItem).PB_Mode = Info(8)
+            CType(ControlCol(Info(ipField)), ControlItem).GPU_Name = Info(9)
+            CType(ControlCol(Info(ipField)), ControlItem).SizeOnDisc = Info(12)
         End If
 
         'Add IP to MenuIP List
@@ -228,14 +228,14 @@ Partial Public Class Main
         Connect(toolcmbIPlist.Text)
     End Sub
 
-    Private Sub Connect(m_ip As String)
+    Private Sub Connect(address As String)
 
-        If m_ip.Contains(",") Then
-            m_ip = m_ip.Replace(",", ".")
+        If address.Contains(",") Then
+            address = address.Replace(",", ".")
 
         End If
 
-        CurrentIp = m_ip
+        CurrentIp = address
 
         ' Switching targets resets the input mode to Click and its menu icons.
         ArrowToolStripMenuItem.Image = My.Resources.arrow_down
@@ -248,16 +248,16 @@ Partial Public Class Main
 
         ' A machine that is already sending status packets is treated as reachable without a ping.
         ' Only an address missing from DalneLioIPCol is pinged first.
-        If DalneLioIPCol.Contains(m_ip) Then
+        If DalneLioIPCol.Contains(address) Then
 
             ' Only an OS reported exactly as "Win7" gets the fullscreen prompt here, while the
             ' label logic above compares lower-cased "win7" and "win8.1". The connection goes
             ' ahead whether the user answers Yes or No.
-            If CType(DalneLioIPCol(m_ip), MenuIPitem).OS = "Win7" Then
-                If CType(DalneLioIPCol(m_ip), MenuIPitem).PBState = "Client F" Or CType(DalneLioIPCol(m_ip), MenuIPitem).PBState = "Master F" Then
+            If CType(DalneLioIPCol(address), MenuIPitem).OS = "Win7" Then
+                If CType(DalneLioIPCol(address), MenuIPitem).PBState = "Client F" Or CType(DalneLioIPCol(address), MenuIPitem).PBState = "Master F" Then
                     If Sellaza.Tools.Ui.MsgBox.Show("Do you wish to take it out of Fullscreen to connect?", "Target System is in FullScreen", MessageBoxButtons.YesNo, MessageBoxIcon.None, MessageBoxDefaultButton.Button1) = Windows.Forms.DialogResult.Yes Then
 
-                        UDPSender.UDPSendLeaveFullScreen(m_ip)
+                        UDPSender.UDPSendLeaveFullScreen(address)
                     End If
 
                     canconnect = True
@@ -272,7 +272,7 @@ Partial Public Class Main
 
             ' The entered text may carry a port (see GetPortOrDefault below), so only the
             ' GetIpAddress result is pinged.
-            If IsPingOk(m_ip.GetIpAddress) = True Then
+            If IsPingOk(address.GetIpAddress) = True Then
                 canconnect = True
             Else
                 Sellaza.Tools.Ui.MsgBox.Show("IP Address is not available, VNC connection failed.", "Connection Error", MessageBoxButtons.OK, MessageBoxIcon.None, MessageBoxDefaultButton.Button1)
@@ -281,7 +281,7 @@ Partial Public Class Main
         End If
 
         If canconnect Then
-            Dim withPortPart = m_ip.Trim()
+            Dim withPortPart = address.Trim()
             VNCViewer.HostIP = withPortPart.GetIpAddress()
             ' With no port in the text, 5900 is used.
             VNCViewer.Port = withPortPart.GetPortOrDefault(5900)
@@ -667,8 +667,8 @@ Partial Public Class Main
             If cntItem.Selected Then
                 SelectedIP = cntItem.IP
                 Dim IP As String = CType(ControlCol(SelectedIP), ControlItem).IP
-                Dim m_dport As Integer = 11259375
-                PBAutomation.AutoInitializeTCP(IP, m_dport, False)
+                Dim domainNumber As Integer = 11259375
+                PBAutomation.AutoInitializeTCP(IP, domainNumber, False)
                 'WAITFORCONNECT Save Project
                 Me.Cursor = Cursors.WaitCursor
                 Dim starttime As Date = Now

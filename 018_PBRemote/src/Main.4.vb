@@ -19,9 +19,9 @@ Partial Public Class Main
         Dim DMXStartDialog As SetupDmxStartDialog
 
 
-        For Each Pix As ControlItem In ControlCol
-            If Pix.Selected Then
-                DMXStartIP = Pix.IP
+        For Each item As ControlItem In ControlCol
+            If item.Selected Then
+                DMXStartIP = item.IP
                 Dim pos As Point = MousePosition
                 DMXStartDialog = New SetupDmxStartDialog
                 DMXStartDialog.StartPosition = FormStartPosition.Manual
@@ -38,19 +38,19 @@ Partial Public Class Main
                 ' ControlCol is keyed by IP, so the item is looked up again by its own IP.
                 PBAutomation.AutoInitializeTCP(CType(ControlCol(DMXStartIP), ControlItem).IP, 11259375, False)
                 Me.Cursor = Cursors.WaitCursor
-                Dim timeOut1 As Date = Now
+                Dim startTime As Date = Now
                 ' Waits up to 10 seconds for the connection, on the UI thread, so the form does
                 ' not respond meanwhile. On timeout it uninitializes and restores the cursor
                 ' before returning.
                 Do
-                    If Now > timeOut1.AddSeconds(10) Then
+                    If Now > startTime.AddSeconds(10) Then
                         Sellaza.Tools.Ui.MsgBox.Show("Could not connect to IP")
                         PBAutomation.AutoUnInitialize()
                         Me.Cursor = Cursors.Arrow
                         Exit Sub
                     End If
                 Loop Until PBAutomation.AutoGetIsConnected()
-                timeOut1 = Now
+                startTime = Now
 
                 ' The dialog's channel is sent minus one: channel 1 in the dialog goes out as 0,
                 ' and channel 512 as 511. Subnet and universe are sent unchanged.
@@ -76,9 +76,9 @@ Partial Public Class Main
     Private Sub FTPClientToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles FTPClientToolStripMenuItem1.Click
         Dim FTPIP As String = ""
 
-        For Each Pix As ControlItem In ControlCol
-            If Pix.Selected Then
-                FTPIP = Pix.IP
+        For Each item As ControlItem In ControlCol
+            If item.Selected Then
+                FTPIP = item.IP
                 Dim pos As Point = MousePosition
                 ' The FTP form is centred on the mouse with no screen clamping, and shown before
                 ' its fields are filled.
@@ -119,38 +119,38 @@ Partial Public Class Main
     End Sub
 
     Private Sub EnterFullscreenToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles EnterFullscreenToolStripMenuItem.Click
-        Dim ThisI As String = ""
-        Dim ClickOnIP As Boolean = False
+        Dim selectedIP As String = ""
+        Dim hasSelection As Boolean = False
 
         ' Only the first selected item gets the command. If none is selected, nothing is sent.
-        For Each Pix As ControlItem In ControlCol
-            If Pix.Selected Then
-                ThisI = Pix.IP
-                ClickOnIP = True
+        For Each item As ControlItem In ControlCol
+            If item.Selected Then
+                selectedIP = item.IP
+                hasSelection = True
                 Exit For
             End If
         Next
 
-        If ClickOnIP Then
-            UDPSender.UDPSendEnterFullScreen(ThisI)
+        If hasSelection Then
+            UDPSender.UDPSendEnterFullScreen(selectedIP)
         End If
     End Sub
 
     Private Sub LeaveFullscreenToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles LeaveFullscreenToolStripMenuItem.Click
-        Dim ThisI As String = ""
-        Dim ClickOnIP As Boolean = False
+        Dim selectedIP As String = ""
+        Dim hasSelection As Boolean = False
 
         ' Only the first selected item gets the command. If none is selected, nothing is sent.
-        For Each Pix As ControlItem In ControlCol
-            If Pix.Selected Then
-                ThisI = Pix.IP
-                ClickOnIP = True
+        For Each item As ControlItem In ControlCol
+            If item.Selected Then
+                selectedIP = item.IP
+                hasSelection = True
                 Exit For
             End If
         Next
 
-        If ClickOnIP Then
-            UDPSender.UDPSendLeaveFullScreen(ThisI)
+        If hasSelection Then
+            UDPSender.UDPSendLeaveFullScreen(selectedIP)
         End If
     End Sub
 
@@ -211,9 +211,9 @@ Partial Public Class Main
 
     Private Sub DeletePageToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles DeletePageToolStripMenuItem.Click
         If Sellaza.Tools.Ui.MsgBox.Show("Do you really want to delete page " & PagesToolStripComboBox.Text & "?", "Page Delete", MessageBoxButtons.YesNo) = DialogResult.Yes Then
-            For Each pix As ControlItem In ControlCol
-                If pix.Page = PagesToolStripComboBox.Text Then
-                    ControlCol.Remove(pix.IP)
+            For Each item As ControlItem In ControlCol
+                If item.Page = PagesToolStripComboBox.Text Then
+                    ControlCol.Remove(item.IP)
                 End If
             Next
             If PagesToolStripComboBox.Items.Contains(PagesToolStripComboBox.Text) Then
@@ -282,13 +282,13 @@ Partial Public Class Main
     End Sub
 
     Private Sub DeleteSystemToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles DeleteSystemToolStripMenuItem.Click
-        For Each pix As ControlItem In ControlCol
-            If pix.Selected Then
-                If Sellaza.Tools.Ui.MsgBox.Show("Do really want to delete " & pix.IP & "?", "Delete System From View?", MessageBoxButtons.YesNo) = DialogResult.Yes Then
+        For Each item As ControlItem In ControlCol
+            If item.Selected Then
+                If Sellaza.Tools.Ui.MsgBox.Show("Do really want to delete " & item.IP & "?", "Delete System From View?", MessageBoxButtons.YesNo) = DialogResult.Yes Then
                     ' Both collections are keyed by IP. Each Remove is guarded because
                     ' Collection.Remove throws on a missing key.
-                    If IPcollection.Contains(pix.IP) Then IPcollection.Remove(pix.IP)
-                    If ControlCol.Contains(pix.IP) Then ControlCol.Remove(pix.IP)
+                    If IPcollection.Contains(item.IP) Then IPcollection.Remove(item.IP)
+                    If ControlCol.Contains(item.IP) Then ControlCol.Remove(item.IP)
                 End If
             End If
         Next
@@ -406,56 +406,56 @@ Partial Public Class Main
         End Try
         Dim MClass As New System.Management.ManagementClass("Win32_NetworkAdapterConfiguration")
         Dim MCol As System.Management.ManagementObjectCollection = MClass.GetInstances
-        For Each a As System.Management.ManagementObject In MCol
-            Dim mac As String = CStr(a.Item("MacAddress"))
+        For Each adapterConfig As System.Management.ManagementObject In MCol
+            Dim mac As String = CStr(adapterConfig.Item("MacAddress"))
             If mac IsNot Nothing Then
                 ' WMI reports the MAC with colons. Stripping them matches the key format above,
                 ' e.g. "00:1A:2B:3C:4D:5E" becomes "001A2B3C4D5E".
-                Dim simplit() As String = Strings.Split(mac, ":")
-                Dim sbi As New System.Text.StringBuilder
-                For i As Integer = 0 To simplit.Length - 1
-                    sbi.Append(simplit(i))
+                Dim macParts() As String = Strings.Split(mac, ":")
+                Dim macBuilder As New System.Text.StringBuilder
+                For i As Integer = 0 To macParts.Length - 1
+                    macBuilder.Append(macParts(i))
                 Next
-                mac = sbi.ToString
+                mac = macBuilder.ToString
                 ' Only IP-enabled configurations whose MAC was collected above are updated.
-                If IPAdapterMacList.Contains(mac) AndAlso CBool(a.Item("IPEnabled")) Then
-                    DirectCast(IPAdapterMacList.Item(mac), NetworkAdapter).Caption = CStr(a.Item("Caption"))
-                    DirectCast(IPAdapterMacList.Item(mac), NetworkAdapter).DHCPEnabled = CBool(a.Item("DHCPEnabled"))
+                If IPAdapterMacList.Contains(mac) AndAlso CBool(adapterConfig.Item("IPEnabled")) Then
+                    DirectCast(IPAdapterMacList.Item(mac), NetworkAdapter).Caption = CStr(adapterConfig.Item("Caption"))
+                    DirectCast(IPAdapterMacList.Item(mac), NetworkAdapter).DHCPEnabled = CBool(adapterConfig.Item("DHCPEnabled"))
                     ' Only the first entry of the address and subnet arrays is kept.
-                    If DirectCast((a.Item("IPAddress")), String()) IsNot Nothing Then _
-                        DirectCast(IPAdapterMacList.Item(mac), NetworkAdapter).IPv4 = DirectCast((a.Item("IPAddress")), String())(0)
-                    If DirectCast((a.Item("IPSubnet")), String()) IsNot Nothing Then _
-                        DirectCast(IPAdapterMacList.Item(mac), NetworkAdapter).SubnetMask = DirectCast((a.Item("IPSubnet")), String())(0)
+                    If DirectCast((adapterConfig.Item("IPAddress")), String()) IsNot Nothing Then _
+                        DirectCast(IPAdapterMacList.Item(mac), NetworkAdapter).IPv4 = DirectCast((adapterConfig.Item("IPAddress")), String())(0)
+                    If DirectCast((adapterConfig.Item("IPSubnet")), String()) IsNot Nothing Then _
+                        DirectCast(IPAdapterMacList.Item(mac), NetworkAdapter).SubnetMask = DirectCast((adapterConfig.Item("IPSubnet")), String())(0)
                 End If
             End If
         Next
 
         ' An adapter without an IPv4 address stays out of the IPv4 list but can still be picked by
         ' name. For duplicate addresses or names, the first adapter wins.
-        For Each i As NetworkAdapter In IPAdapterMacList
-            If i.IPv4 <> "" Then
-                If Not IPAdapterIPv4List.Contains(i.IPv4) Then IPAdapterIPv4List.Add(i, i.IPv4)
+        For Each netAdapter As NetworkAdapter In IPAdapterMacList
+            If netAdapter.IPv4 <> "" Then
+                If Not IPAdapterIPv4List.Contains(netAdapter.IPv4) Then IPAdapterIPv4List.Add(netAdapter, netAdapter.IPv4)
             End If
-            If i.Name <> "" Then
-                If Not IPAdapterNameList.Contains(i.Name) Then
-                    IPAdapterNameList.Add(i, i.Name)
+            If netAdapter.Name <> "" Then
+                If Not IPAdapterNameList.Contains(netAdapter.Name) Then
+                    IPAdapterNameList.Add(netAdapter, netAdapter.Name)
                 End If
-                If Not IPAdapterList.Contains(i.Name) Then
-                    IPAdapterList.Add(i.Name)
+                If Not IPAdapterList.Contains(netAdapter.Name) Then
+                    IPAdapterList.Add(netAdapter.Name)
                 End If
             End If
         Next
 
         ' The synthetic loopback entry makes "Loopback Adapter" selectable even though loopback
         ' interfaces are filtered out above.
-        Dim adlb As New NetworkAdapter
-        adlb.Name = "Loopback Adapter"
-        adlb.IPv4 = "127.0.0.1"
+        Dim loopbackAdapter As New NetworkAdapter
+        loopbackAdapter.Name = "Loopback Adapter"
+        loopbackAdapter.IPv4 = "127.0.0.1"
         If Not IPAdapterIPv4List.Contains("127.0.0.1") Then
-            IPAdapterIPv4List.Add(adlb, "127.0.0.1")
+            IPAdapterIPv4List.Add(loopbackAdapter, "127.0.0.1")
         End If
         If Not IPAdapterNameList.Contains("Loopback Adapter") Then
-            IPAdapterNameList.Add(adlb, "Loopback Adapter")
+            IPAdapterNameList.Add(loopbackAdapter, "Loopback Adapter")
         End If
         If Not IPAdapterList.Contains("Loopback Adapter") Then
             IPAdapterList.Add("Loopback Adapter")

@@ -14,9 +14,9 @@ Public Class MultiViewMatrixDialog
             Case DialogResult.OK
                 ' Each viewer is taken off the main form before disposal. The collection is
                 ' cleared only after the loop, because it cannot change during For Each.
-                For Each c As VNCViewerItem In VNCViewers.VNCCollection
-                    Main.Controls.Remove(c.VNCViewer)
-                    c.VNCViewer.Dispose()
+                For Each viewer As VNCViewerItem In VNCViewers.VNCCollection
+                    Main.Controls.Remove(viewer.VNCViewer)
+                    viewer.VNCViewer.Dispose()
                 Next
                 VNCViewers.VNCCollection.Clear()
                 GC.Collect()
@@ -47,13 +47,13 @@ Public Class MultiViewMatrixDialog
                         PosY = (R - 1) * VNCH + 32
 
                         ' Each viewer sits 6 pixels smaller than its cell.
-                        Dim VNCViewerItem As New VNCViewerItem _
+                        Dim newViewer As New VNCViewerItem _
                             (VNCname, PosX + 12, PosY + 3, VNCW - 6, VNCH - 6)
                         If Main.tscViewMode.Text = "Multi-View" Then
-                            VNCViewerItem.VNCViewer.Visible = True
+                            newViewer.VNCViewer.Visible = True
                         End If
                         VNCViewers.VNCCollection.Add _
-                            (VNCViewerItem, VNCname)
+                            (newViewer, VNCname)
                     Next
                 Next
                 Me.DialogResult = DialogResult.OK

@@ -75,18 +75,18 @@ Public Class ServerControl
     Public Sub NewStatusInfo(ByVal sender As Object, ByVal info As Object)
         ' Late-bound index on an Object. It prints the reply's IP 1 field to the console.
         Console.WriteLine(info(1).ToString())
-        Dim i As String() = info
+        Dim fields As String() = info
         Dim newfound As Boolean = True
         ' A reply counts as already listed when name, both IPs and both Macs all match an existing
         ' row. That row then keeps its old output, mode and card values, because later fields are
         ' never compared or written back.
         If listServer.Items.Count > 0 Then
             For Each item As ListViewItem In listServer.Items
-                If item.SubItems(0).Text = i(0) Then
-                    If item.SubItems(1).Text = i(1) Then
-                        If item.SubItems(2).Text = i(2) Then
-                            If item.SubItems(3).Text = i(3) Then
-                                If item.SubItems(4).Text = i(4) Then
+                If item.SubItems(0).Text = fields(0) Then
+                    If item.SubItems(1).Text = fields(1) Then
+                        If item.SubItems(2).Text = fields(2) Then
+                            If item.SubItems(3).Text = fields(3) Then
+                                If item.SubItems(4).Text = fields(4) Then
 
                                     newfound = False
                                 End If
@@ -102,14 +102,14 @@ Public Class ServerControl
         If newfound = True Then
             ' Both client variants are shown as plain "Client", so the Mode column has one client
             ' value.
-            If i(8) = "Client W" Then
-                i(8) = ("Client")
+            If fields(8) = "Client W" Then
+                fields(8) = ("Client")
             End If
-            If i(8) = "Client F" Then
-                i(8) = ("Client")
+            If fields(8) = "Client F" Then
+                fields(8) = ("Client")
             End If
 
-            listServer.Items.Add(New ListViewItem(i))
+            listServer.Items.Add(New ListViewItem(fields))
             listServer.Refresh()
         End If
 

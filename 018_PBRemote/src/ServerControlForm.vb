@@ -57,9 +57,7 @@ Public Class ServerControlForm
     ''' array throws.
     ''' </summary>
     Public Sub NewStatusInfo(sender As Object, info As Object)
-        Dim byteInfo As Object = info
-
-        Dim ObjectArray As String() = DirectCast(byteInfo, String())
+        Dim fields As String() = DirectCast(info, String())
 
         Dim NoDuplicate As Boolean = True
         If (listServer.Items.Count > 0) Then
@@ -67,7 +65,7 @@ Public Class ServerControlForm
                 ' A row counts as a duplicate only when name, both IPs and both MACs match. A
                 ' later reply from the same machine with a different output or mode is dropped,
                 ' and the row keeps its old values until the next scan clears the list.
-                If (item.SubItems(0).Text = ObjectArray(0)) AndAlso (item.SubItems(1).Text = ObjectArray(1)) AndAlso (item.SubItems(2).Text = ObjectArray(2)) AndAlso (item.SubItems(3).Text = ObjectArray(3)) AndAlso (item.SubItems(4).Text = ObjectArray(4)) Then
+                If (item.SubItems(0).Text = fields(0)) AndAlso (item.SubItems(1).Text = fields(1)) AndAlso (item.SubItems(2).Text = fields(2)) AndAlso (item.SubItems(3).Text = fields(3)) AndAlso (item.SubItems(4).Text = fields(4)) Then
                     NoDuplicate = False
                 End If
             Next
@@ -77,13 +75,13 @@ Public Class ServerControlForm
             ' Both client variants are shown as plain "Client" in the Mode column. This happens
             ' after the duplicate check, which never looks at index 8, so it does not change which
             ' replies are kept.
-            If ObjectArray(8) = "Client W" Then
-                ObjectArray(8) = "Client"
+            If fields(8) = "Client W" Then
+                fields(8) = "Client"
             End If
-            If ObjectArray(8) = "Client F" Then
-                ObjectArray(8) = "Client"
+            If fields(8) = "Client F" Then
+                fields(8) = "Client"
             End If
-            listServer.Items.Add(New ListViewItem(ObjectArray))
+            listServer.Items.Add(New ListViewItem(fields))
             ' Refresh repaints the row straight away instead of waiting for the next paint
             ' message.
             listServer.Refresh()
@@ -362,12 +360,11 @@ Public Class ServerControlForm
             Exit Sub
         End If
 
-        ' Column 3 holds IP 2, even though the variable is named ip1.
-        Dim ip1 As String = listServer.SelectedItems(0).SubItems(3).Text
+        Dim ip2 As String = listServer.SelectedItems(0).SubItems(3).Text
 
-        If Not String.IsNullOrEmpty(ip1) Then
-            Main.VNCViewer.HostIP = ip1.GetIpAddress()
-            Main.VNCViewer.Port = ip1.GetPortOrDefault(5900)
+        If Not String.IsNullOrEmpty(ip2) Then
+            Main.VNCViewer.HostIP = ip2.GetIpAddress()
+            Main.VNCViewer.Port = ip2.GetPortOrDefault(5900)
 
             If Main.VNCViewer.Connected Then
                 Main.VNCViewer.Disconnect()
@@ -378,9 +375,9 @@ Public Class ServerControlForm
             Main.VNCViewer.Size = New Size(Main.Width, Main.Height - 60)
             Main.VNCViewer.ConnectAsync()
 
-            Main.tempIP = ip1
-            Main.lastIP = ip1
-            Main.CurrentIp = ip1
+            Main.tempIP = ip2
+            Main.lastIP = ip2
+            Main.CurrentIp = ip2
         End If
 
     End Sub
