@@ -50,8 +50,8 @@ Public Class Dialog_FTPClient
 
         Dim DirCol As New Collection
         Dim FileCol As New Collection
-        Dim FileName As String
-        Dim DirName As String
+        Dim folderName As String
+        Dim fileName As String
         For Each ent As DorbeVan.ListEntry In AxFtp1.Listing
             'DIRECTORY LISTING
             If ent.Type = "d" Then
@@ -70,8 +70,8 @@ Public Class Dialog_FTPClient
         Next
 
         'DIRECTORY
-        For Each FileName In DirCol 'listing
-            Dim tnode As New TreeNode(FileName)
+        For Each folderName In DirCol 'listing
+            Dim tnode As New TreeNode(folderName)
             ' The empty child gives the folder an expand button. It also makes the node count as a
             ' folder for drag and drop. TreeFTP_BeforeExpand replaces it with the real listing.
             tnode.Nodes.Add("")
@@ -81,8 +81,8 @@ Public Class Dialog_FTPClient
         Next
 
         'FILE
-        For Each DirName In FileCol 'listing
-            Dim tnode As New TreeNode(DirName)
+        For Each fileName In FileCol 'listing
+            Dim tnode As New TreeNode(fileName)
             tvFTP.Nodes.Add(tnode)
             tnode.ImageIndex = 2
             tnode.SelectedImageIndex = 2
@@ -95,21 +95,21 @@ Public Class Dialog_FTPClient
         '0 = ftpStatusMessage   - info message from the server 
         '1 = ftpStatusTransfer  - data transfer (uploading/downloading)
 
-        Dim ErrCode As DorbeVan.StatusConstants = e.status
+        Dim status As DorbeVan.StatusConstants = e.status
 
-        If ErrCode = DorbeVan.StatusConstants.ftpStatusMessage Then
+        If status = DorbeVan.StatusConstants.ftpStatusMessage Then
             Dim CommandCode As DorbeVan.CommandConstants = e.ftpCmd
-        ElseIf ErrCode = DorbeVan.StatusConstants.ftpStatusTransfer Then
-            ' Worked example: count 512 and size 2048 give x = 0.25, so the bar shows 25. When x
-            ' reaches 1, the bar goes back to 0, ready for the next transfer.
-            Dim x As Double = e.count / e.size
+        ElseIf status = DorbeVan.StatusConstants.ftpStatusTransfer Then
+            ' Worked example: count 512 and size 2048 give fraction = 0.25, so the bar shows 25.
+            ' When fraction reaches 1, the bar goes back to 0, ready for the next transfer.
+            Dim fraction As Double = e.count / e.size
             If e.size <> 0 Then
-                ProgressBar1.Value = x * 100
+                ProgressBar1.Value = fraction * 100
                 ' DoEvents lets the bar repaint and lets a click on Abort be handled while the
                 ' transfer is still running inside this event.
                 Application.DoEvents()
             End If
-            If x = 1 Then
+            If fraction = 1 Then
                 ProgressBar1.Value = 0
             End If
         End If
@@ -128,8 +128,8 @@ Public Class Dialog_FTPClient
 
                 Dim DirCol As New Collection
                 Dim FileCol As New Collection
-                Dim FileName As String
-                Dim DirName As String
+                Dim folderName As String
+                Dim fileName As String
                 For Each ent As DorbeVan.ListEntry In AxFtp1.Listing
                     'DIRECTORY LISTING
                     If ent.Type = "d" Then
@@ -145,8 +145,8 @@ Public Class Dialog_FTPClient
                     End If
                 Next
                 'DIRECTORY
-                For Each FileName In DirCol 'listing
-                    Dim tnode As New TreeNode(FileName)
+                For Each folderName In DirCol 'listing
+                    Dim tnode As New TreeNode(folderName)
                     tnode.Nodes.Add("")
                     e.Node.Nodes.Add(tnode)
                     tnode.ImageIndex = 0
@@ -154,8 +154,8 @@ Public Class Dialog_FTPClient
                 Next
 
                 'FILE
-                For Each DirName In FileCol 'listing
-                    Dim tnode As New TreeNode(DirName)
+                For Each fileName In FileCol 'listing
+                    Dim tnode As New TreeNode(fileName)
                     e.Node.Nodes.Add(tnode)
                     tnode.ImageIndex = 2
                     tnode.SelectedImageIndex = 2
@@ -587,8 +587,8 @@ Public Class Dialog_FTPClient
             Dim DirCol As New Collection
             Dim FileCol As New Collection
 
-            Dim FileName As String
-            Dim DirName As String
+            Dim folderName As String
+            Dim fileName As String
             For Each ent As DorbeVan.ListEntry In AxFtp1.Listing
 
 
@@ -614,8 +614,8 @@ Public Class Dialog_FTPClient
                 tvFTP.SelectedNode.Nodes.Clear()
 
                 'DIRECTORY
-                For Each FileName In DirCol 'listing
-                    Dim tnode As New TreeNode(FileName)
+                For Each folderName In DirCol 'listing
+                    Dim tnode As New TreeNode(folderName)
                     tnode.Nodes.Add("")
                     tvFTP.SelectedNode.Nodes.Add(tnode)
                     tnode.ImageIndex = 0
@@ -623,8 +623,8 @@ Public Class Dialog_FTPClient
                 Next
 
                 'FILE
-                For Each DirName In FileCol 'listing
-                    Dim tnode As New TreeNode(DirName)
+                For Each fileName In FileCol 'listing
+                    Dim tnode As New TreeNode(fileName)
                     tvFTP.SelectedNode.Nodes.Add(tnode)
                     tnode.ImageIndex = 2
                     tnode.SelectedImageIndex = 2
@@ -633,8 +633,8 @@ Public Class Dialog_FTPClient
                 tvFTP.Nodes.Clear()
 
                 'DIRECTORY
-                For Each FileName In DirCol 'listing
-                    Dim tnode As New TreeNode(FileName)
+                For Each folderName In DirCol 'listing
+                    Dim tnode As New TreeNode(folderName)
                     tnode.Nodes.Add("")
                     tvFTP.Nodes.Add(tnode)
                     tnode.ImageIndex = 0
@@ -642,8 +642,8 @@ Public Class Dialog_FTPClient
                 Next
 
                 'FILE
-                For Each DirName In FileCol 'listing
-                    Dim tnode As New TreeNode(DirName)
+                For Each fileName In FileCol 'listing
+                    Dim tnode As New TreeNode(fileName)
                     tvFTP.Nodes.Add(tnode)
                     tnode.ImageIndex = 2
                     tnode.SelectedImageIndex = 2

@@ -50,60 +50,61 @@ Public Class FTPUpload
     End Sub
 
     ''' <summary>
-    ''' Builds the tree from two parallel arrays: paths(c) holds names and idPaths(c) holds numeric
-    ''' ids, both split on backslash segment by segment. NewNode is indexed by id and has one slot
-    ''' per path, so every id must be below paths.Length. Any exception stops the build and keeps
-    ''' the nodes added so far.
+    ''' Builds the tree from two parallel arrays: paths(pathIndex) holds names and
+    ''' idPaths(pathIndex) holds numeric ids, both split on backslash segment by segment. NewNode
+    ''' is indexed by id and has one slot per path, so every id must be below paths.Length. Any
+    ''' exception stops the build and keeps the nodes added so far.
     ''' </summary>
     Private Sub PopulateTreeView(ByRef treeView As TreeView, ByVal paths As String(), ByVal idPaths As String())
-        Dim i As Integer
+        Dim lastID As Integer
         Dim separator As String = "\"
-        Dim c As Integer
-        i = 0
-        Dim parent As String
+        Dim pathIndex As Integer
+        lastID = 0
+        Dim keyPath As String
         Dim NewNode(paths.Length - 1) As TreeNode
         Try
-            For c = 0 To paths.Length - 1
-                parent = String.Empty
+            For pathIndex = 0 To paths.Length - 1
+                keyPath = String.Empty
 
-                If paths(c) IsNot Nothing Then
-                    Dim path As String = paths(c)
+                If paths(pathIndex) IsNot Nothing Then
+                    Dim path As String = paths(pathIndex)
                     Dim parts As String() = path.Split({separator(0)})
-                    Dim path_id As String = idPaths(c)
+                    Dim path_id As String = idPaths(pathIndex)
                     Dim ids As String() = path_id.Split({separator(0)})
 
-                    If c = 0 Then
-                        NewNode(i) = treeView.Nodes.Add(c.ToString, parts(0))
+                    If pathIndex = 0 Then
+                        NewNode(lastID) = treeView.Nodes.Add(pathIndex.ToString, parts(0))
                     Else
-                        Dim oldId = 0
+                        Dim prevID = 0
 
                         For j As Integer = 0 To parts.Length - 1
                             If Not parts(j) = "" Then
-                                parent = parent & parts(j) & separator
+                                keyPath = keyPath & parts(j) & separator
                                 ' A node is created only when its id is above the highest id seen
                                 ' so far, so a parent shared by later paths is not added twice.
                                 ' This depends on ids rising in the order the paths arrive.
-                                If CDbl(ids(j)) > i Then
-                                    i = CInt(ids(j))
+                                If CDbl(ids(j)) > lastID Then
+                                    lastID = CInt(ids(j))
                                     ' Node keys carry meaning for later handlers. A path ending in
                                     ' a separator is a folder and is keyed by its accumulated
                                     ' path, for example "Root\Videos\" gives parts Root, Videos
                                     ' and "" and the key "Root\Videos\". Any other entry is keyed
-                                    ' by its index c, such as "5", and DeleteMediaFromProject and
-                                    ' SetFileFolderID treat numeric keys as files.
+                                    ' by its index pathIndex, such as "5", and
+                                    ' DeleteMediaFromProject and SetFileFolderID treat numeric keys
+                                    ' as files.
                                     If j = parts.Length - 2 Then
                                         If parts(j + 1) = "" Then
-                                            NewNode(i) = NewNode(oldId).Nodes.Add(parent, parts(j))
+                                            NewNode(lastID) = NewNode(prevID).Nodes.Add(keyPath, parts(j))
                                         Else
-                                            NewNode(i) = NewNode(oldId).Nodes.Add(c.ToString, parts(j))
+                                            NewNode(lastID) = NewNode(prevID).Nodes.Add(pathIndex.ToString, parts(j))
                                         End If
                                     Else
-                                        NewNode(i) = NewNode(oldId).Nodes.Add(c.ToString, parts(j))
+                                        NewNode(lastID) = NewNode(prevID).Nodes.Add(pathIndex.ToString, parts(j))
                                     End If
                                 End If
                                 ' The id of the segment just handled becomes the parent of the
                                 ' next segment, including when that segment already existed.
-                                oldId = CInt(ids(j))
+                                prevID = CInt(ids(j))
                             End If
                         Next
                     End If
@@ -243,32 +244,32 @@ Public Class FTPUpload
 
     Private Sub DeleteMediaFromProject(ByVal deletefile As Boolean)
         If lastSelectedNode Is Nothing Then Exit Sub
-        Dim t1 = lastSelectedNode.Name
+        Dim itemPath = lastSelectedNode.Name
         ' A numeric key marks a file node, which is keyed by its index in the tree data. Folder
         ' keys are path strings and take the Else branch.
-        If IsNumeric(t1) Then
+        If IsNumeric(itemPath) Then
             'its a file
-            If PBAutomation.PBA_ProjectItemCollection.Contains(t1) = True Then
+            If PBAutomation.PBA_ProjectItemCollection.Contains(itemPath) = True Then
                 Try
-                    t1 = DirectCast(PBAutomation.PBA_ProjectItemCollection(t1), PBProjectItem).ProjectPath
+                    itemPath = DirectCast(PBAutomation.PBA_ProjectItemCollection(itemPath), PBProjectItem).ProjectPath
 
                     ' Drops the first path segment and keeps the rest, for example
                     ' "Root\Videos\clip.mov" becomes "Videos\clip.mov".
-                    If t1.Contains("\") Then
-                        Dim t1Parts As String() = t1.Split(New [Char]() {"\"c})
-                        t1 = ""
-                        For a = 1 To t1Parts.Length - 1
-                            If a < t1Parts.Length - 1 Then
-                                t1 = t1 & t1Parts(a) & "\"
+                    If itemPath.Contains("\") Then
+                        Dim pathParts As String() = itemPath.Split(New [Char]() {"\"c})
+                        itemPath = ""
+                        For a = 1 To pathParts.Length - 1
+                            If a < pathParts.Length - 1 Then
+                                itemPath = itemPath & pathParts(a) & "\"
                             Else
-                                t1 = t1 & t1Parts(a)
+                                itemPath = itemPath & pathParts(a)
                             End If
                         Next
                     End If
 
                     ' The item is removed from the project before any FTP work, so it leaves the
                     ' project even if the FTP delete then fails.
-                    PBAutomation.AutoRemoveContentByNameW(t1, False)
+                    PBAutomation.AutoRemoveContentByNameW(itemPath, False)
 
                     If deletefile = True Then
                         Try
@@ -277,7 +278,7 @@ Public Class FTPUpload
 
                         End Try
                         Try
-                            Dim partstr As String() = t1.Split(New [Char]() {"\"c})
+                            Dim partstr As String() = itemPath.Split(New [Char]() {"\"c})
                             Dim path As String = ""
 
                             Dim fileName As String = partstr(partstr.Length - 1)
@@ -297,7 +298,7 @@ Public Class FTPUpload
                                         ' The delete is sent only if the file name shows up in the
                                         ' listing of its folder.
                                         If item.Name = fileName Then
-                                            AxFtp1.Delete(t1)
+                                            AxFtp1.Delete(itemPath)
                                             Exit For
                                         End If
                                     End If
@@ -320,20 +321,20 @@ Public Class FTPUpload
             End If
         Else
             Try
-                If t1.Contains("\") Then
-                    Dim t1Parts As String() = t1.Split(New [Char]() {"\"c})
-                    t1 = ""
-                    For a = 1 To t1Parts.Length - 1
-                        If a < t1Parts.Length - 1 Then
-                            t1 = t1 & t1Parts(a) & "\"
+                If itemPath.Contains("\") Then
+                    Dim pathParts As String() = itemPath.Split(New [Char]() {"\"c})
+                    itemPath = ""
+                    For a = 1 To pathParts.Length - 1
+                        If a < pathParts.Length - 1 Then
+                            itemPath = itemPath & pathParts(a) & "\"
                         Else
-                            t1 = t1 & t1Parts(a)
+                            itemPath = itemPath & pathParts(a)
                         End If
                     Next
                 End If
-                PBAutomation.AutoRemoveFolderFromProjectW(t1)
+                PBAutomation.AutoRemoveFolderFromProjectW(itemPath)
 
-                t1 = t1.Replace("\", "")
+                itemPath = itemPath.Replace("\", "")
 
                 If deletefile = True Then
                     Try
@@ -342,9 +343,9 @@ Public Class FTPUpload
 
                     End Try
                     Try
-                        AxFtp1.Directory = t1
+                        AxFtp1.Directory = itemPath
 
-                        AxFtp1.List("\" & t1 & "\")
+                        AxFtp1.List("\" & itemPath & "\")
                         For Each item As DorbeVan.ListEntry In AxFtp1.Listing
                             If item.Type = "d" Then
                                 If Not item.Name = "." And Not item.Name = ".." Then
@@ -363,7 +364,7 @@ Public Class FTPUpload
 
                     End Try
                     Try
-                        AxFtp1.RemoveDirectory("\" & t1 & "\")
+                        AxFtp1.RemoveDirectory("\" & itemPath & "\")
                     Catch ex As Exception
 
                     End Try
@@ -385,9 +386,9 @@ Public Class FTPUpload
     End Sub
 
     Private Sub UploadFileToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles UploadFileToolStripMenuItem.Click
-        Dim o As New OpenFileDialog
-        o.Multiselect = True
-        If o.ShowDialog() = Windows.Forms.DialogResult.OK Then
+        Dim fileDialog As New OpenFileDialog
+        fileDialog.Multiselect = True
+        If fileDialog.ShowDialog() = Windows.Forms.DialogResult.OK Then
 
             ' Re-lists the FTP root so the exists check below sees the current server state.
             GetFTPFileList()
@@ -404,8 +405,8 @@ Public Class FTPUpload
             ' Once the user answers Yes to "overwrite all", later existing files are stored
             ' without asking. With more than one file selected, that question comes after each
             ' existing file until it is answered Yes.
-            Dim OverWriteSingleFile As Boolean = False
-            For Each file In o.FileNames
+            Dim overwriteAll As Boolean = False
+            For Each file In fileDialog.FileNames
                 active_path = IO.Path.GetFullPath(file)
                 active_file_name = IO.Path.GetFileName(file)
 
@@ -413,7 +414,7 @@ Public Class FTPUpload
                 ' also writes there.
                 If m_FileList.Contains(active_file_name) Then
                     'the file already exists
-                    If Not OverWriteSingleFile Then
+                    If Not overwriteAll Then
                         If MessageBox.Show("Do you wish to overwrite this file?" + vbNewLine + active_file_name, "File Exists!", MessageBoxButtons.OKCancel, MessageBoxIcon.Error) = Windows.Forms.DialogResult.OK Then
                             'store the copied file
                             Try
@@ -423,9 +424,9 @@ Public Class FTPUpload
                                 'storing file failed!
                             End Try
                         End If
-                        If Not o.FileNames.Length <= 1 Then
+                        If Not fileDialog.FileNames.Length <= 1 Then
                             If MessageBox.Show("Do you wish to overwrite all files?", "Overwrite All Files", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
-                                OverWriteSingleFile = True
+                                overwriteAll = True
                             End If
                         End If
                     Else
@@ -459,7 +460,7 @@ Public Class FTPUpload
             ' Every selected file is added to the project here, including any skipped at the
             ' overwrite prompt or whose Store failed. The project path is PB_FTP_Root joined to
             ' the bare file name.
-            For Each file In o.FileNames
+            For Each file In fileDialog.FileNames
                 active_file_name = PB_FTP_Root & "\" & IO.Path.GetFileName(file)
                 If lastSelectedNode Is Nothing Then
                     PBAutomation.AutoAddContentFromLocalNodeW(active_file_name)
@@ -475,11 +476,11 @@ Public Class FTPUpload
     End Sub
 
     Private Sub UploadFolderToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles UploadFolderToolStripMenuItem.Click
-        Dim o As New FolderBrowserDialog
-        o.SelectedPath = lastFolderPath
-        If o.ShowDialog() = Windows.Forms.DialogResult.OK Then
+        Dim folderDialog As New FolderBrowserDialog
+        folderDialog.SelectedPath = lastFolderPath
+        If folderDialog.ShowDialog() = Windows.Forms.DialogResult.OK Then
 
-            lastFolderPath = o.SelectedPath
+            lastFolderPath = folderDialog.SelectedPath
 
             GetFTPFileList()
             m_FTP_Abort = False
@@ -570,9 +571,9 @@ Public Class FTPUpload
     Private Sub UploadDMXFileToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles UploadDMXFileToolStripMenuItem.Click
         Dim DMXFileNR As Integer = 0
         Dim DMXFolderNR As Integer = 0
-        Dim o As New OpenFileDialog
-        o.Multiselect = True
-        If o.ShowDialog() = Windows.Forms.DialogResult.OK Then
+        Dim fileDialog As New OpenFileDialog
+        fileDialog.Multiselect = True
+        If fileDialog.ShowDialog() = Windows.Forms.DialogResult.OK Then
             Dim FolderIDDiag As New Dialog_FolderFileID
             ' The ids are read however the dialog was closed.
             FolderIDDiag.ShowDialog()
@@ -589,14 +590,14 @@ Public Class FTPUpload
                 MessageBox.Show(ex.ToString, "FTP Connection Failed!")
                 Exit Sub
             End Try
-            Dim OverWriteSingleFile As Boolean = False
-            For Each file In o.FileNames
+            Dim overwriteAll As Boolean = False
+            For Each file In fileDialog.FileNames
                 active_path = IO.Path.GetFullPath(file)
                 active_file_name = IO.Path.GetFileName(file)
 
                 If m_FileList.Contains(active_file_name) Then
                     'the file already exists
-                    If Not OverWriteSingleFile Then
+                    If Not overwriteAll Then
                         If MessageBox.Show("Do you wish to overwrite this file?" + vbNewLine + active_file_name, "File Exists!", MessageBoxButtons.OKCancel, MessageBoxIcon.Error) = Windows.Forms.DialogResult.OK Then
                             'store the copied file
                             Try
@@ -606,9 +607,9 @@ Public Class FTPUpload
                                 'storing file failed!
                             End Try
                         End If
-                        If Not o.FileNames.Length <= 1 Then
+                        If Not fileDialog.FileNames.Length <= 1 Then
                             If MessageBox.Show("Do you wish to overwrite all files?", "Overwrite All Files", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
-                                OverWriteSingleFile = True
+                                overwriteAll = True
                             End If
                         End If
                     Else
@@ -637,7 +638,7 @@ Public Class FTPUpload
                 Exit Sub
             End Try
             If m_FTP_Abort = True Then Exit Sub
-            For Each file In o.FileNames
+            For Each file In fileDialog.FileNames
                 active_file_name = PB_FTP_Root & "\" & IO.Path.GetFileName(file)
                 If lastSelectedNode Is Nothing Then
                     PBAutomation.AutoAddContentFromLocalNodeWithIdW(active_file_name, DMXFolderNR, DMXFileNR)
@@ -662,15 +663,15 @@ Public Class FTPUpload
     Private Sub UploadDMXFolderToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles UploadDMXFolderToolStripMenuItem.Click
         Dim DMXFileNR As Integer = 0
         Dim DMXFolderNR As Integer = 0
-        Dim o As New FolderBrowserDialog
-        o.SelectedPath = lastFolderPath
-        If o.ShowDialog() = Windows.Forms.DialogResult.OK Then
+        Dim folderDialog As New FolderBrowserDialog
+        folderDialog.SelectedPath = lastFolderPath
+        If folderDialog.ShowDialog() = Windows.Forms.DialogResult.OK Then
             Dim FolderIDDiag As New Dialog_FolderFileID
             FolderIDDiag.ShowDialog()
             DMXFileNR = Convert.ToInt32(FolderIDDiag.numFile.Value)
             DMXFolderNR = Convert.ToInt32(FolderIDDiag.numFolder.Value)
 
-            lastFolderPath = o.SelectedPath
+            lastFolderPath = folderDialog.SelectedPath
 
             GetFTPFileList()
             m_FTP_Abort = False
@@ -818,26 +819,26 @@ Public Class FTPUpload
         DMXFileNR = Convert.ToInt32(FolderIDDiag.numFile.Value)
 
         If lastSelectedNode Is Nothing Then Exit Sub
-        Dim t1 = lastSelectedNode.Name
-        If IsNumeric(t1) Then
+        Dim itemPath = lastSelectedNode.Name
+        If IsNumeric(itemPath) Then
             'its a file
-            If PBAutomation.PBA_ProjectItemCollection.Contains(t1) = True Then
+            If PBAutomation.PBA_ProjectItemCollection.Contains(itemPath) = True Then
                 Try
-                    t1 = DirectCast(PBAutomation.PBA_ProjectItemCollection(t1), PBProjectItem).ProjectPath
+                    itemPath = DirectCast(PBAutomation.PBA_ProjectItemCollection(itemPath), PBProjectItem).ProjectPath
 
-                    If t1.Contains("\") Then
-                        Dim t1Parts As String() = t1.Split(New [Char]() {"\"c})
-                        t1 = ""
-                        For a = 1 To t1Parts.Length - 1
-                            If a < t1Parts.Length - 1 Then
-                                t1 = t1 & t1Parts(a) & "\"
+                    If itemPath.Contains("\") Then
+                        Dim pathParts As String() = itemPath.Split(New [Char]() {"\"c})
+                        itemPath = ""
+                        For a = 1 To pathParts.Length - 1
+                            If a < pathParts.Length - 1 Then
+                                itemPath = itemPath & pathParts(a) & "\"
                             Else
-                                t1 = t1 & t1Parts(a)
+                                itemPath = itemPath & pathParts(a)
                             End If
                         Next
                     End If
 
-                    PBAutomation.AutoSetContentIdW(t1, DMXFolderNR, DMXFileNR)
+                    PBAutomation.AutoSetContentIdW(itemPath, DMXFolderNR, DMXFileNR)
 
                 Catch ex As Exception
 
@@ -846,20 +847,20 @@ Public Class FTPUpload
             End If
         Else
             Try
-                If t1.Contains("\") Then
-                    Dim t1Parts As String() = t1.Split(New [Char]() {"\"c})
-                    t1 = ""
-                    For a = 1 To t1Parts.Length - 1
-                        If a < t1Parts.Length - 1 Then
-                            t1 = t1 & t1Parts(a) & "\"
+                If itemPath.Contains("\") Then
+                    Dim pathParts As String() = itemPath.Split(New [Char]() {"\"c})
+                    itemPath = ""
+                    For a = 1 To pathParts.Length - 1
+                        If a < pathParts.Length - 1 Then
+                            itemPath = itemPath & pathParts(a) & "\"
                         Else
-                            t1 = t1 & t1Parts(a)
+                            itemPath = itemPath & pathParts(a)
                         End If
                     Next
                 End If
                 ' Folder paths reach AutoSetContentIdW with their trailing separator, for example
                 ' "Videos\".
-                PBAutomation.AutoSetContentIdW(t1, DMXFolderNR, DMXFileNR)
+                PBAutomation.AutoSetContentIdW(itemPath, DMXFolderNR, DMXFileNR)
             Catch ex As Exception
 
             End Try

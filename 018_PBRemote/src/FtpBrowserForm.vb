@@ -343,7 +343,7 @@ Public Class FtpBrowserForm
         Dim ftpUploadPath As String = NodeOver.FullPath
         ' Last segment of the dragged path: the file name, or the name of the folder to create on
         ' the server.
-        Dim dirOnly As String = System.IO.Path.GetFileName(localDragItem)
+        Dim itemName As String = System.IO.Path.GetFileName(localDragItem)
 
         If localDragItemIsFile Then
 
@@ -351,7 +351,7 @@ Public Class FtpBrowserForm
             Try
                 AxFtp1.Login(FTP_IP, FTP_User, FTP_Password, "", FTP_Port)
                 AxFtp1.Directory = ftpUploadPath
-                AxFtp1.Store(dirOnly, localDragItem, 0, 0)
+                AxFtp1.Store(itemName, localDragItem, 0, 0)
                 AxFtp1.Logout()
             Catch ex As Exception
             End Try
@@ -364,8 +364,8 @@ Public Class FtpBrowserForm
                 AxFtp1.Login(FTP_IP, FTP_User, FTP_Password, "", FTP_Port)
                 ' Only the folder's top-level files are uploaded, and subfolders are not copied. A
                 ' file that fails is skipped and the rest continue.
-                AxFtp1.MakeDirectory(ftpUploadPath & "\" & dirOnly)
-                AxFtp1.Directory = ftpUploadPath & "\" & dirOnly
+                AxFtp1.MakeDirectory(ftpUploadPath & "\" & itemName)
+                AxFtp1.Directory = ftpUploadPath & "\" & itemName
 
                 Dim f As String
                 For Each f In System.IO.Directory.GetFiles(localDragItem)
@@ -397,7 +397,7 @@ Public Class FtpBrowserForm
         Dim NodeOver As TreeNode = tvLocal.GetNodeAt(pt)
 
         ' Local target path: the FullPath of the node under the cursor.
-        Dim ftpDir As String = NodeOver.FullPath.Replace("/\", "/")
+        Dim localDir As String = NodeOver.FullPath.Replace("/\", "/")
 
 
         Try
@@ -407,7 +407,7 @@ Public Class FtpBrowserForm
 
             If Not (localDragItemIsFile) Then
                 ' The downloaded folder is recreated under the target with its own name.
-                Dim savePath As String = ftpDir & "\" & System.IO.Path.GetFileName(localDragItem)
+                Dim savePath As String = localDir & "\" & System.IO.Path.GetFileName(localDragItem)
                 ' Appending "\" makes GetDirectoryName return the folder itself: "data\pub\" gives
                 ' "data\pub", so the remote directory becomes the dragged folder.
                 AxFtp1.Directory = System.IO.Path.GetDirectoryName(localDragItem & "\")
@@ -423,10 +423,10 @@ Public Class FtpBrowserForm
                 ' For a file the remote directory is its parent: "data\pub\a.txt" gives
                 ' "data\pub".
                 AxFtp1.Directory = System.IO.Path.GetDirectoryName(localDragItem)
-                If Not (System.IO.Directory.Exists(ftpDir)) Then
-                    System.IO.Directory.CreateDirectory(ftpDir)
+                If Not (System.IO.Directory.Exists(localDir)) Then
+                    System.IO.Directory.CreateDirectory(localDir)
                 End If
-                AxFtp1.MGet("""" & System.IO.Path.GetFileName(localDragItem) & """", ftpDir, Exceptions, Rejected)
+                AxFtp1.MGet("""" & System.IO.Path.GetFileName(localDragItem) & """", localDir, Exceptions, Rejected)
                 AxFtp1.Logout()
                 tvLocal.SelectedNode = NodeOver
                 RefreshSelectedLocalNode()

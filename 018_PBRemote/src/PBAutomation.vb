@@ -458,17 +458,17 @@ Module PBAutomation
                 ' The folder row uses the tree item's own projectPath. The rows for the other
                 ' types use the path returned in the media info.
                 Pathlist(i) = GetStringFrom1024Bytes(tinfo.projectPath)
-                ' Forward slashes become backslashes for display, but obj.ProjectPath keeps the
-                ' native form.
+                ' Forward slashes become backslashes for display, but projectItem.ProjectPath keeps
+                ' the native form.
                 Pathlist(i) = Pathlist(i).Replace("/", "\")
                 PathIDList(i) = GetStringFrom256Bytes(tinfo.idPath)
-                Dim obj As New PBProjectItem
-                obj.ID = i
-                obj.Type = PBProjectItem.Types.Media
-                obj.ProjectPath = GetStringFrom1024Bytes(tinfo.projectPath)
+                Dim projectItem As New PBProjectItem
+                projectItem.ID = i
+                projectItem.Type = PBProjectItem.Types.Media
+                projectItem.ProjectPath = GetStringFrom1024Bytes(tinfo.projectPath)
                 ' Read entries back by the string key. An Integer index on a VB Collection is a
                 ' 1-based position, and skipped item types make it drift from the tree index.
-                PBA_ProjectItemCollection.Add(obj, i.ToString)
+                PBA_ProjectItemCollection.Add(projectItem, i.ToString)
             End If
             If tinfo.type = TreeItemTypes.Media Then
                 Dim minfo As New MediaType1
@@ -486,21 +486,21 @@ Module PBAutomation
                 Pathlist(i) = Pathlist(i).Replace("/", "\")
                 PathIDList(i) = GetStringFrom256Bytes(tinfo.idPath)
                 'this is a media item
-                Dim obj As New PBProjectItem
-                obj.ID = i
-                obj.ProjectPath = GetStringFrom1024Bytes(minfo.projectPath)
+                Dim projectItem As New PBProjectItem
+                projectItem.ID = i
+                projectItem.ProjectPath = GetStringFrom1024Bytes(minfo.projectPath)
                 ' A length of all zeros is treated as a still image and gets
                 ' DefaultStillImageTime.
                 If minfo.Length.Hours = 0 And minfo.Length.Minutes = 0 And minfo.Length.Seconds = 0 And minfo.Length.Frames = 0 Then
                     ' Components are not zero-padded and frames are dropped. A 10-second default
                     ' gives "0:0:10".
-                    obj.Length = CStr(DefaultStillImageTime.Hours) + ":" + CStr(DefaultStillImageTime.Minutes) + ":" + CStr(DefaultStillImageTime.Seconds)
+                    projectItem.Length = CStr(DefaultStillImageTime.Hours) + ":" + CStr(DefaultStillImageTime.Minutes) + ":" + CStr(DefaultStillImageTime.Seconds)
                 Else
                     ' Example: 1 h 2 min 3 s 12 frames gives "1:2:3".
-                    obj.Length = CStr(minfo.Length.Hours) + ":" + CStr(minfo.Length.Minutes) + ":" + CStr(minfo.Length.Seconds)
+                    projectItem.Length = CStr(minfo.Length.Hours) + ":" + CStr(minfo.Length.Minutes) + ":" + CStr(minfo.Length.Seconds)
                 End If
 
-                PBA_ProjectItemCollection.Add(obj, i.ToString)
+                PBA_ProjectItemCollection.Add(projectItem, i.ToString)
             End If
             If tinfo.type = TreeItemTypes.Mesh Then
                 Dim minfo As New MediaType1
@@ -515,11 +515,11 @@ Module PBAutomation
                 PathIDList(i) = GetStringFrom256Bytes(tinfo.idPath)
                 ' For mesh and text rows the id path also has its slashes turned to backslashes.
                 PathIDList(i) = PathIDList(i).Replace("/", "\")
-                Dim obj As New PBProjectItem
-                obj.ID = i
-                obj.Type = PBProjectItem.Types.Mesh
-                obj.ProjectPath = GetStringFrom1024Bytes(minfo.projectPath)
-                PBA_ProjectItemCollection.Add(obj, i.ToString)
+                Dim projectItem As New PBProjectItem
+                projectItem.ID = i
+                projectItem.Type = PBProjectItem.Types.Mesh
+                projectItem.ProjectPath = GetStringFrom1024Bytes(minfo.projectPath)
+                PBA_ProjectItemCollection.Add(projectItem, i.ToString)
             End If
             If tinfo.type = TreeItemTypes.TextAsset Then
                 Dim minfo As New MediaType1
@@ -534,11 +534,11 @@ Module PBAutomation
                 PathIDList(i) = GetStringFrom256Bytes(tinfo.idPath)
                 PathIDList(i) = PathIDList(i).Replace("/", "\")
                 'this is a text item
-                Dim obj As New PBProjectItem
-                obj.ID = i
-                obj.Type = PBProjectItem.Types.TextAsset
-                obj.ProjectPath = GetStringFrom1024Bytes(minfo.projectPath)
-                PBA_ProjectItemCollection.Add(obj, i.ToString)
+                Dim projectItem As New PBProjectItem
+                projectItem.ID = i
+                projectItem.Type = PBProjectItem.Types.TextAsset
+                projectItem.ProjectPath = GetStringFrom1024Bytes(minfo.projectPath)
+                PBA_ProjectItemCollection.Add(projectItem, i.ToString)
             End If
         Next
 
