@@ -31,12 +31,12 @@ namespace WBOCXLib
 
         private void Init()
         {
-            System.Runtime.InteropServices.ComTypes.IConnectionPoint tmp = null;
-            Guid _guid = new Guid(0xD30E8CF0, 0xE2C8, 0x4152, 0x87, 0xE7, 0xF2, 0x4B, 0x70, 0x7C, 0xE7, 0x8F);
+            System.Runtime.InteropServices.ComTypes.IConnectionPoint connectionPoint = null;
+            Guid eventsIid = new Guid(0xD30E8CF0, 0xE2C8, 0x4152, 0x87, 0xE7, 0xF2, 0x4B, 0x70, 0x7C, 0xE7, 0x8F);
             // If the control exposes no connection point for this IID, the COM failure surfaces as
             // a COMException, and m_ConnectionPoint and the sink list stay unset.
-            m_ConnectionPointContainer.FindConnectionPoint(ref _guid, out tmp);
-            m_ConnectionPoint = (System.Runtime.InteropServices.ComTypes.IConnectionPoint)tmp;
+            m_ConnectionPointContainer.FindConnectionPoint(ref eventsIid, out connectionPoint);
+            m_ConnectionPoint = connectionPoint;
             m_aEventSinkHelpers = new System.Collections.ArrayList();
         }
 

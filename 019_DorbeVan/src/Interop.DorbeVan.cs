@@ -140,32 +140,32 @@ namespace DorbeVan
         /// </summary>
         private void Init()
         {
-            System.Runtime.InteropServices.ComTypes.IConnectionPoint tmp = null;
-            System.Guid tmp2;
+            System.Runtime.InteropServices.ComTypes.IConnectionPoint connectionPoint = null;
+            System.Guid eventsIid;
             // These 16 bytes form the interface ID passed to FindConnectionPoint. Changing any
             // byte makes the lookup ask for a different outgoing interface.
-            byte[] tmp3 = new byte[16];
-            tmp3[0] = 113;
-            tmp3[1] = 160;
-            tmp3[2] = 253;
-            tmp3[3] = 57;
-            tmp3[4] = 186;
-            tmp3[5] = 97;
-            tmp3[6] = 210;
-            tmp3[7] = 17;
-            tmp3[8] = 173;
-            tmp3[9] = 132;
-            tmp3[10] = 0;
-            tmp3[11] = 16;
-            tmp3[12] = 90;
-            tmp3[13] = 23;
-            tmp3[14] = 182;
-            tmp3[15] = 8;
-            tmp2 = new System.Guid(tmp3);
+            byte[] iidBytes = new byte[16];
+            iidBytes[0] = 113;
+            iidBytes[1] = 160;
+            iidBytes[2] = 253;
+            iidBytes[3] = 57;
+            iidBytes[4] = 186;
+            iidBytes[5] = 97;
+            iidBytes[6] = 210;
+            iidBytes[7] = 17;
+            iidBytes[8] = 173;
+            iidBytes[9] = 132;
+            iidBytes[10] = 0;
+            iidBytes[11] = 16;
+            iidBytes[12] = 90;
+            iidBytes[13] = 23;
+            iidBytes[14] = 182;
+            iidBytes[15] = 8;
+            eventsIid = new System.Guid(iidBytes);
             // Failures surface as exceptions here. In that case m_ConnectionPoint stays null and
             // no list is created, so the next add tries Init again.
-            this.m_ConnectionPointContainer.FindConnectionPoint(ref tmp2, out tmp);
-            this.m_ConnectionPoint = ((System.Runtime.InteropServices.ComTypes.IConnectionPoint)(tmp));
+            this.m_ConnectionPointContainer.FindConnectionPoint(ref eventsIid, out connectionPoint);
+            this.m_ConnectionPoint = connectionPoint;
             this.m_aEventSinkHelpers = new System.Collections.ArrayList();
         }
 
@@ -215,13 +215,13 @@ namespace DorbeVan
                 {
                     // The count is captured before any removal. Both the loop bound and the
                     // last-sink check below depend on this pre-removal value.
-                    int intIndex = this.m_aEventSinkHelpers.Count;
-                    int intCounter = 0;
-                    if ((intCounter < intIndex))
+                    int helperCount = this.m_aEventSinkHelpers.Count;
+                    int helperIndex = 0;
+                    if ((helperIndex < helperCount))
                     {
                         while (true)
                         {
-                            DorbeVan._IFtpEvents_SinkHelper ctrlSink = ((DorbeVan._IFtpEvents_SinkHelper)(this.m_aEventSinkHelpers[intCounter]));
+                            DorbeVan._IFtpEvents_SinkHelper ctrlSink = ((DorbeVan._IFtpEvents_SinkHelper)(this.m_aEventSinkHelpers[helperIndex]));
                             // Delegate Equals compares target and method. A new delegate built
                             // from the same instance method therefore matches the one that was
                             // added.
@@ -231,12 +231,12 @@ namespace DorbeVan
                                 // The sink leaves the list before Unadvise runs. If Unadvise
                                 // throws, the list no longer holds the sink, and the finally block
                                 // still releases the lock.
-                                this.m_aEventSinkHelpers.RemoveAt(intCounter);
+                                this.m_aEventSinkHelpers.RemoveAt(helperIndex);
                                 this.m_ConnectionPoint.Unadvise(ctrlSink.m_dwCookie);
-                                // intIndex is the count before RemoveAt. A value above 1 means
+                                // helperCount is the count before RemoveAt. A value above 1 means
                                 // other sinks remain, so the connection point must stay alive for
                                 // them.
-                                if ((intIndex > 1))
+                                if ((helperCount > 1))
                                 {
                                     break;
                                 }
@@ -249,8 +249,8 @@ namespace DorbeVan
                                 this.m_aEventSinkHelpers = null;
                                 break;
                             }
-                            intCounter = (intCounter + 1);
-                            if ((intCounter >= intIndex))
+                            helperIndex = (helperIndex + 1);
+                            if ((helperIndex >= helperCount))
                             {
                                 break;
                             }
@@ -299,19 +299,19 @@ namespace DorbeVan
             {
                 if ((this.m_aEventSinkHelpers != null))
                 {
-                    int intIndex = this.m_aEventSinkHelpers.Count;
-                    int intCounter = 0;
-                    if ((intCounter < intIndex))
+                    int helperCount = this.m_aEventSinkHelpers.Count;
+                    int helperIndex = 0;
+                    if ((helperIndex < helperCount))
                     {
                         while (true)
                         {
-                            DorbeVan._IFtpEvents_SinkHelper ctrlSink = ((DorbeVan._IFtpEvents_SinkHelper)(this.m_aEventSinkHelpers[intCounter]));
+                            DorbeVan._IFtpEvents_SinkHelper ctrlSink = ((DorbeVan._IFtpEvents_SinkHelper)(this.m_aEventSinkHelpers[helperIndex]));
                             if (((ctrlSink.m_ProgressDelegate != null) 
                                         && (ctrlSink.m_ProgressDelegate.Equals(handler) == true)))
                             {
-                                this.m_aEventSinkHelpers.RemoveAt(intCounter);
+                                this.m_aEventSinkHelpers.RemoveAt(helperIndex);
                                 this.m_ConnectionPoint.Unadvise(ctrlSink.m_dwCookie);
-                                if ((intIndex > 1))
+                                if ((helperCount > 1))
                                 {
                                     break;
                                 }
@@ -320,8 +320,8 @@ namespace DorbeVan
                                 this.m_aEventSinkHelpers = null;
                                 break;
                             }
-                            intCounter = (intCounter + 1);
-                            if ((intCounter >= intIndex))
+                            helperIndex = (helperIndex + 1);
+                            if ((helperIndex >= helperCount))
                             {
                                 break;
                             }
@@ -370,19 +370,19 @@ namespace DorbeVan
             {
                 if ((this.m_aEventSinkHelpers != null))
                 {
-                    int intIndex = this.m_aEventSinkHelpers.Count;
-                    int intCounter = 0;
-                    if ((intCounter < intIndex))
+                    int helperCount = this.m_aEventSinkHelpers.Count;
+                    int helperIndex = 0;
+                    if ((helperIndex < helperCount))
                     {
                         while (true)
                         {
-                            DorbeVan._IFtpEvents_SinkHelper ctrlSink = ((DorbeVan._IFtpEvents_SinkHelper)(this.m_aEventSinkHelpers[intCounter]));
+                            DorbeVan._IFtpEvents_SinkHelper ctrlSink = ((DorbeVan._IFtpEvents_SinkHelper)(this.m_aEventSinkHelpers[helperIndex]));
                             if (((ctrlSink.m_StateDelegate != null) 
                                         && (ctrlSink.m_StateDelegate.Equals(handler) == true)))
                             {
-                                this.m_aEventSinkHelpers.RemoveAt(intCounter);
+                                this.m_aEventSinkHelpers.RemoveAt(helperIndex);
                                 this.m_ConnectionPoint.Unadvise(ctrlSink.m_dwCookie);
-                                if ((intIndex > 1))
+                                if ((helperCount > 1))
                                 {
                                     break;
                                 }
@@ -391,8 +391,8 @@ namespace DorbeVan
                                 this.m_aEventSinkHelpers = null;
                                 break;
                             }
-                            intCounter = (intCounter + 1);
-                            if ((intCounter >= intIndex))
+                            helperIndex = (helperIndex + 1);
+                            if ((helperIndex >= helperCount))
                             {
                                 break;
                             }
@@ -441,19 +441,19 @@ namespace DorbeVan
             {
                 if ((this.m_aEventSinkHelpers != null))
                 {
-                    int intIndex = this.m_aEventSinkHelpers.Count;
-                    int intCounter = 0;
-                    if ((intCounter < intIndex))
+                    int helperCount = this.m_aEventSinkHelpers.Count;
+                    int helperIndex = 0;
+                    if ((helperIndex < helperCount))
                     {
                         while (true)
                         {
-                            DorbeVan._IFtpEvents_SinkHelper ctrlSink = ((DorbeVan._IFtpEvents_SinkHelper)(this.m_aEventSinkHelpers[intCounter]));
+                            DorbeVan._IFtpEvents_SinkHelper ctrlSink = ((DorbeVan._IFtpEvents_SinkHelper)(this.m_aEventSinkHelpers[helperIndex]));
                             if (((ctrlSink.m_Progress64Delegate != null) 
                                         && (ctrlSink.m_Progress64Delegate.Equals(handler) == true)))
                             {
-                                this.m_aEventSinkHelpers.RemoveAt(intCounter);
+                                this.m_aEventSinkHelpers.RemoveAt(helperIndex);
                                 this.m_ConnectionPoint.Unadvise(ctrlSink.m_dwCookie);
-                                if ((intIndex > 1))
+                                if ((helperCount > 1))
                                 {
                                     break;
                                 }
@@ -462,8 +462,8 @@ namespace DorbeVan
                                 this.m_aEventSinkHelpers = null;
                                 break;
                             }
-                            intCounter = (intCounter + 1);
-                            if ((intCounter >= intIndex))
+                            helperIndex = (helperIndex + 1);
+                            if ((helperIndex >= helperCount))
                             {
                                 break;
                             }
@@ -512,19 +512,19 @@ namespace DorbeVan
             {
                 if ((this.m_aEventSinkHelpers != null))
                 {
-                    int intIndex = this.m_aEventSinkHelpers.Count;
-                    int intCounter = 0;
-                    if ((intCounter < intIndex))
+                    int helperCount = this.m_aEventSinkHelpers.Count;
+                    int helperIndex = 0;
+                    if ((helperIndex < helperCount))
                     {
                         while (true)
                         {
-                            DorbeVan._IFtpEvents_SinkHelper ctrlSink = ((DorbeVan._IFtpEvents_SinkHelper)(this.m_aEventSinkHelpers[intCounter]));
+                            DorbeVan._IFtpEvents_SinkHelper ctrlSink = ((DorbeVan._IFtpEvents_SinkHelper)(this.m_aEventSinkHelpers[helperIndex]));
                             if (((ctrlSink.m_CertificateDelegate != null) 
                                         && (ctrlSink.m_CertificateDelegate.Equals(handler) == true)))
                             {
-                                this.m_aEventSinkHelpers.RemoveAt(intCounter);
+                                this.m_aEventSinkHelpers.RemoveAt(helperIndex);
                                 this.m_ConnectionPoint.Unadvise(ctrlSink.m_dwCookie);
-                                if ((intIndex > 1))
+                                if ((helperCount > 1))
                                 {
                                     break;
                                 }
@@ -533,8 +533,8 @@ namespace DorbeVan
                                 this.m_aEventSinkHelpers = null;
                                 break;
                             }
-                            intCounter = (intCounter + 1);
-                            if ((intCounter >= intIndex))
+                            helperIndex = (helperIndex + 1);
+                            if ((helperIndex >= helperCount))
                             {
                                 break;
                             }
@@ -584,19 +584,19 @@ namespace DorbeVan
             {
                 if ((this.m_aEventSinkHelpers != null))
                 {
-                    int intIndex = this.m_aEventSinkHelpers.Count;
-                    int intCounter = 0;
-                    if ((intCounter < intIndex))
+                    int helperCount = this.m_aEventSinkHelpers.Count;
+                    int helperIndex = 0;
+                    if ((helperIndex < helperCount))
                     {
                         while (true)
                         {
-                            DorbeVan._IFtpEvents_SinkHelper ctrlSink = ((DorbeVan._IFtpEvents_SinkHelper)(this.m_aEventSinkHelpers[intCounter]));
+                            DorbeVan._IFtpEvents_SinkHelper ctrlSink = ((DorbeVan._IFtpEvents_SinkHelper)(this.m_aEventSinkHelpers[helperIndex]));
                             if (((ctrlSink.m_AuthenticateDelegate != null) 
                                         && (ctrlSink.m_AuthenticateDelegate.Equals(handler) == true)))
                             {
-                                this.m_aEventSinkHelpers.RemoveAt(intCounter);
+                                this.m_aEventSinkHelpers.RemoveAt(helperIndex);
                                 this.m_ConnectionPoint.Unadvise(ctrlSink.m_dwCookie);
-                                if ((intIndex > 1))
+                                if ((helperCount > 1))
                                 {
                                     break;
                                 }
@@ -605,8 +605,8 @@ namespace DorbeVan
                                 this.m_aEventSinkHelpers = null;
                                 break;
                             }
-                            intCounter = (intCounter + 1);
-                            if ((intCounter >= intIndex))
+                            helperIndex = (helperIndex + 1);
+                            if ((helperIndex >= helperCount))
                             {
                                 break;
                             }

@@ -1087,7 +1087,7 @@ namespace ViewerX {
             // A failure HRESULT from the container surfaces here as an exception, before either
             // field is assigned. The provider then stays unsubscribed and the calling add fails.
             this.m_ConnectionPointContainer.FindConnectionPoint(ref tempGuid, out tempConnectionPoint);
-            this.m_ConnectionPoint = ((System.Runtime.InteropServices.ComTypes.IConnectionPoint)(tempConnectionPoint));
+            this.m_ConnectionPoint = tempConnectionPoint;
             // A new list every time, because the last remove sets the list to null together with
             // the connection point.
             this.m_aEventSinkHelpers = new ArrayList();
