@@ -123,10 +123,14 @@ Public Class RemoteApp
         Thread.Sleep(500)
     End Sub
 
-    ''' <summary>The program keeps ipList.ini beside the running host and config.ini in the working folder.</summary>
+    ''' <summary>
+    ''' The program keeps ipList.ini beside the running host and config.ini in the working folder.
+    ''' Mono's file dialogs keep their last folder in ~/.mono/mwf_config and can't save once that folder is gone.
+    ''' </summary>
     Private Shared Sub Forget()
         IO.File.Delete(IO.Path.Combine(Application.StartupPath, "ipList.ini"))
         IO.File.Delete("config.ini")
+        IO.File.Delete(IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Personal), ".mono", "mwf_config"))
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
