@@ -112,6 +112,9 @@ Namespace Views
                             Me.Enabled = True
                             RaiseEvent DisplayConfigChanged(Me, New EventArgs)
                             progressDialog.Close()
+                            If actionTask.IsFaulted Then
+                                MessageBox.Show(Me, actionTask.Exception.GetBaseException().Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                            End If
                         End Sub)
                 End Sub)
 
