@@ -36,6 +36,7 @@ Module System_Control
 	Private Declare Function LookupPrivilegeValue Lib "advapi32.dll" Alias "LookupPrivilegeValueA" (ByVal lpSystemName As String, ByVal lpName As String, ByRef lpLuid As LUID) As Integer
 	Private Declare Function AdjustTokenPrivileges Lib "advapi32.dll" (ByVal TokenHandle As IntPtr, ByVal DisableAllPrivileges As Integer, ByRef NewState As TOKEN_PRIVILEGES, ByVal BufferLength As Integer, ByRef PreviousState As TOKEN_PRIVILEGES, ByRef ReturnLength As Integer) As Integer
 	Private Declare Function ExitWindowsEx Lib "user32.dll" (ByVal uFlags As Integer, ByVal dwReserved As Integer) As Integer
+	Private Declare Function CloseHandle Lib "kernel32.dll" (ByVal hObject As IntPtr) As Integer
 #End Region
 
 #Region "Restart"
@@ -67,8 +68,9 @@ Module System_Control
 				' bytes.
 				AdjustTokenPrivileges(hToken, False, newToken, Marshal.SizeOf(previousState), previousState, returnLength)
 				ExitWindowsEx(EWX_REBOOT + EWX_FORCE, &HFFFF)
+				CloseHandle(hToken)
 			Case Else
-				ExitWindowsEx(EWX_REBOOT + EWX_FORCE + EWX_SHUTDOWN, &HFFFF)
+				ExitWindowsEx(EWX_REBOOT + EWX_FORCE, &HFFFF)
 		End Select
 	End Sub
 #End Region
@@ -94,6 +96,7 @@ Module System_Control
 				newToken.Attributes = 2
 				AdjustTokenPrivileges(hToken, False, newToken, Marshal.SizeOf(previousState), previousState, returnLength)
 				ExitWindowsEx(EWX_SHUTDOWN + EWX_FORCE, &HFFFF)
+				CloseHandle(hToken)
 			Case Else
 				ExitWindowsEx(EWX_SHUTDOWN + EWX_FORCE, &HFFFF)
 		End Select

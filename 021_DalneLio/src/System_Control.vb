@@ -65,7 +65,7 @@ Module System_Control
                 ExitWindowsEx(EWX_FORCE Or EWX_REBOOT, &HFFFF)
 
             Case Else
-                ExitWindowsEx(EWX_FORCE Or EWX_SHUTDOWN Or EWX_REBOOT, &HFFFF)
+                ExitWindowsEx(EWX_FORCE Or EWX_REBOOT, &HFFFF)
         End Select
     End Sub
 #End Region

@@ -227,7 +227,7 @@ Public Class DialogTests
 
                 Menu.OSD.btnShutDown.PerformClick()
                 Opened(Of ShutdownDialog)().btnReboot.PerformClick()
-                Assert.Contains("user32 ExitWindowsEx flags=0x7 ", Logged())
+                Assert.Contains("user32 ExitWindowsEx flags=0x6 ", Logged())
             End Sub)
     End Sub
 

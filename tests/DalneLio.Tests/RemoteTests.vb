@@ -34,7 +34,7 @@ Public Class RemoteTests
         Broadcast("(PBRemoting," & Host & ",PBShutDown)")
         Assert.True(WaitFor(Function() Logged().Contains("ExitWindowsEx flags=0x5 "), 10000), Logged())
         Broadcast("(PBRemoting,PBRebootAll)")
-        Assert.True(WaitFor(Function() Logged().Contains("ExitWindowsEx flags=0x7 "), 10000), Logged())
+        Assert.True(WaitFor(Function() Logged().Contains("ExitWindowsEx flags=0x6 "), 10000), Logged())
     End Sub
 
     <Fact>

@@ -94,7 +94,7 @@ Public Class InstallerTests
         Assert.Equal("[Menu]", File.ReadAllText(Path.Combine(installed, "Menu.ini")))
         Assert.True(Directory.Exists(Path.Combine(work, "c:/welnoza")))
         Assert.Contains("# TargetPath=c:\system\LCD_Menu\DalneLio.exe", File.ReadAllText(link))
-        Assert.Contains("user32 ExitWindowsEx flags=0x7", Logged())
+        Assert.Contains("user32 ExitWindowsEx flags=0x6", Logged())
         Assert.True(f.IsDisposed)
     End Sub
 
@@ -147,7 +147,7 @@ Public Class InstallerTests
         End Using
         Assert.True(File.Exists(Path.Combine(installed, "Menu.ini")))
         Assert.True(File.Exists(link))
-        Assert.Contains("user32 ExitWindowsEx flags=0x7", Logged())
+        Assert.Contains("user32 ExitWindowsEx flags=0x6", Logged())
     End Sub
 
 End Class
