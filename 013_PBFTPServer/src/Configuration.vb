@@ -45,6 +45,7 @@ Public Class Configuration
         If newFolderBrowser.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
             txtRoot.Text = newFolderBrowser.SelectedPath
         End If
+        newFolderBrowser.Dispose()
     End Sub
 
     Private Sub btnAddUser_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAddUser.Click
