@@ -63,10 +63,11 @@ Module LoadSaveSettings
                 savefile.Write(user.AllowRenameMoveFiles & ControlChars.Lf)
                 savefile.Write(user.AllowUpload & ControlChars.Lf)
             Next
-
-            savefile.Close()
         Catch ex As Exception
-            'Does Nothing
+            'Reports that the settings could not be saved
+            MyMessageBox.Show(ex.Message, "Settings could not be saved", MyMessageBox.Mode.Ok)
+        Finally
+            If savefile IsNot Nothing Then savefile.Close()
         End Try
     End Sub
 End Module
