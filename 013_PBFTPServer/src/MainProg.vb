@@ -144,6 +144,7 @@ Public Class MainProg
 
         Catch ex As Exception
             Console.Write(ex.ToString)
+            MyMessageBox.Show(ex.Message, "FTP Server could not be started", MyMessageBox.Mode.Ok)
         End Try
         SaveSettings()
     End Sub
@@ -445,7 +446,11 @@ Public Class MainProg
                             Else
                                 NetDev.Pindex = IPAddress.HostToNetworkOrder(IPv4property.Index)
                             End If
-                            IPAdapterMacList.Add(NetDev, NetDev.MacAddress)
+                            If NetDev.MacAddress = "" OrElse IPAdapterMacList.Contains(NetDev.MacAddress) Then
+                                IPAdapterMacList.Add(NetDev)
+                            Else
+                                IPAdapterMacList.Add(NetDev, NetDev.MacAddress)
+                            End If
                         End If
                     End If
                 Catch ex As Exception
