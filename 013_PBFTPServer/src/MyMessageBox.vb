@@ -26,6 +26,9 @@ Public Class MyMessageBox
 
         Me.Text = ""
         Label.Text = text
+        pOK.Visible = False
+        pOkCancel.Visible = False
+        pYesNoCancel.Visible = False
 
         ' A value outside Mode shows no button panel, so only the close box can end the dialog.
         Select Case buttonMode
@@ -78,6 +81,9 @@ Public Class MyMessageBox
 
         Me.Text = title
         Label.Text = text
+        pOK.Visible = False
+        pOkCancel.Visible = False
+        pYesNoCancel.Visible = False
 
         Select Case buttonMode
             Case Mode.Ok
