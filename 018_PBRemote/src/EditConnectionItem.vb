@@ -65,7 +65,7 @@ Public Class EditConnectionItem
                         newItem.Type = ItemTypes.CompactPlayer
                     Case "Custom"
                         newItem.Type = ItemTypes.Custom
-                        newItem.TypeCustomFile = CType(Main.ControlCol(LastIP), ControlItem).TypeCustomFile
+                        newItem.TypeCustomFile = txtFile.Text
                         newItem.TypeImage = CType(customImage, Bitmap)
                 End Select
                 ' These reads need LastIP to be a key in ControlCol. Fields that the form does not
@@ -172,8 +172,15 @@ Public Class EditConnectionItem
             txtFile.Text = myOpen.FileName
 
             Dim fs As New FileStream(myOpen.FileName, FileMode.Open, FileAccess.Read)
-            customImage = Image.FromStream(fs)
-            fs.Close()
+            Try
+                Using img As Image = Image.FromStream(fs)
+                    customImage = New Bitmap(img)
+                End Using
+            Catch ex As ArgumentException
+                MessageBox.Show(ex.Message)
+            Finally
+                fs.Close()
+            End Try
 
         End If
     End Sub
