@@ -31,7 +31,7 @@ Module Import_Rev154
             coordY = lfile.ReadLine
             type = lfile.ReadLine
 
-            If Not Main.PagesToolStripComboBox.Items.Contains(page) Then Main.PagesToolStripComboBox.Items.Add(page)
+            If page IsNot Nothing AndAlso Not Main.PagesToolStripComboBox.Items.Contains(page) Then Main.PagesToolStripComboBox.Items.Add(page)
 
             currentControl = New ControlItem
             currentControl.IP = ip
