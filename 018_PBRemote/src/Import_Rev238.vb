@@ -65,10 +65,11 @@ Module Import_Rev238
                     Try
                         ' If the image file is missing or unreadable, TypeImage stays Nothing and
                         ' the item is still imported.
-                        Dim myFilestream As New FileStream(customFile, FileMode.Open, FileAccess.Read)
-                        Dim myImage As Image = Image.FromStream(myFilestream)
-                        myFilestream.Close()
-                        lItem.TypeImage = CType(myImage, Bitmap)
+                        Using myFilestream As New FileStream(customFile, FileMode.Open, FileAccess.Read)
+                            Using myImage As Image = Image.FromStream(myFilestream)
+                                lItem.TypeImage = New Bitmap(myImage)
+                            End Using
+                        End Using
                     Catch ex As Exception
                     End Try
 
