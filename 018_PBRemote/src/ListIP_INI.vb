@@ -5,7 +5,7 @@ Module ListIP_INI
     ''' Every error, including a missing file, is swallowed; on failure UpdateIPLIst is not called.
     ''' </summary>
     Public Sub ReadINI(Optional ByVal filename As String = "ipList.ini")
-        Dim lfile As System.IO.StreamReader
+        Dim lfile As System.IO.StreamReader = Nothing
         Dim revision As String
 
         Try
@@ -43,6 +43,7 @@ Module ListIP_INI
             End If
 
         Catch
+            If lfile IsNot Nothing Then lfile.Close()
         End Try
     End Sub
 
@@ -62,38 +63,42 @@ Module ListIP_INI
                 My.Computer.FileSystem.DeleteFile(filename)
             Catch err
                 MsgBox.Show(err.ToString)
+                Exit Sub
             End Try
         End If
 
 
         ' The writer opens in append mode, which is why any existing file is deleted first.
         lfile = My.Computer.FileSystem.OpenTextFileWriter(filename, True, System.Text.Encoding.UTF8)
-        lfile.Write(Main.RevNumber & vbLf)
-        ' Count minus one matches the inclusive loop on read; an empty list writes -1.
-        lfile.Write(Main.ControlCol.Count - 1 & vbLf)
-        For Each currentControl In Main.ControlCol
-            lfile.Write(currentControl.IP & vbLf)
-            lfile.Write(currentControl.Name & vbLf)
-            lfile.Write(currentControl.Page & vbLf)
-            lfile.Write(currentControl.Location.X & vbLf)
-            lfile.Write(currentControl.Location.Y & vbLf)
-            lfile.Write(currentControl.Type.ToString() & vbLf)
-            lfile.Write(currentControl.TypeCustomFile.ToString() & vbLf)
-            lfile.Write(currentControl.FtpRoot & vbLf)
-            lfile.Write(currentControl.FtpPort & vbLf)
-            lfile.Write(currentControl.FtpUser & vbLf)
-            lfile.Write(currentControl.FtpPassword & vbLf)
-        Next
-        ' Writes every combo item, including pages that no device uses.
-        number = Main.PagesToolStripComboBox.Items.Count
-        lfile.Write(number & vbLf)
+        Try
+            lfile.Write(Main.RevNumber & vbLf)
+            ' Count minus one matches the inclusive loop on read; an empty list writes -1.
+            lfile.Write(Main.ControlCol.Count - 1 & vbLf)
+            For Each currentControl In Main.ControlCol
+                lfile.Write(currentControl.IP & vbLf)
+                lfile.Write(currentControl.Name & vbLf)
+                lfile.Write(currentControl.Page & vbLf)
+                lfile.Write(currentControl.Location.X & vbLf)
+                lfile.Write(currentControl.Location.Y & vbLf)
+                lfile.Write(currentControl.Type.ToString() & vbLf)
+                lfile.Write(currentControl.TypeCustomFile.ToString() & vbLf)
+                lfile.Write(currentControl.FtpRoot & vbLf)
+                lfile.Write(currentControl.FtpPort & vbLf)
+                lfile.Write(currentControl.FtpUser & vbLf)
+                lfile.Write(currentControl.FtpPassword & vbLf)
+            Next
+            ' Writes every combo item, including pages that no device uses.
+            number = Main.PagesToolStripComboBox.Items.Count
+            lfile.Write(number & vbLf)
 
-        For Each currentPage In Main.PagesToolStripComboBox.Items
-            lfile.Write(currentPage & vbLf)
-        Next
+            For Each currentPage In Main.PagesToolStripComboBox.Items
+                lfile.Write(currentPage & vbLf)
+            Next
 
-        'Close file
-        lfile.Close()
+        Finally
+            'Close file
+            lfile.Close()
+        End Try
     End Sub
 
 
