@@ -383,13 +383,16 @@ Partial Public Class Main
         Try
 
             ' The bitmap handle is taken before the dialog opens, so the file holds the frame
-            ' shown when the menu was chosen. Any failure is swallowed without a message.
+            ' shown when the menu was chosen. Any failure is shown in a message box.
             Dim bitmapHandle As IntPtr = VNCViewer.ScreenBitmap
             dialog.Filter = "PNG (*.png)|*.png"
             If dialog.ShowDialog = Windows.Forms.DialogResult.OK Then
-                System.Drawing.Image.FromHbitmap(bitmapHandle).Save(dialog.FileName)
+                Using screenImage As System.Drawing.Image = System.Drawing.Image.FromHbitmap(bitmapHandle)
+                    screenImage.Save(dialog.FileName)
+                End Using
             End If
         Catch ex As Exception
+            Sellaza.Tools.Ui.MsgBox.Show("Screenshot could not be saved: " & ex.Message, "Save Screenshot", MessageBoxButtons.OK, MessageBoxIcon.None, MessageBoxDefaultButton.Button1)
         End Try
     End Sub
 
