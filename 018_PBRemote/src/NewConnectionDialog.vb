@@ -9,7 +9,7 @@ Public Class NewConnectionDialog
     End Sub
 
     Private Sub btnOK_Click(sender As Object, e As EventArgs) Handles btnUpdate.Click
-        ' Any exception is swallowed, and the dialog still closes below without a message.
+        ' Any exception is shown in a message, and the dialog still closes below.
         Try
             ' IPcollection and ControlCol are both keyed by the IP text. A new IP adds an entry to
             ' both. A known IP edits its ControlItem, or creates one if ControlCol lacks it.
@@ -48,7 +48,7 @@ Public Class NewConnectionDialog
 
                             ' Copies customImage into a new Bitmap, so customImage must already be
                             ' loaded through the file browser. If it is Nothing this throws, the
-                            ' empty Catch ends the click, and no ControlItem is added even though
+                            ' Catch ends the click, and no ControlItem is added even though
                             ' the IP is already in IPcollection.
                             c.TypeImage = New Bitmap(Me.customImage)
                     End Select
@@ -96,7 +96,7 @@ Public Class NewConnectionDialog
                     c.Page = cmbPages.Text
                     c.FtpRoot = txtFtpRoot.Text
                     ' IsNumeric accepts more than plain integers, and CInt rounds fractions. A
-                    ' value too large for Integer makes CInt throw, which the Catch swallows.
+                    ' value too large for Integer makes CInt throw, which the Catch reports.
                     If IsNumeric(txtFTPPort.Text) Then
                         c.FtpPort = CInt(txtFTPPort.Text)
                     End If
@@ -126,7 +126,7 @@ Public Class NewConnectionDialog
                 Main.Invalidate()
             End If
         Catch ex As Exception
-
+            Sellaza.Tools.Ui.MsgBox.Show(ex.Message)
         End Try
         Me.Close()
     End Sub
@@ -173,9 +173,15 @@ Public Class NewConnectionDialog
         ofd.Filter = "All Files (*.*)|*.*|Bitmap (*.bmp)|*.bmp|Jpeg (*.jpg)|*.jpg|PNG (*.png)|*.png|GIF (*.gif)|*.gif"
         If ofd.ShowDialog = Windows.Forms.DialogResult.OK Then
             txtFile.Text = ofd.FileName
-            Dim fs As New IO.FileStream(ofd.FileName, IO.FileMode.Open, IO.FileAccess.Read)
-            customImage = Image.FromStream(fs)
-            fs.Close()
+            Try
+                Using fs As New IO.FileStream(ofd.FileName, IO.FileMode.Open, IO.FileAccess.Read)
+                    Using img As Image = Image.FromStream(fs)
+                        customImage = New Bitmap(img)
+                    End Using
+                End Using
+            Catch ex As ArgumentException
+                Sellaza.Tools.Ui.MsgBox.Show(ex.Message)
+            End Try
 
         End If
 
