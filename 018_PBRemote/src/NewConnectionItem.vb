@@ -151,12 +151,11 @@ Public Class NewConnectionItem
                 ' Redraws the main window so edited names and types show.
                 Main.Invalidate()
             End If
-        Catch
-            'do nothing
+        Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
 
-        ' The dialog closes whether or not the update succeeded, because the Catch above ends
-        ' silently.
+        ' The dialog closes whether or not the update succeeded; the Catch above shows the error.
         Me.Close()
     End Sub
 
@@ -200,8 +199,15 @@ Public Class NewConnectionItem
         If OFD.ShowDialog = Windows.Forms.DialogResult.OK Then
             txtFile.Text = OFD.FileName
             FS = New IO.FileStream(OFD.FileName, IO.FileMode.Open, IO.FileAccess.Read)
-            customImage = Image.FromStream(FS)
-            FS.Close()
+            Try
+                Using img As Image = Image.FromStream(FS)
+                    customImage = New Bitmap(img)
+                End Using
+            Catch ex As ArgumentException
+                MessageBox.Show(ex.Message)
+            Finally
+                FS.Close()
+            End Try
         End If
     End Sub
 
