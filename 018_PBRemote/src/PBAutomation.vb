@@ -302,11 +302,7 @@ Module PBAutomation
     Declare Function AutoSetNodeOfSiteIsAudioClockMaster Lib "PandorasAutomation.dll" (ByVal siteNum As Integer, ByVal isMaster As Boolean) As <MarshalAs(UnmanagedType.I1)> Boolean
     Private Declare Function AutoMoveContentToFolder Lib "PandorasAutomation.dll" (ByRef pContentName As Byte, ByRef pFolderName As Byte) As <MarshalAs(UnmanagedType.I1)> Boolean
     Private Declare Function AutoReloadResource Lib "PandorasAutomation.dll" (ByRef projectPath As Byte) As <MarshalAs(UnmanagedType.I1)> Boolean
-    ''' <summary>
-    ''' AnsiBStr sends the string as an ANSI BSTR. The UTF-8 rules of the byte-array declarations do
-    ''' not apply to this parameter.
-    ''' </summary>
-    Private Declare Function AutoSpreadResource Lib "PandorasAutomation.dll" (<MarshalAs(UnmanagedType.AnsiBStr)> ByRef projectPath As String) As <MarshalAs(UnmanagedType.I1)> Boolean
+    Private Declare Function AutoSpreadResource Lib "PandorasAutomation.dll" (ByRef projectPath As Byte) As <MarshalAs(UnmanagedType.I1)> Boolean
     Declare Function AutoSetParamRelativeDoubleExtended Lib "PandorasAutomation.dll" (ByVal siteNum As Integer, ByVal deviceNum As Integer, ByVal ParamName As String, ByVal value As Double, ByVal silent As Boolean, ByVal direct As Boolean) As <MarshalAs(UnmanagedType.I1)> Boolean
     Declare Function AutoSendMouseInput Lib "PandorasAutomation.dll" (ByVal siteNum As Integer, ByVal outputNum As Integer, ByVal eventtype As Integer, ByVal screenPosX As Integer, ByVal screenPosY As Integer) As <MarshalAs(UnmanagedType.I1)> Boolean
     Declare Function AutoSendTouchInput Lib "PandorasAutomation.dll" (ByVal siteNum As Integer, ByVal outputNum As Integer, ByVal touchId As Integer, ByVal touchType As Integer, ByVal screenPosX As Integer, ByVal screenPosY As Integer) As <MarshalAs(UnmanagedType.I1)> Boolean
@@ -314,10 +310,7 @@ Module PBAutomation
     Declare Function AutoGetMediaInfoFromTreeItem Lib "PandorasAutomation.dll" (ByVal treeItemIndex As Integer, ByRef minfo As MediaType1) As <MarshalAs(UnmanagedType.I1)> Boolean
     Declare Function AutoGetTreeItemInfo Lib "PandorasAutomation.dll" (ByVal index As Integer, ByRef minfo As TreeItemType) As <MarshalAs(UnmanagedType.I1)> Boolean
     Declare Function AutoGetNumTreeItemsInProject Lib "PandorasAutomation.dll" () As Integer
-    ''' <summary>
-    ''' The folder name travels as an ANSI BSTR, not as UTF-8 bytes.
-    ''' </summary>
-    Private Declare Function AutoAddFolderToTreeItem Lib "PandorasAutomation.dll" (<MarshalAs(UnmanagedType.AnsiBStr)> ByRef name As String, ByVal index As Integer) As Boolean
+    Private Declare Function AutoAddFolderToTreeItem Lib "PandorasAutomation.dll" (ByRef name As Byte, ByVal index As Integer) As Boolean
     Private Declare Function AutoAddContentToTreeItem Lib "PandorasAutomation.dll" (ByRef fullPath As Byte, ByVal siteNum As Integer, ByVal dmxFolderId As Integer, ByVal dmxId As Integer, ByVal treeItemId As Integer) As <MarshalAs(UnmanagedType.I1)> Boolean
     Private Declare Function AutoAddContentFromLocalNodeToTreeItem Lib "PandorasAutomation.dll" (ByRef fullPath As Byte, ByVal index As Integer) As <MarshalAs(UnmanagedType.I1)> Boolean
     Private Declare Function AutoAddContentFolderFromLocalNodeToTreeItem Lib "PandorasAutomation.dll" (ByRef folder As Byte, ByVal index As Integer) As <MarshalAs(UnmanagedType.I1)> Boolean
@@ -330,7 +323,7 @@ Module PBAutomation
     Declare Function AutoGetThumbnailByPath Lib "PandorasAutomation.dll" (ByRef path As Byte, ByRef width As Integer, ByRef height As Integer, ByRef data As Object) As <MarshalAs(UnmanagedType.I1)> Boolean
     Declare Function AutoGetThumbnailByItemIndex Lib "PandorasAutomation.dll" (ByVal treeItemIndex As Integer, ByRef width As Integer, ByRef height As Integer, ByRef data As Object) As <MarshalAs(UnmanagedType.I1)> Boolean
     Private Declare Function AutoReloadAndSpreadResourceByPath Lib "PandorasAutomation.dll" ( _
-        ByVal pProjectPath As String) As <MarshalAs(UnmanagedType.I1)> Boolean
+        ByRef pProjectPath As Byte) As <MarshalAs(UnmanagedType.I1)> Boolean
     Declare Function AutoReloadAndSpreadResourceByItemIndex Lib "PandorasAutomation.dll" (ByVal treeItemId As Integer) _
         As <MarshalAs(UnmanagedType.I1)> Boolean
     Declare Function AutoReloadAndSpreadResourceByDmxId Lib "PandorasAutomation.dll" (ByVal dmxfolderId As Integer, ByVal dmxId As Integer) _
@@ -346,11 +339,10 @@ Module PBAutomation
     Private Declare Function AutoAttachAssetOnSiteByTreeItem Lib "PandorasAutomation.dll" (ByVal treeItemIndex As Integer, ByVal SiteID As Integer, ByRef pLocalPath As Byte) As <MarshalAs(UnmanagedType.I1)> Boolean
     Declare Function AutoSetASIOMasterVolume Lib "PandorasAutomation.dll" (ByVal SiteID As Integer, ByVal value As Double) As <MarshalAs(UnmanagedType.I1)> Boolean
     ''' <summary>
-    ''' With data typed Byte(), calls bind to this overload, where width and height go in by value
-    ''' and are not written back.
+    ''' With data typed Byte(), calls bind to this overload.
     ''' </summary>
-    Private Declare Function AutoGetThumbnailByPath Lib "PandorasAutomation.dll" (ByRef Path As Byte, ByVal width As Integer, ByVal height As Integer, ByRef data As Byte()) As <MarshalAs(UnmanagedType.I1)> Boolean
-    Declare Function AutoGetThumbnailByItemIndex Lib "PandorasAutomation.dll" (ByVal treeItemindex As Integer, ByVal width As Integer, ByVal height As Integer, ByRef data As Byte()) As <MarshalAs(UnmanagedType.I1)> Boolean
+    Private Declare Function AutoGetThumbnailByPath Lib "PandorasAutomation.dll" (ByRef Path As Byte, ByRef width As Integer, ByRef height As Integer, ByRef data As Byte()) As <MarshalAs(UnmanagedType.I1)> Boolean
+    Declare Function AutoGetThumbnailByItemIndex Lib "PandorasAutomation.dll" (ByVal treeItemindex As Integer, ByRef width As Integer, ByRef height As Integer, ByRef data As Byte()) As <MarshalAs(UnmanagedType.I1)> Boolean
 #Region "OnScreenPlaylist"
 
     Declare Function AutoCreatePlaylist Lib "PandorasAutomation.dll" (ByVal setDmxIds As Boolean, ByVal newDmxFolderId As Integer, ByVal newDmxId As Integer) As <MarshalAs(UnmanagedType.I1)> Boolean
@@ -367,9 +359,9 @@ Module PBAutomation
     Declare Function AutoRemovePlaylistEntryByDmxId Lib "PandorasAutomation.dll" (ByVal playlistDmxFolderId As Integer, ByVal playlistDmxId As Integer, ByVal index As Integer) As <MarshalAs(UnmanagedType.I1)> Boolean
     Private Declare Function AutoRemovePlaylistEntryByPath Lib "PandorasAutomation.dll" (ByRef pPlaylistPath As Byte, ByVal index As Integer) As <MarshalAs(UnmanagedType.I1)> Boolean
     Declare Function AutoRemovePlaylistEntryByItemId Lib "PandorasAutomation.dll" (ByVal playlistItemId As Integer, ByVal index As Integer) As <MarshalAs(UnmanagedType.I1)> Boolean
-    Declare Function AutoGetPlaylistSizeByDmxId Lib "PandorasAutomation.dll" (ByVal playlistDmxFolderId As Integer, ByVal playlistDmxId As Integer) As <MarshalAs(UnmanagedType.I1)> Boolean
+    Declare Function AutoGetPlaylistSizeByDmxId Lib "PandorasAutomation.dll" (ByVal playlistDmxFolderId As Integer, ByVal playlistDmxId As Integer) As Integer
     Private Declare Function AutoGetPlaylistSizeByPath Lib "PandorasAutomation.dll" (ByRef pPlaylistPath As Byte) As Integer
-    Declare Function AutoGetPlaylistSizeByItemId Lib "PandorasAutomation.dll" (ByVal playlistItemId As Integer) As <MarshalAs(UnmanagedType.I1)> Boolean
+    Declare Function AutoGetPlaylistSizeByItemId Lib "PandorasAutomation.dll" (ByVal playlistItemId As Integer) As Integer
     Declare Function AutoSetPlayListEntryIndexByDmxId Lib "PandorasAutomation.dll" (ByVal playlistDmxFolderId As Integer, ByVal playlistDmxId As Integer, ByVal index As Integer, ByVal newIndex As Integer) As <MarshalAs(UnmanagedType.I1)> Boolean
     Private Declare Function AutoSetPlayListEntryIndexByPath Lib "PandorasAutomation.dll" (ByRef pPlaylistPath As Byte, ByVal index As Integer, ByVal newIndex As Integer) As <MarshalAs(UnmanagedType.I1)> Boolean
     Declare Function AutoSetPlayListEntryIndexByItemId Lib "PandorasAutomation.dll" (ByVal playlistItemId As Integer, ByVal index As Integer, ByVal newIndex As Integer) As <MarshalAs(UnmanagedType.I1)> Boolean
@@ -385,7 +377,7 @@ Module PBAutomation
     Declare Function AutoSetPlayListEntryOutPointByDmxId Lib "PandorasAutomation.dll" (ByVal playlistDmxFolderId As Integer, ByVal playlistDmxId As Integer, ByVal index As Integer, ByVal hours As Integer, ByVal minutes As Integer, ByVal seconds As Integer, ByVal frames As Integer) As <MarshalAs(UnmanagedType.I1)> Boolean
     Private Declare Function AutoSetPlayListEntryOutPointByPath Lib "PandorasAutomation.dll" (ByRef pPlaylistPath As Byte, ByVal index As Integer, ByVal hours As Integer, ByVal minutes As Integer, ByVal seconds As Integer, ByVal frames As Integer) As <MarshalAs(UnmanagedType.I1)> Boolean
     Declare Function AutoSetPlayListEntryOutPointByItemId Lib "PandorasAutomation.dll" (ByVal playlistItemId As Integer, ByVal index As Integer, ByVal hours As Integer, ByVal minutes As Integer, ByVal seconds As Integer, ByVal frames As Integer) As <MarshalAs(UnmanagedType.I1)> Boolean
-    Declare Function AutoSetPlayListEntryTransitionByDmxId Lib "PandorasAutomation.dll" (ByVal playlistDmxFolderId As Integer, ByVal fadeFxId As Integer) As <MarshalAs(UnmanagedType.I1)> Boolean
+    Declare Function AutoSetPlayListEntryTransitionByDmxId Lib "PandorasAutomation.dll" (ByVal playlistDmxFolderId As Integer, ByVal playlistDmxId As Integer, ByVal fadeFxId As Integer) As <MarshalAs(UnmanagedType.I1)> Boolean
     Private Declare Function AutoSetPlayListEntryTransitionByPath Lib "PandorasAutomation.dll" (ByRef pPlaylistPath As Byte, ByVal fadeFxId As Integer) As <MarshalAs(UnmanagedType.I1)> Boolean
     Declare Function AutoSetPlayListEntryTransitionByItemId Lib "PandorasAutomation.dll" (ByVal playlistItemId As Integer, ByVal fadeFxId As Integer) As <MarshalAs(UnmanagedType.I1)> Boolean
     Private Declare Function AutoSetPlayListEntryNoteByDmxId Lib "PandorasAutomation.dll" (ByVal playlistDmxFolderId As Integer, ByVal playlistDmxId As Integer, ByVal index As Integer, ByRef pNote As Byte) As <MarshalAs(UnmanagedType.I1)> Boolean
@@ -903,7 +895,7 @@ Module PBAutomation
         b = UTF8.GetBytes(projectPath)
         ReDim Preserve b(b.Length)
         If b.Length > 0 Then
-            s = AutoSpreadResource(projectPath)
+            s = AutoSpreadResource(b(0))
             Return s
         End If
     End Function
@@ -932,7 +924,7 @@ Module PBAutomation
         b = UTF8.GetBytes(name)
         ReDim Preserve b(b.Length)
         If b.Length > 0 Then
-            s = AutoAddFolderToTreeItem(name, index)
+            s = AutoAddFolderToTreeItem(b(0), index)
             Return s
         End If
     End Function
@@ -976,7 +968,7 @@ Module PBAutomation
         b = UTF8.GetBytes(pProjectPath)
         ReDim Preserve b(b.Length)
         If b.Length > 0 Then
-            s = AutoReloadAndSpreadResourceByPath(pProjectPath)
+            s = AutoReloadAndSpreadResourceByPath(b(0))
             Return s
         End If
 
