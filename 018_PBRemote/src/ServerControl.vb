@@ -146,7 +146,7 @@ Public Class ServerControl
                     Dim dummy As IPAddress = IPAddress.Parse(IP2)
                     UDPSender.UDPSendPBStartMaster(IP2)
                 Catch ex1 As Exception
-
+                    MessageBox.Show("Start master could not be sent to " & IP1 & " or " & IP2 & ": " & ex1.Message, "Start Master", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End Try
             End Try
         Next
