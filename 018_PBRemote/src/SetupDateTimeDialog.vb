@@ -23,12 +23,16 @@ Public Class SetupDateTimeDialog
 
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
         Try
-            ' With no zone selected the cast yields Nothing, .Id throws, and TimeZonestr keeps its
-            ' earlier value.
+            ' With no zone selected the cast yields Nothing, .Id throws, and the dialog stays open.
             TimeZonestr = CType(Me.list1.SelectedItem, TimeZoneInfo).Id
         Catch ex As Exception
-
+            Sellaza.Tools.Ui.MsgBox.Show("Please select a time zone from the list.")
+            Exit Sub
         End Try
+        If nDay.Value > Date.DaysInMonth(CInt(nYear.Value), CInt(nMonth.Value)) Then
+            Sellaza.Tools.Ui.MsgBox.Show("The selected day does not exist in the selected month.")
+            Exit Sub
+        End If
         ' Fields are not zero-padded, so month 5 is written as "5".
         TimeStr = nYear.Value & "/" & nMonth.Value & "/" & nDay.Value & "/" & nHour.Value & "/" & nMinute.Value & "/" & nSec.Value
         DialogResult = System.Windows.Forms.DialogResult.OK
