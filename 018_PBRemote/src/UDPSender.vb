@@ -227,7 +227,7 @@ Module UDPSender
             m_UDPClient.Client.Bind(ep)
 
         Catch ex As Exception
-
+            Trace.TraceError("UDPSender: binding to local adapter failed: " & ex.ToString())
         End Try
 
     End Sub
@@ -241,8 +241,8 @@ Module UDPSender
             m_UDPClient.Connect(m_GLOIP, m_GLOINTPORT)
             m_UDPClient.Send(m_sendbytes, m_sendbytes.Length)
 
-        Catch
-
+        Catch ex As Exception
+            Trace.TraceError("UDPSender: sending """ & message & """ failed: " & ex.ToString())
         End Try
 
     End Sub
