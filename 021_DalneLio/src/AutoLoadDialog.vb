@@ -9,20 +9,33 @@ Public Class AutoLoadDialog
     Private Sub btnApply_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnApply.Click
         SaveMode()
     End Sub
+    Private saveFailed As Boolean
     Private Sub SaveMode()
+        Dim oldEnabled As Boolean = AutoLoadEnabled
+        Dim oldSource As String = AutoLoadSourceFolder
+        Dim oldTarget As String = AutoLoadDestinationFolder
+        Dim oldMode As String = AutoLoadMode
+        saveFailed = False
         Try
             AutoLoadEnabled = cbxEnabled.Checked
             AutoLoadSourceFolder = txtSourceDir.Text
             AutoLoadDestinationFolder = txtTargetDir.Text
             AutoLoadMode = cbxMode.Text
-            ' The module fields are set before writing, so if the write fails they stay changed in
-            ' memory; the error is swallowed.
+            ' The module fields are set before writing, so if the write fails they are put back
+            ' to their previous values and the error is shown.
             WriteAutoStartConfig()
-        Catch
+        Catch ex As Exception
+            AutoLoadEnabled = oldEnabled
+            AutoLoadSourceFolder = oldSource
+            AutoLoadDestinationFolder = oldTarget
+            AutoLoadMode = oldMode
+            saveFailed = True
+            MessageBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
     Private Sub btnOk_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOk.Click
         SaveMode()
+        If saveFailed Then Return
         Me.Close()
     End Sub
 
