@@ -21,20 +21,20 @@ Public Class ButtonDialog
         cmb2.Items.AddRange(CmdList)
         cmb3.Items.AddRange(CmdList)
 
-        txtB1.Text = MainProg.MyB1Label
         cmb1.Text = MainProg.MyB1Action
+        txtB1.Text = MainProg.MyB1Label
         cbx1.Checked = MainProg.MyB1AutoStartEnabled
         ' Setting Value throws if the saved delay is outside 0 to 1000 seconds, the range set on
         ' num1 to num3.
         num1.Value = MainProg.MyB1AutoStartDelay
 
-        txtB2.Text = MainProg.MyB2Label
         cmb2.Text = MainProg.MyB2Action
+        txtB2.Text = MainProg.MyB2Label
         cbx2.Checked = MainProg.MyB2AutoStartEnabled
         num2.Value = MainProg.MyB2AutoStartDelay
 
-        txtB3.Text = MainProg.MyB3Label
         cmb3.Text = MainProg.MyB3Action
+        txtB3.Text = MainProg.MyB3Label
         cbx3.Checked = MainProg.MyB3AutoStartEnabled
         num3.Value = MainProg.MyB3AutoStartDelay
 

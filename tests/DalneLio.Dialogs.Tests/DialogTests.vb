@@ -182,6 +182,10 @@ Public Class DialogTests
                 Assert.Equal("LAN", Menu.OSD.lblNetwork.Text)
                 Assert.Contains("B3Label=LAN", Settings())
                 Assert.Contains("B3Action=NETWORK SETUP", Settings())
+                ' Opened again, the dialog shows the saved label, not the action's name.
+                Service(Function(s) s.btnConfig)
+                Assert.Equal("LAN", DalneLio.My.MyProject.Forms.ButtonDialog.txtB3.Text)
+                DalneLio.My.MyProject.Forms.ButtonDialog.btnCancel.PerformClick()
 
                 ' A click on the caption runs the button's task.
                 GetType(Control).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Menu.OSD.lblNetwork, {EventArgs.Empty})
