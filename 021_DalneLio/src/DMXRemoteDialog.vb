@@ -48,7 +48,8 @@ Public Class DMXRemoteDialog
             CreateDMXLinkIn.DMXReBootThresholdMax = Convert.ToInt32(numMax2.Value)
 
             ReadWriteSettings.WriteAutoStartConfig()
-        Catch
+        Catch ex As Exception
+            MessageBox.Show("The settings could not be saved: " & ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Try
             'Open the port if it has just been enabled
@@ -63,6 +64,7 @@ Public Class DMXRemoteDialog
                 CreateDMXLinkIn.DMXInInterface.DisconnectDMXLinkIn()
             End If
         Catch ex As Exception
+            MessageBox.Show("The DMX input could not be connected or disconnected: " & ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
