@@ -584,10 +584,10 @@ Module PB_Automation
         Dim bytes() As Byte = System.Text.Encoding.UTF8.GetBytes(pMeshName)
         ReDim Preserve bytes(bytes.Length)
         If bytes.Length > 0 Then
-            Return AutoAssignMeshByName(siteNum, deviceNum, pMeshName, pParamName)
+            Return AutoAssignMeshByName(siteNum, deviceNum, bytes(0), pParamName)
         End If
     End Function
-    Private Declare Ansi Function AutoAssignMeshByName Lib "PandorasAutomation.dll" (ByVal siteNum As Integer, ByVal deviceNum As Integer, ByVal pMeshName As String, ByVal pParamName As String) As <MarshalAs(UnmanagedType.I1)> Boolean
+    Private Declare Ansi Function AutoAssignMeshByName Lib "PandorasAutomation.dll" (ByVal siteNum As Integer, ByVal deviceNum As Integer, ByRef pMeshName As Byte, ByVal pParamName As String) As <MarshalAs(UnmanagedType.I1)> Boolean
 
     Public Function AutoAssignMediaByNameW(ByVal siteNum As Integer, ByVal deviceNum As Integer, ByVal pMediaName As String, ByVal pParamName As String) As Boolean
         Dim bytes() As Byte = System.Text.Encoding.UTF8.GetBytes(pMediaName)
@@ -794,10 +794,10 @@ Module PB_Automation
         Dim bytes() As Byte = System.Text.Encoding.UTF8.GetBytes(projectPath)
         ReDim Preserve bytes(bytes.Length)
         If bytes.Length > 0 Then
-            Return AutoSpreadResource(projectPath)
+            Return AutoSpreadResource(bytes(0))
         End If
     End Function
-    Private Declare Ansi Function AutoSpreadResource Lib "PandorasAutomation.dll" (<MarshalAs(UnmanagedType.AnsiBStr)> ByRef projectPath As String) As <MarshalAs(UnmanagedType.I1)> Boolean
+    Private Declare Ansi Function AutoSpreadResource Lib "PandorasAutomation.dll" (ByRef projectPath As Byte) As <MarshalAs(UnmanagedType.I1)> Boolean
 
     Public Declare Ansi Function AutoSetParamRelativeDoubleExtended Lib "PandorasAutomation.dll" (ByVal siteNum As Integer, ByVal deviceNum As Integer, ByVal ParamName As String, ByVal value As Double, ByVal silent As Boolean, ByVal direct As Boolean) As <MarshalAs(UnmanagedType.I1)> Boolean
 
@@ -813,10 +813,10 @@ Module PB_Automation
         Dim bytes() As Byte = System.Text.Encoding.UTF8.GetBytes(name)
         ReDim Preserve bytes(bytes.Length)
         If bytes.Length > 0 Then
-            Return AutoAddFolderToTreeItem(name, index)
+            Return AutoAddFolderToTreeItem(bytes(0), index)
         End If
     End Function
-    Private Declare Ansi Function AutoAddFolderToTreeItem Lib "PandorasAutomation.dll" (<MarshalAs(UnmanagedType.AnsiBStr)> ByRef name As String, ByVal index As Integer) As Boolean
+    Private Declare Ansi Function AutoAddFolderToTreeItem Lib "PandorasAutomation.dll" (ByRef name As Byte, ByVal index As Integer) As Boolean
 
     Public Function AutoAddContentToTreeItemW(ByVal fullPath As String, ByVal siteNum As Integer, ByVal dmxFolderId As Integer, ByVal dmxId As Integer, ByVal treeItemId As Integer) As <MarshalAs(UnmanagedType.I1)> Boolean
         Dim bytes() As Byte = System.Text.Encoding.UTF8.GetBytes(fullPath)
@@ -859,10 +859,10 @@ Module PB_Automation
         Dim bytes() As Byte = System.Text.Encoding.UTF8.GetBytes(pProjectPath)
         ReDim Preserve bytes(bytes.Length)
         If bytes.Length > 0 Then
-            Return AutoReloadAndSpreadResourceByPath(pProjectPath)
+            Return AutoReloadAndSpreadResourceByPath(bytes(0))
         End If
     End Function
-    Private Declare Ansi Function AutoReloadAndSpreadResourceByPath Lib "PandorasAutomation.dll" (ByVal pProjectPath As String) As <MarshalAs(UnmanagedType.I1)> Boolean
+    Private Declare Ansi Function AutoReloadAndSpreadResourceByPath Lib "PandorasAutomation.dll" (ByRef pProjectPath As Byte) As <MarshalAs(UnmanagedType.I1)> Boolean
 
     Public Declare Ansi Function AutoReloadAndSpreadResourceByItemIndex Lib "PandorasAutomation.dll" (ByVal treeItemId As Integer) As <MarshalAs(UnmanagedType.I1)> Boolean
 
@@ -944,8 +944,8 @@ Module PB_Automation
             Return result
         End If
     End Function
-    Private Declare Ansi Function AutoGetThumbnailByPath Lib "PandorasAutomation.dll" (ByRef Path As Byte, ByVal width As Integer, ByVal height As Integer, ByRef data As Byte()) As <MarshalAs(UnmanagedType.I1)> Boolean
-    Public Declare Ansi Function AutoGetThumbnailByItemIndex Lib "PandorasAutomation.dll" (ByVal treeItemindex As Integer, ByVal width As Integer, ByVal height As Integer, ByRef data As Byte()) As <MarshalAs(UnmanagedType.I1)> Boolean
+    Private Declare Ansi Function AutoGetThumbnailByPath Lib "PandorasAutomation.dll" (ByRef Path As Byte, ByRef width As Integer, ByRef height As Integer, ByRef data As Byte()) As <MarshalAs(UnmanagedType.I1)> Boolean
+    Public Declare Ansi Function AutoGetThumbnailByItemIndex Lib "PandorasAutomation.dll" (ByVal treeItemindex As Integer, ByRef width As Integer, ByRef height As Integer, ByRef data As Byte()) As <MarshalAs(UnmanagedType.I1)> Boolean
 
     Public Declare Ansi Function AutoCreatePlaylist Lib "PandorasAutomation.dll" (ByVal setDmxIds As Boolean, ByVal newDmxFolderId As Integer, ByVal newDmxId As Integer) As <MarshalAs(UnmanagedType.I1)> Boolean
 
@@ -1015,7 +1015,7 @@ Module PB_Automation
     End Function
     Private Declare Ansi Function AutoRemovePlaylistEntryByPath Lib "PandorasAutomation.dll" (ByRef pPlaylistPath As Byte, ByVal index As Integer) As <MarshalAs(UnmanagedType.I1)> Boolean
     Public Declare Ansi Function AutoRemovePlaylistEntryByItemId Lib "PandorasAutomation.dll" (ByVal playlistItemId As Integer, ByVal index As Integer) As <MarshalAs(UnmanagedType.I1)> Boolean
-    Public Declare Ansi Function AutoGetPlaylistSizeByDmxId Lib "PandorasAutomation.dll" (ByVal playlistDmxFolderId As Integer, ByVal playlistDmxId As Integer) As <MarshalAs(UnmanagedType.I1)> Boolean
+    Public Declare Ansi Function AutoGetPlaylistSizeByDmxId Lib "PandorasAutomation.dll" (ByVal playlistDmxFolderId As Integer, ByVal playlistDmxId As Integer) As Integer
 
     ''' <summary>
     ''' Returns the DLL's Integer result. The default 0 is reached only if the length test fails,
@@ -1029,7 +1029,7 @@ Module PB_Automation
         End If
     End Function
     Private Declare Ansi Function AutoGetPlaylistSizeByPath Lib "PandorasAutomation.dll" (ByRef pPlaylistPath As Byte) As Integer
-    Public Declare Ansi Function AutoGetPlaylistSizeByItemId Lib "PandorasAutomation.dll" (ByVal playlistItemId As Integer) As <MarshalAs(UnmanagedType.I1)> Boolean
+    Public Declare Ansi Function AutoGetPlaylistSizeByItemId Lib "PandorasAutomation.dll" (ByVal playlistItemId As Integer) As Integer
     Public Declare Ansi Function AutoSetPlayListEntryIndexByDmxId Lib "PandorasAutomation.dll" (ByVal playlistDmxFolderId As Integer, ByVal playlistDmxId As Integer, ByVal index As Integer, ByVal newIndex As Integer) As <MarshalAs(UnmanagedType.I1)> Boolean
 
     Public Function AutoSetPlayListEntryIndexByPathW(ByVal pPlaylistPath As String, ByVal index As Integer, ByVal newIndex As Integer) As <MarshalAs(UnmanagedType.I1)> Boolean
@@ -1089,7 +1089,7 @@ Module PB_Automation
     End Function
     Private Declare Ansi Function AutoSetPlayListEntryOutPointByPath Lib "PandorasAutomation.dll" (ByRef pPlaylistPath As Byte, ByVal index As Integer, ByVal hours As Integer, ByVal minutes As Integer, ByVal seconds As Integer, ByVal frames As Integer) As <MarshalAs(UnmanagedType.I1)> Boolean
     Public Declare Ansi Function AutoSetPlayListEntryOutPointByItemId Lib "PandorasAutomation.dll" (ByVal playlistItemId As Integer, ByVal index As Integer, ByVal hours As Integer, ByVal minutes As Integer, ByVal seconds As Integer, ByVal frames As Integer) As <MarshalAs(UnmanagedType.I1)> Boolean
-    Public Declare Ansi Function AutoSetPlayListEntryTransitionByDmxId Lib "PandorasAutomation.dll" (ByVal playlistDmxFolderId As Integer, ByVal fadeFxId As Integer) As <MarshalAs(UnmanagedType.I1)> Boolean
+    Public Declare Ansi Function AutoSetPlayListEntryTransitionByDmxId Lib "PandorasAutomation.dll" (ByVal playlistDmxFolderId As Integer, ByVal playlistDmxId As Integer, ByVal fadeFxId As Integer) As <MarshalAs(UnmanagedType.I1)> Boolean
 
     Public Function AutoSetPlayListEntryTransitionByPathW(ByVal pPlaylistPath As String, ByVal fadeFxId As Integer) As <MarshalAs(UnmanagedType.I1)> Boolean
         Dim bytes() As Byte = System.Text.Encoding.UTF8.GetBytes(pPlaylistPath)
@@ -1167,7 +1167,7 @@ Module PB_Automation
         End If
     End Function
     Private Declare Ansi Function AutoRecordLiveInputByIdStart Lib "PandorasAutomation.dll" (ByVal folderID As Integer, ByVal fileID As Integer, ByRef pFilename As Byte, ByRef pEncodingPreset As Byte) As <MarshalAs(UnmanagedType.I1)> Boolean
-    Public Declare Ansi Function AutoRecordLiveInputStop Lib "PandorasAutomation.dll" () As Object
+    Public Declare Ansi Function AutoRecordLiveInputStop Lib "PandorasAutomation.dll" () As <MarshalAs(UnmanagedType.I1)> Boolean
 
     ''' <summary>
     ''' Three separate UTF-8 buffers: the live input name, the filename and the preset. None of the

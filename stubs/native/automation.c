@@ -312,7 +312,7 @@ EXPORT int AutoAddContentToTreeItem(const char *a0, int a1, int a2, int a3, int 
 EXPORT int AutoAddCue(int a0, int a1, int a2, int a3, int a4, int a5, const char *a6, int a7) { stub_log("AutoAddCue %d %d %d %d %d %d %s %d", a0, a1, a2, a3, a4, a5, a6, a7); return 1; }
 EXPORT int AutoAddEncryptionKey(const char *a0) { stub_log("AutoAddEncryptionKey %s", a0); return 1; }
 EXPORT int AutoAddEncryptionPolicy(const char *a0) { stub_log("AutoAddEncryptionPolicy %s", a0); return 1; }
-EXPORT int AutoAddFolderToTreeItem(void *a0, int a1) { stub_log("AutoAddFolderToTreeItem %p %d", a0, a1); return 1; }
+EXPORT int AutoAddFolderToTreeItem(const char *a0, int a1) { stub_log("AutoAddFolderToTreeItem %s %d", a0, a1); return 1; }
 EXPORT int AutoAddMediaIncrementID(const char *a0, int a1, void *a2) { stub_log("AutoAddMediaIncrementID %s %d %p", a0, a1, a2); return 1; }
 EXPORT int AutoAssignMediaByName(int a0, int a1, const char *a2, const char *a3) { stub_log("AutoAssignMediaByName %d %d %s %s", a0, a1, a2, a3); return 1; }
 EXPORT int AutoAssignMeshByName(int a0, int a1, const char *a2, const char *a3) { stub_log("AutoAssignMeshByName %d %d %s %s", a0, a1, a2, a3); return 1; }
@@ -360,4 +360,4 @@ EXPORT int AutoSetPlayListEntryTransitionByPath(const char *a0, int a1) { stub_l
 EXPORT int AutoSetSequenceTransportMode(int a0, const char *a1) { stub_log("AutoSetSequenceTransportMode %d %s", a0, a1); return 1; }
 EXPORT int AutoSetSiteDmxAddressById(int a0, int a1, int a2, int a3) { stub_log("AutoSetSiteDmxAddressById %d %d %d %d", a0, a1, a2, a3); return 1; }
 EXPORT int AutoSetTextProperties(int a0, int a1, const char *a2, int a3, int a4, int a5, int a6, int a7, int a8) { stub_log("AutoSetTextProperties %d %d %s %d %d %d %d %d %d", a0, a1, a2, a3, a4, a5, a6, a7, a8); return 1; }
-EXPORT int AutoSpreadResource(void *a0) { stub_log("AutoSpreadResource %p", a0); return 1; }
+EXPORT int AutoSpreadResource(const char *a0) { stub_log("AutoSpreadResource %s", a0); return 1; }
