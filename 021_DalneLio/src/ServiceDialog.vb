@@ -201,7 +201,9 @@ Public Class ServiceDialog
     Private Sub ServiceDialog_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
         ' The form has no border, so a 1-pixel frame is drawn. The -1 keeps the right and bottom
         ' edges inside the client area.
-        e.Graphics.DrawRectangle(New Pen(Color.FromArgb(70, 83, 102)), 0, 0, Me.Width - 1, Me.Height - 1)
+        Using framePen As New Pen(Color.FromArgb(70, 83, 102))
+            e.Graphics.DrawRectangle(framePen, 0, 0, Me.Width - 1, Me.Height - 1)
+        End Using
     End Sub
 
     ''' <summary>
