@@ -192,12 +192,14 @@ Public Class ServiceDialog2
     End Sub
 
     ''' <summary>
-    ''' Closing is cancelled and the form only hides, so the same instance is reused the next time
-    ''' the menu is opened. Removing the cancel would dispose it.
+    ''' A close by the user is cancelled and the form only hides, so the same instance is reused
+    ''' the next time the menu is opened. Removing the cancel would dispose it.
     ''' </summary>
     Private Sub ServiceDialog_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
-        Hide()
-        e.Cancel = True
+        If e.CloseReason = CloseReason.UserClosing Then
+            Hide()
+            e.Cancel = True
+        End If
     End Sub
 
     Private Sub btnDisplay_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDisplay.Click, lblDisplay.Click
