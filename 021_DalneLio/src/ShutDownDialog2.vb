@@ -113,7 +113,7 @@ Public Class ShutDownDialog2
             End If
             Process.Start(psi)
         Catch ex As Exception
-
+            Exit Sub
         End Try
 
 
