@@ -580,6 +580,7 @@ Module Status
         Else
             regCurrentUser.SetValue("", "")
         End If
+        regCurrentUser.Close()
     End Sub
 
     ''' <summary>
@@ -593,6 +594,7 @@ Module Status
         Else
             regCurrentUser.SetValue("OpenAtLogon", 1)
         End If
+        regCurrentUser.Close()
     End Sub
 
     Public Sub ExplorerIsON(ByVal value As Boolean)
@@ -608,6 +610,7 @@ Module Status
         Dim binaryData() As Byte = {&H28, 0, 0, 0, &HFF, &HFF, &HFF, &HFF, 0, 0, 0, 0, 3, 0, 0, 0, &H22, 0, 0, 0, &H20, 0, 0, 0, &HFE, &HFF, &HFF, &HFF, &HE2, 2, 0, 0, 2, 4, 0, 0, 2, 3, 0, 0}
 
         regCurrentUser.SetValue("Settings", binaryData)
+        regCurrentUser.Close()
 
 
         ' False selects the replacement shell value, True restores explorer.exe; Winlogon reads it
@@ -619,6 +622,7 @@ Module Status
                 regLocalMachine.SetValue("Shell", "explorer.exe")
             End If
         End If
+        regLocalMachine.Close()
     End Sub
 
     ''' <summary>
