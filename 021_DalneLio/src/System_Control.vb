@@ -31,6 +31,7 @@ Module System_Control
     Private Declare Function LookupPrivilegeValue Lib "advapi32.dll" Alias "LookupPrivilegeValueA" (ByVal lpSystemName As String, ByVal lpName As String, ByRef lpLuid As LUID) As Integer
     Private Declare Function AdjustTokenPrivileges Lib "advapi32.dll" (ByVal TokenHandle As IntPtr, ByVal DisableAllPrivileges As Integer, ByRef NewState As TOKEN_PRIVILEGES, ByVal BufferLength As Integer, ByRef PreviousState As TOKEN_PRIVILEGES, ByRef ReturnLength As Integer) As Integer
     Private Declare Function ExitWindowsEx Lib "user32.dll" (ByVal uFlags As Integer, ByVal dwReserved As Integer) As Integer
+    Private Declare Function CloseHandle Lib "kernel32.dll" (ByVal hObject As IntPtr) As Integer
 #End Region
 
 #Region "Sleep"
@@ -63,6 +64,7 @@ Module System_Control
                 ' Windows refuses the reboot.
                 AdjustTokenPrivileges(hToken, 0, tp, Marshal.SizeOf(previousState), previousState, returnLength)
                 ExitWindowsEx(EWX_FORCE Or EWX_REBOOT, &HFFFF)
+                CloseHandle(hToken)
 
             Case Else
                 ExitWindowsEx(EWX_FORCE Or EWX_REBOOT, &HFFFF)
@@ -90,6 +92,7 @@ Module System_Control
                 ' differ.
                 AdjustTokenPrivileges(hToken, 0, tp, Marshal.SizeOf(previousState), previousState, returnLength)
                 ExitWindowsEx(EWX_FORCE Or EWX_SHUTDOWN, &HFFFF)
+                CloseHandle(hToken)
             Case Else
 
                 ExitWindowsEx(EWX_FORCE Or EWX_SHUTDOWN, &HFFFF)
