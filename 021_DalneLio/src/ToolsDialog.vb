@@ -94,6 +94,8 @@ Public Class ToolsDialog
     Private Sub ToolsDialog_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
         ' The form has no border, so this draws a 1-pixel frame. The minus 1 keeps it inside: a
         ' 314-wide form covers x 0 to 313.
-        e.Graphics.DrawRectangle(New Pen(Color.FromArgb(70, 83, 102)), 0, 0, Me.Width - 1, Me.Height - 1)
+        Using framePen As New Pen(Color.FromArgb(70, 83, 102))
+            e.Graphics.DrawRectangle(framePen, 0, 0, Me.Width - 1, Me.Height - 1)
+        End Using
     End Sub
 End Class
