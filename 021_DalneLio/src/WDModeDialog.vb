@@ -69,7 +69,7 @@ Public Class WDModeDialog
             Next
             ' The combo index is used as an index into this filtered list, so the filter here must
             ' match the one used to fill cbxMode. With nothing selected the index is -1, the
-            ' exception is swallowed below, and nothing from here on is stored.
+            ' exception is reported below, and nothing from here on is stored.
             MainProg.MyWDPath = WDFolders(Me.cbxMode.SelectedIndex)
             ' The radio buttons share one container, so at most one branch below runs. If none is
             ' checked, the shortcut gets no start argument and the mode is 0.
@@ -121,7 +121,8 @@ Public Class WDModeDialog
             MainProg.MyWDAutoStartDelay = Me.numDelay.Value
             ' This runs only after every autostart field has been set.
             ReadWriteSettings.WriteAutoStartConfig()
-        Catch
+        Catch ex As Exception
+            MessageBox.Show("Settings could not be saved: " & ex.Message)
         End Try
     End Sub
 
