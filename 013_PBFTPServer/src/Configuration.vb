@@ -1,12 +1,14 @@
 Public Class Configuration
 
     ''' <summary>
-    ''' Closing is cancelled and the window only hidden, so this one instance is reused;
-    ''' VisibleChanged reloads its fields each time it is shown.
+    ''' A close by the user is cancelled and the window only hidden, so this one instance is
+    ''' reused; VisibleChanged reloads its fields each time it is shown.
     ''' </summary>
     Private Sub Configuration_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        Me.Hide()
-        e.Cancel = True
+        If e.CloseReason = CloseReason.UserClosing Then
+            Me.Hide()
+            e.Cancel = True
+        End If
     End Sub
 
     Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClose.Click

@@ -172,10 +172,12 @@ Public Class Dialog_FTPClient
         e.Node.ImageIndex = 0
     End Sub
     Private Sub Dialog_FTPClient_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
-        ' Closing only hides the form, so the same instance, with its trees and connection fields,
-        ' is reused the next time it is shown.
-        Me.Hide()
-        e.Cancel = True 'disable close
+        ' A close by the user only hides the form, so the same instance, with its trees and
+        ' connection fields, is reused the next time it is shown.
+        If e.CloseReason = CloseReason.UserClosing Then
+            Me.Hide()
+            e.Cancel = True 'disable close
+        End If
     End Sub
 
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load

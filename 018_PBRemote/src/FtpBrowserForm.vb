@@ -151,12 +151,14 @@ Public Class FtpBrowserForm
     End Sub
 
     ''' <summary>
-    ''' Closing only hides the form, so the same instance, its login fields and its trees are reused
-    ''' the next time it is shown.
+    ''' A close by the user only hides the form, so the same instance, its login fields and its
+    ''' trees are reused the next time it is shown.
     ''' </summary>
     Private Sub Dialog_FTPClient_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        Me.Hide()
-        e.Cancel = True
+        If e.CloseReason = CloseReason.UserClosing Then
+            Me.Hide()
+            e.Cancel = True
+        End If
     End Sub
 
 

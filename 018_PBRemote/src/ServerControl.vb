@@ -116,12 +116,14 @@ Public Class ServerControl
     End Sub
 
     ''' <summary>
-    ''' Closing only hides the form, so this instance, its list and its handlers live on for the
-    ''' next Show. Because the form is never disposed here, Load also runs only once.
+    ''' A close by the user only hides the form, so this instance, its list and its handlers live
+    ''' on for the next Show. Because the form is not disposed then, Load also runs only once.
     ''' </summary>
     Private Sub ServerControl_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        Me.Hide()
-        e.Cancel = True
+        If e.CloseReason = CloseReason.UserClosing Then
+            Me.Hide()
+            e.Cancel = True
+        End If
     End Sub
 
     Private Sub StartMasterToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles StartMasterToolStripMenuItem.Click

@@ -89,12 +89,14 @@ Public Class ServerControlForm
     End Sub
 
     ''' <summary>
-    ''' Closing only hides the window and cancels the close, so the same instance and its list
-    ''' survive. Replies passed to NewStatusInfo keep landing in this form while it is hidden.
+    ''' A close by the user only hides the window and cancels the close, so the same instance and
+    ''' its list survive. Replies passed to NewStatusInfo keep landing in this form while it is hidden.
     ''' </summary>
     Private Sub ServerControl_FormClosing(sender As Object, e As FormClosingEventArgs) Handles MyBase.FormClosing
-        Me.Hide()
-        e.Cancel = True
+        If e.CloseReason = CloseReason.UserClosing Then
+            Me.Hide()
+            e.Cancel = True
+        End If
     End Sub
 
     Private Sub StartMasterToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles StartMasterToolStripMenuItem.Click

@@ -185,9 +185,12 @@ Public Class ConfigurationDialog2
 
     Private Sub ConfigurationDialog2_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
 
-        Me.Hide()
-        ' Cancelling keeps the form alive so it can be shown again; closing only ever hides it.
-        e.Cancel = True
+        ' Cancelling keeps the form alive so it can be shown again; a close by the user only
+        ' hides it.
+        If e.CloseReason = CloseReason.UserClosing Then
+            Me.Hide()
+            e.Cancel = True
+        End If
 
     End Sub
 

@@ -23,7 +23,9 @@ Public Class ScreenCalibrationDialog
 
     Private Sub ScreenCalibrationDialog_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
         ' Kept for the next remote call.
-        e.Cancel = True
-        Hide()
+        If e.CloseReason = CloseReason.UserClosing Then
+            e.Cancel = True
+            Hide()
+        End If
     End Sub
 End Class

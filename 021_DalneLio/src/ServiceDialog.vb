@@ -207,11 +207,14 @@ Public Class ServiceDialog
     End Sub
 
     ''' <summary>
-    ''' Closing is cancelled so this single instance stays reusable. It is hidden instead.
+    ''' A close by the user is cancelled so this single instance stays reusable. It is hidden
+    ''' instead.
     ''' </summary>
     Private Sub ServiceDialog_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        Me.Hide()
-        e.Cancel = True
+        If e.CloseReason = CloseReason.UserClosing Then
+            Me.Hide()
+            e.Cancel = True
+        End If
     End Sub
 
     Private Sub btnDisplay_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDisplay.Click

@@ -8,8 +8,10 @@ Public Class TaskManagerDialog
 
         ' Cancelling the close keeps this instance alive so it can be shown again; the title-bar
         ' close button only hides the window.
-        e.Cancel = True
-        Me.Hide()
+        If e.CloseReason = CloseReason.UserClosing Then
+            e.Cancel = True
+            Me.Hide()
+        End If
     End Sub
     Private Sub Dialog_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
 

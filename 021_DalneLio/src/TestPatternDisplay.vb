@@ -71,7 +71,7 @@ Public Class TestPatternDisplay
     End Sub
 
     Private Sub TestPatternDisplay_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        e.Cancel = True
+        If e.CloseReason = CloseReason.UserClosing Then e.Cancel = True
     End Sub
 
     Private Sub TestPatternDisplay_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown

@@ -74,12 +74,14 @@ Public Class ToolsDialog
     End Sub
 
     ''' <summary>
-    ''' Every close request is cancelled and the form is only hidden, so this one instance stays
-    ''' alive and can be shown again.
+    ''' Every close by the user is cancelled and the form is only hidden, so this one instance
+    ''' stays alive and can be shown again.
     ''' </summary>
     Private Sub ToolsDialog_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
-        Me.Hide()
-        e.Cancel = True
+        If e.CloseReason = CloseReason.UserClosing Then
+            Me.Hide()
+            e.Cancel = True
+        End If
     End Sub
 
     Private Sub btnWarper_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnWarper.Click
