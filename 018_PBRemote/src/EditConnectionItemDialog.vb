@@ -180,10 +180,15 @@ Public Class EditConnectionItemDialog
             txtFile.Text = OpenFileDialog1.FileName
 
             Dim fs As New System.IO.FileStream(OpenFileDialog1.FileName, IO.FileMode.Open, IO.FileAccess.Read)
-
-            customImage = Drawing.Image.FromStream(fs)
-
-            fs.Close()
+            Try
+                Using img As Image = Drawing.Image.FromStream(fs)
+                    customImage = New Bitmap(img)
+                End Using
+            Catch ex As ArgumentException
+                MsgBox.Show(ex.Message)
+            Finally
+                fs.Close()
+            End Try
 
         End If
     End Sub
