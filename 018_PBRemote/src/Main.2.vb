@@ -567,6 +567,9 @@ Partial Public Class Main
                     If ControlItem.Selected = True Then
                         e.Graphics.DrawRectangle(Pens.RoyalBlue, bgRect)
                     End If
+                    drawFont.Dispose()
+                    drawFormat.Dispose()
+                    whiteBrush.Dispose()
                 End If
             Next
         End If

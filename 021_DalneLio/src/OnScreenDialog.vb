@@ -477,7 +477,9 @@ Public Class OnScreenDialog
         End Select
         ' Width-1 and Height-1 keep the 1 px border inside the form, because DrawRectangle covers
         ' one pixel more than the given size. At 114x480 it spans 0 to 113 and 0 to 479.
-        e.Graphics.DrawRectangle(New Pen(Color.FromArgb(70, 83, 102)), 0, 0, Me.Width - 1, Me.Height - 1)
+        Using framePen As New Pen(Color.FromArgb(70, 83, 102))
+            e.Graphics.DrawRectangle(framePen, 0, 0, Me.Width - 1, Me.Height - 1)
+        End Using
 
     End Sub
 
