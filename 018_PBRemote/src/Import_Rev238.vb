@@ -28,7 +28,7 @@ Module Import_Rev238
             Dim customFile As String = lfile.ReadLine()
 
             'add page to cbx
-            If Not Main.PagesToolStripComboBox.Items.Contains(page) Then
+            If page IsNot Nothing AndAlso Not Main.PagesToolStripComboBox.Items.Contains(page) Then
                 Main.PagesToolStripComboBox.Items.Add(page)
             End If
 
