@@ -128,14 +128,14 @@ Public Class ModeDialog
             ' This runs last, so the file gets all the values set above.
             WriteAutoStartConfig()
 
-        Catch
-
+        Catch ex As Exception
+            MessageBox.Show("Settings could not be saved: " & ex.Message)
         End Try
     End Sub
 
     Private Sub btnOk_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOk.Click
         SaveMode()
-        ' The dialog closes even if SaveMode failed, because SaveMode swallows every exception.
+        ' The dialog closes even if SaveMode failed, after SaveMode has shown the error.
         Me.Close()
 
     End Sub
