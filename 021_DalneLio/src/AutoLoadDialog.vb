@@ -9,13 +9,14 @@ Public Class AutoLoadDialog
     Private Sub btnApply_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnApply.Click
         SaveMode()
     End Sub
-    Private saveFailed As Boolean
-    Private Sub SaveMode()
+    ''' <summary>
+    ''' Returns False when the write failed.
+    ''' </summary>
+    Private Function SaveMode() As Boolean
         Dim oldEnabled As Boolean = AutoLoadEnabled
         Dim oldSource As String = AutoLoadSourceFolder
         Dim oldTarget As String = AutoLoadDestinationFolder
         Dim oldMode As String = AutoLoadMode
-        saveFailed = False
         Try
             AutoLoadEnabled = cbxEnabled.Checked
             AutoLoadSourceFolder = txtSourceDir.Text
@@ -24,18 +25,18 @@ Public Class AutoLoadDialog
             ' The module fields are set before writing, so if the write fails they are put back
             ' to their previous values and the error is shown.
             WriteAutoStartConfig()
+            Return True
         Catch ex As Exception
             AutoLoadEnabled = oldEnabled
             AutoLoadSourceFolder = oldSource
             AutoLoadDestinationFolder = oldTarget
             AutoLoadMode = oldMode
-            saveFailed = True
             MessageBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Return False
         End Try
-    End Sub
+    End Function
     Private Sub btnOk_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOk.Click
-        SaveMode()
-        If saveFailed Then Return
+        If Not SaveMode() Then Return
         Me.Close()
     End Sub
 
