@@ -71,6 +71,17 @@ Public Class DisplayConfigTests
     End Sub
 
     <Fact>
+    Public Sub TwoGpuViewShowsThePortsAndAppliesNothingWithoutAProfile()
+        ' The four outputs fill the last four of the eight port slots.
+        Dim vm As New SetConfigurationsViewModel(False)
+        Assert.Equal({False, False, False, False, True, True, True, True}, vm.GpuPortInfo)
+        ' EDID forced while no profile is stored: nothing is selected, so nothing changes.
+        vm.TwoGpuDisplayInfo.FixEdid = True
+        vm.Apply()
+        Assert.All(Driver.GetAllDisplays(), Sub(d) Assert.False(d.GetEdid().IsCoo))
+    End Sub
+
+    <Fact>
     Public Sub CustomEdidIsSavedListedForcedAndRemoved()
         Using add As New AddCustomEdidDialog()
             add.Show()

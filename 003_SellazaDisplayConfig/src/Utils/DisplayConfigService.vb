@@ -42,10 +42,10 @@ Namespace Utils
                 Dim config As Models.DisplayConfiguration = twoGpuInfo.SelectedConfiguration
 
                 'Attempt to set the EDID.
-                If twoGpuInfo.FixEdid Then
+                If twoGpuInfo.FixEdid AndAlso config IsNot Nothing Then
                     ' The same EDID is written to every connected display, so they all report an
                     ' identical mode list before the Mosaic is built.
-                    Dim fixedEdid As Edid = Edid.FromHex(twoGpuInfo.SelectedConfiguration.EdidString)
+                    Dim fixedEdid As Edid = Edid.FromHex(config.EdidString)
                     If fixedEdid IsNot Nothing Then
                         fixedEdid.MakeCoo()
                     End If
@@ -56,7 +56,7 @@ Namespace Utils
                     Next
                 End If
 
-                ' With no selected configuration, only the EDID step above (if any) has run.
+                ' With no selected configuration, nothing is applied.
                 If config IsNot Nothing Then
                     'Setup using the selected configuration.
                     Driver.SetMosaic(displays, config.Width, config.Height, CInt(Math.Floor(config.RefreshRate * PIXEL_CLOCK_LINES_DIVIDER)))
@@ -113,8 +113,8 @@ Namespace Utils
 
                 If isCustomMosaic Then
                     ' The Mosaic takes its size and rate from the first enabled entry only; the
-                    ' other entries' modes are not used.
-                    Driver.SetMosaic(enabledDisplays.ToArray(), cfgs(0).Width, cfgs(0).Height, cfgs(0).RefreshRate1k)
+                    ' other entries' modes are not used. With every entry disabled there is none.
+                    If cfgs.Count > 0 Then Driver.SetMosaic(enabledDisplays.ToArray(), cfgs(0).Width, cfgs(0).Height, cfgs(0).RefreshRate1k)
                 Else
                     ' Any existing Mosaic is cleared first so the displays can be set one by one.
                     Driver.ClearMosaic()
@@ -142,9 +142,8 @@ Namespace Utils
 
             For Each di As DisplayInfo In displayInfos
                 If di.SelectedConfiguration.IsDisableOption Then
-                    ' The display is found by the DisplayInfo index into the list of all displays,
-                    ' not by DisplayId.
-                    displays(di.Index).ClearEdid()
+                    ' The display is found by DisplayId, as in SetDisplayConfiguration.
+                    displays.FirstOrDefault(Function(disp) disp.DisplayId = di.DisplayId)?.ClearEdid()
                 ElseIf rcWidth = 0 Then
                     rcWidth = di.SelectedConfiguration.Width
                     rcHeight = di.SelectedConfiguration.Height
@@ -357,10 +356,11 @@ Namespace Utils
 
             Dim allDisplays As Display() = Driver.GetAllDisplays()
             Dim displayCount As Integer = allDisplays.Length
-            ' Reports the connection state of the last 8 displays in driver order, oldest first.
+            ' Reports the connection state of the last 8 displays in driver order, oldest first. With
+            ' fewer displays, the first slots stay False.
             Dim portConnected As Boolean() = New Boolean(7) {}
 
-            For index As Integer = displayCount - 8 To displayCount - 1
+            For index As Integer = Math.Max(0, displayCount - 8) To displayCount - 1
                 Dim dstIndex As Integer = index - (displayCount - 8)
                 If allDisplays(index).IsConnected Then
                     portConnected(dstIndex) = True
