@@ -213,5 +213,27 @@ namespace Sellaza.Net.Tests
                 }
             }
         }
+
+        [Fact]
+        public void NetLinkDeviceRepeatsAnUnansweredRequestWithoutPilingUpAndSendsStopOnDisconnect()
+        {
+            using (var peer = new UdpClient(new IPEndPoint(IPAddress.Loopback, 0)))
+            {
+                peer.Client.ReceiveTimeout = 15000;
+                var device = new NetLinkDevice(FreeEndPoint(false), (IPEndPoint)peer.Client.LocalEndPoint);
+                var from = new IPEndPoint(IPAddress.Any, 0);
+                Func<string> next = () => Encoding.UTF8.GetString(peer.Receive(ref from));
+                device.ConnectDevice();
+                device.GetConfig();
+                // Unanswered, the request goes out at each send (every 2 s), while its retry timer
+                // ticks every 500 ms; at most one copy waits, so a later command is next but one.
+                Assert.Equal("CV?\r\n", next());
+                Assert.Equal("CV?\r\n", next());
+                device.StoreLastTxMode();
+                Assert.Contains("STO\r\n", new[] { next(), next() });
+                device.DisconnectDevice();
+                while (next() != "TX0\r\n") { }
+            }
+        }
     }
 }

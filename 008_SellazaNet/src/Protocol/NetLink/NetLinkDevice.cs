@@ -3,7 +3,8 @@ using Sellaza.Net.Config;
 using Sellaza.Net.Connector;
 using Sellaza.Log;
 using System;
-using System.Collections.Generic;
+using System.Collections.Concurrent;
+using System.Linq;
 using System.Net;
 using System.Threading;
 using System.Threading.Tasks;
@@ -23,13 +24,13 @@ namespace Sellaza.Net.Protocol.NetLink
         private const int RepeatCount = 3;
         private IWorker _worker;
         /// <summary>
-        /// Each timer fires every 500 ms and re-queues its command until the matching flag shows it
-        /// took effect.
+        /// Each timer fires every 500 ms and re-queues its command, unless a copy still waits, until
+        /// the matching flag shows it took effect.
         /// </summary>
         private readonly Timer _dataStartedTimer;
         private readonly Timer _dataStopedTimer;
         private readonly Timer _configTimer;
-        private readonly Queue<string> _commandQueue;
+        private readonly ConcurrentQueue<string> _commandQueue;
         private bool _isDataStarted = false;
         private bool _isDataStoped = false;
         private bool _isConfigReceived = false;
@@ -44,7 +45,7 @@ namespace Sellaza.Net.Protocol.NetLink
             Decoder = new NetLinkDecoder(Connection);
             Encoder = new NetLinkEncoder();
 
-            _commandQueue = new Queue<string>();
+            _commandQueue = new ConcurrentQueue<string>();
 
             _dataStartedTimer = new Timer(500);
             _dataStartedTimer.Elapsed += StartedTimerElapsed;
@@ -65,7 +66,8 @@ namespace Sellaza.Net.Protocol.NetLink
 		        _dataStartedTimer.Enabled = false;
 		        return;
 		    }
-		    _commandQueue.Enqueue(Encoder.StartDataCommand);
+		    if (!_commandQueue.Contains(Encoder.StartDataCommand))
+		        _commandQueue.Enqueue(Encoder.StartDataCommand);
 		}
 
 		private void StopedTimerElapsed(object sender, ElapsedEventArgs e)
@@ -77,7 +79,8 @@ namespace Sellaza.Net.Protocol.NetLink
 				_dataStopedTimer.Enabled = false;
 				return;
 			}
-			_commandQueue.Enqueue(Encoder.StopDataCommand);
+			if (!_commandQueue.Contains(Encoder.StopDataCommand))
+				_commandQueue.Enqueue(Encoder.StopDataCommand);
 		}
 
 		private void ConfigTimerElapsed(object sender, ElapsedEventArgs e)
@@ -87,7 +90,8 @@ namespace Sellaza.Net.Protocol.NetLink
                 _configTimer.Enabled = false;
                 return;
             }
-            _commandQueue.Enqueue(Encoder.ConfiqRequestCommand);
+            if (!_commandQueue.Contains(Encoder.ConfiqRequestCommand))
+                _commandQueue.Enqueue(Encoder.ConfiqRequestCommand);
         }
 
         /// <summary>
@@ -114,10 +118,8 @@ namespace Sellaza.Net.Protocol.NetLink
             {
                 try
                 {
-                    if (_commandQueue.Count > 0)
+                    if (_commandQueue.TryDequeue(out var command))
                     {
-                        var command = _commandQueue.Dequeue();
-
                         // Clears the flag and arms the retry timer before sending, so only a reply
                         // that comes later counts.
                         if (command == Encoder.StartDataCommand)
@@ -135,8 +137,6 @@ namespace Sellaza.Net.Protocol.NetLink
                             _dataStopedTimer.Enabled = true;
                             _isDataStoped = true;
                         }
-                        // Timers and public methods enqueue from other threads while this loop
-                        // dequeues; Queue<T> has no locking of its own.
                         Connection.Send(command);
                     }
                 }
@@ -165,9 +165,8 @@ namespace Sellaza.Net.Protocol.NetLink
 
         public void DisconnectDevice()
         {
-            // The stop command is only queued; stopping the worker straight afterwards may keep it
-            // from being sent.
-            StopData();
+            // Sent at once: the worker stops straight afterwards and would not send a queued one.
+            Connection.Send(Encoder.StopDataCommand);
 
             Decoder.Data -= NetLinkNewMessage;
             _worker.Stop();
