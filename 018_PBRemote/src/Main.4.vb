@@ -12,7 +12,7 @@ Partial Public Class Main
 
     ''' <summary>
     ''' Acts on the first selected item only: the method returns after configuring it. Nothing
-    ''' happens when no item is selected.
+    ''' happens when no item is selected, or when the dialog is closed without OK.
     ''' </summary>
     Private Sub SetDMXStartAdressToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles SetDMXStartAdressToolStripMenuItem.Click
         Dim DMXStartIP As String = ""
@@ -31,7 +31,7 @@ Partial Public Class Main
                     pos = New Point(pos.X, CInt(DMXStartDialog.Height / 2))
                 End If
                 DMXStartDialog.Location = New Point(CInt(pos.X - DMXStartDialog.Width / 2), CInt(pos.Y - DMXStartDialog.Height / 2))
-                DMXStartDialog.ShowDialog()
+                If DMXStartDialog.ShowDialog() <> Windows.Forms.DialogResult.OK Then Exit Sub
                 Dim Channel As Integer = CInt(DMXStartDialog.numChannel.Value)
                 Dim Subnet As Integer = CInt(DMXStartDialog.numSubnet.Value)
                 Dim Universe As Integer = CInt(DMXStartDialog.numUniverse.Value)

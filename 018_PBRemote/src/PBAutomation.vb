@@ -456,7 +456,7 @@ Module PBAutomation
                 PathIDList(i) = GetStringFrom256Bytes(tinfo.idPath)
                 Dim projectItem As New PBProjectItem
                 projectItem.ID = i
-                projectItem.Type = PBProjectItem.Types.Media
+                projectItem.Type = PBProjectItem.Types.Folder
                 projectItem.ProjectPath = GetStringFrom1024Bytes(tinfo.projectPath)
                 ' Read entries back by the string key. An Integer index on a VB Collection is a
                 ' 1-based position, and skipped item types make it drift from the tree index.

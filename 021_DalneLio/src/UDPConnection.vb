@@ -11,7 +11,7 @@ Public Class UDPConnection
     Private m_GLOInputPORT As Integer
     Private m_GLOOutputPORT As Integer
     Private m_RemoteIpEndPoint As New IPEndPoint(IPAddress.Any, 0)
-    Private m_OutputByteQue As New Queue()
+    Private m_OutputByteQue As Queue = Queue.Synchronized(New Queue())
     Public State As String = "Stopped"
     ' Handle Synchronization
     Private m_sync As System.ComponentModel.ISynchronizeInvoke

@@ -68,6 +68,7 @@ Public Class MediaUploadTests
         Assert.Equal("clip.bin", File.ReadAllText(Path.Combine(server.Root, "clip.bin")))
         Assert.Equal("y.bin", File.ReadAllText(Path.Combine(server.Root, "show/y.bin")))
         Assert.Equal({"Project", "Project/clip.bin[1,5]", "Project/show", "show/x.bin[-]", "show/y.bin[-]"}, Tree(f))
+        Assert.Equal({"Folder", "Media", "Folder", "Media", "Media"}, PBAutomation.PBA_ProjectItemCollection.Cast(Of PBProjectItem)().Select(Function(i) i.Type.ToString()))
 
         ' The folder's ID numbers its media; a folder uploaded into it lands below it.
         app.Run(Sub() f.trvProject.SelectedNode = f.trvProject.Nodes(0).Nodes(1))

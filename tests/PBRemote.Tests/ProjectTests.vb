@@ -113,6 +113,8 @@ Public Class ProjectTests
                     If Not app.Form.ControlCol.Contains("127.0.0.16") Then app.Form.ControlCol.Add(New ControlItem With {.IP = "127.0.0.16", .Page = "Default"}, "127.0.0.16")
                 End Sub)
         SelectOnly("127.0.0.16")
+        ' Closed without OK, the dialog sends nothing.
+        app.Dialogs(Sub() app.Form.SetDMXStartAdressToolStripMenuItem.PerformClick(), answer:=Sub(f) f.Close())
         app.Dialogs(Sub() app.Form.SetDMXStartAdressToolStripMenuItem.PerformClick(), answer:=Sub(f)
                                                                                                   Dim d = CType(f, SetupDmxStartDialog)
                                                                                                   d.numChannel.Value = 10 : d.numSubnet.Value = 2 : d.numUniverse.Value = 3

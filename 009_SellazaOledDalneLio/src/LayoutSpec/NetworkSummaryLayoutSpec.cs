@@ -46,10 +46,7 @@ namespace Sellaza.OledDalneLio.LayoutSpec
             }
             else
             {
-                // On the 200-wide screen the summary label width is taken from the pattern label
-                // width, not from a network summary constant, so changing the pattern label width
-                // also moves this label.
-                NetworkSummaryLabelWidth = Screen200X64.PatternLabelWidth;
+                NetworkSummaryLabelWidth = Screen200X64.NetworkSummaryLabelWidth;
                 NetworkSummaryValueLabelWidth = Screen200X64.NetworkSummaryValueLabelWidth;
                 NetworkSummaryButtonWidth = Screen200X64.NetworkSummaryButtonWidth;
                 NetworkSummaryButtonHeight = Screen200X64.NetworkSummaryButtonHeight;
