@@ -125,6 +125,7 @@ Public Class Dialog_FTPClient
                 ' FullPath joins node texts with "\". For example, "data" and "pub" become
                 ' List("\data\pub\").
                 AxFtp1.List("\" + .FullPath + "\")
+                AxFtp1.Logout()
 
                 Dim DirCol As New Collection
                 Dim FileCol As New Collection
@@ -375,6 +376,7 @@ Public Class Dialog_FTPClient
         DropTarget = selectTech.PointToClient(DropTarget)
 
         DropTargetNode = tvFTP.GetNodeAt(DropTarget) 'based on mouse click
+        If DropTargetNode Is Nothing Then dragsource = dragsources.None : Exit Sub
         Dim target As String = DropTargetNode.FullPath
 
         'WHAT TO DO
@@ -442,6 +444,7 @@ Public Class Dialog_FTPClient
         DropTarget = selectTech.PointToClient(DropTarget)
 
         DropTargetNode = tvLocal.GetNodeAt(DropTarget) 'based on mouse click
+        If DropTargetNode Is Nothing Then dragsource = dragsources.None : Exit Sub
         Dim target As String = DropTargetNode.FullPath
 
         'WHAT TO DO
@@ -585,6 +588,7 @@ Public Class Dialog_FTPClient
             Else
                 AxFtp1.List()
             End If
+            AxFtp1.Logout()
 
             Dim DirCol As New Collection
             Dim FileCol As New Collection

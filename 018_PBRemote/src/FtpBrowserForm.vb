@@ -116,6 +116,7 @@ Public Class FtpBrowserForm
             ' FullPath joins node texts with "\", and the outer backslashes make the path start at
             ' the server root: node "pub" under "data" lists "\data\pub\".
             AxFtp1.List("\" & expfull & "\")
+            AxFtp1.Logout()
 
             Dim DirCol As New Collection
             Dim FileCol As New Collection
@@ -341,6 +342,7 @@ Public Class FtpBrowserForm
         Dim pt As Point = DirectCast(sender, TreeView).PointToClient(New Point(e.X, e.Y))
 
         Dim NodeOver As TreeNode = tvFTP.GetNodeAt(pt)
+        If NodeOver Is Nothing Then dragsource = dragsources.None : Exit Sub
 
         Dim ftpUploadPath As String = NodeOver.FullPath
         ' Last segment of the dragged path: the file name, or the name of the folder to create on
@@ -397,6 +399,7 @@ Public Class FtpBrowserForm
 
         Dim pt As Point = DirectCast(sender, TreeView).PointToClient(New Point(e.X, e.Y))
         Dim NodeOver As TreeNode = tvLocal.GetNodeAt(pt)
+        If NodeOver Is Nothing Then dragsource = dragsources.None : Exit Sub
 
         ' Local target path: the FullPath of the node under the cursor.
         Dim localDir As String = NodeOver.FullPath.Replace("/\", "/")
@@ -528,6 +531,7 @@ Public Class FtpBrowserForm
             Else
                 AxFtp1.List()
             End If
+            AxFtp1.Logout()
 
             Dim DirCol As New Collection
             Dim FileCol As New Collection

@@ -33,6 +33,12 @@ Public Class FtpJobTests
         RemoteApp.CallPrivate(f, If(fromFtp, "tvLocal_DragDrop", "TreeFTP_DragDrop"), tree, e)
     End Sub
 
+    ''' <summary>Connections held open to the port on this machine (ESTABLISHED in /proc/net/tcp).</summary>
+    Private Shared Function OpenTo(port As Integer) As Integer
+        Return File.ReadAllLines("/proc/net/tcp").Skip(1).Select(Function(l) l.Split({" "c}, StringSplitOptions.RemoveEmptyEntries)) _
+            .Count(Function(c) c(2).EndsWith(":" & port.ToString("X4")) AndAlso c(3) = "01")
+    End Function
+
     <Fact>
     Public Sub FtpClientBrowsesUploadsDownloadsDeletesAndAborts()
         Directory.CreateDirectory(Remote("media"))
@@ -53,11 +59,19 @@ Public Class FtpJobTests
         app.Run(Sub()
                     ' The root listing, then a file and a folder dropped onto "media".
                     Assert.Equal({"media"}, f.tvFTP.Nodes.Cast(Of TreeNode)().Select(Function(n) n.Text))
+                    ' A drop onto empty space in either tree does nothing.
+                    For Each tree In {f.tvFTP, f.tvLocal}
+                        RemoteApp.SetField(f, "dragsource", If(tree Is f.tvFTP, 1, 2))
+                        Dim p = tree.PointToScreen(New Point(2, tree.Height - 4))
+                        RemoteApp.CallPrivate(f, If(tree Is f.tvFTP, "TreeFTP_DragDrop", "tvLocal_DragDrop"), tree, New DragEventArgs(New DataObject(""), 0, p.X, p.Y, DragDropEffects.Move, DragDropEffects.Move))
+                    Next
                     Drop(f, False, Path.Combine(local, "a.txt"), True, Node(f.tvFTP.Nodes, "media"))
                     Drop(f, False, Path.Combine(local, "set"), False, Node(f.tvFTP.Nodes, "media"))
                     Assert.Equal("alpha", File.ReadAllText(Remote("media/a.txt")))
                     Assert.Equal("two", File.ReadAllText(Remote("media/set/2.txt")))
                     Assert.Equal({"set", "a.txt", "old.txt"}, Node(f.tvFTP.Nodes, "media").Nodes.Cast(Of TreeNode)().Select(Function(n) n.Text).OrderBy(Function(t) If(t = "set", "", t)))
+                    ' Listing and refreshing leave no session open.
+                    Assert.Equal(0, OpenTo(server.Port))
 
                     ' Downloads: a file and a whole folder, dropped onto the local folder (shown as a
                     ' drive node: below "/" the tree's paths start "/\", which Mono reads as UNC).
