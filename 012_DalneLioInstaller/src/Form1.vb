@@ -258,8 +258,9 @@ Public Class Form1
     End Function
 
     ''' <summary>
-    ''' Every step has its own Try, so a failure is skipped and the following steps still run. The
-    ''' function always returns True and closes this form.
+    ''' Every step has its own Try, so a failure is skipped and the following steps still run, except
+    ''' the copy of Data: when it fails, the install stops, warns and returns False. Otherwise it
+    ''' returns True and closes this form.
     ''' </summary>
     Private Function Install() As Boolean
 
@@ -279,16 +280,17 @@ Public Class Form1
 
         Try
             ' "Data" is resolved against the current working directory, not the installer's
-            ' location. Without the overwrite flag, any file already in the target makes the copy
-            ' throw, which is why Uninstall clears the folder first.
-            My.Computer.FileSystem.CopyDirectory("Data", "c:/system/LCD_Menu/")
+            ' location. Files already in the target are overwritten.
+            My.Computer.FileSystem.CopyDirectory("Data", "c:/system/LCD_Menu/", True)
         Catch ex As Exception
-
+            lblWarning.Text = "Install Error!"
+            Me.Cursor = Cursors.Arrow
+            Return False
         End Try
 
         Try
             My.Computer.FileSystem.CopyFile("Data/Skin/wbhelp2.dll", _
-"c:/WINDOWS/system32/wbhelp2.dll")
+"c:/WINDOWS/system32/wbhelp2.dll", True)
 
         Catch ex As Exception
 

@@ -89,6 +89,9 @@ Public Class InstallerTests
 
     <Fact>
     Public Sub InstallCopiesDataWritesTheAutostartShortcutAndReboots()
+        ' A file left from an earlier install is replaced.
+        Directory.CreateDirectory(installed)
+        File.WriteAllText(Path.Combine(installed, "Menu.ini"), "old")
         Dim f = Shown()
         f.btnInstall.PerformClick()
         Assert.Equal("[Menu]", File.ReadAllText(Path.Combine(installed, "Menu.ini")))
@@ -96,6 +99,17 @@ Public Class InstallerTests
         Assert.Contains("# TargetPath=c:\system\LCD_Menu\DalneLio.exe", File.ReadAllText(link))
         Assert.Contains("user32 ExitWindowsEx flags=0x6", Logged())
         Assert.True(f.IsDisposed)
+    End Sub
+
+    <Fact>
+    Public Sub InstallWithoutDataStopsWithAWarning()
+        Directory.Delete(Path.Combine(work, "Data"), True)
+        Dim f = Shown()
+        f.btnInstall.PerformClick()
+        Assert.Equal("Install Error!", f.lblWarning.Text)
+        Assert.False(File.Exists(link))
+        Assert.DoesNotContain("ExitWindowsEx", Logged())
+        f.Close()
     End Sub
 
     <Fact>
