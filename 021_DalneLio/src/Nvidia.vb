@@ -55,10 +55,10 @@ Module Nvidia
     Public Sub SetOutputMode(ByVal Value As String)
         Dim SetNewResolution As Boolean = True
         Try
-            If Value.StartsWith("1x ") Or Value.StartsWith("2x ") Then
+            ' 1x and 2x modes carry a size. 2x HD and 2x 3G carry a broadcast token instead, checked
+            ' with 4x HD and 4x 3G below.
+            If Value.StartsWith("1x ") Or (Value.StartsWith("2x ") And Not Value.StartsWith("2x HD ") And Not Value.StartsWith("2x 3G ")) Then
                 Dim HD_3G As String = Value.Substring(3)
-                ' 2x HD and 2x 3G carry a broadcast token, not a size, and are checked by the stored Out1Res.
-                If HD_3G.StartsWith("HD ") Or HD_3G.StartsWith("3G ") Then HD_3G = Out1Res
 
                 Dim mySplit3() As String = HD_3G.Split(CChar("x"))
                 Dim myHRes As Integer = CInt(mySplit3(0))
@@ -77,12 +77,12 @@ Module Nvidia
                 Dim myHz As Integer = CInt(mySplit4(1))
             End If
 
-            ' 4x HD and 4x 3G accept only the short broadcast tokens listed below. Any other 4x
+            ' 2x and 4x HD and 3G accept only the short broadcast tokens listed below. Any other 4x
             ' string takes the Quad branch.
-            If Value.StartsWith("4x ") Then
+            If Value.StartsWith("4x ") Or Value.StartsWith("2x HD ") Or Value.StartsWith("2x 3G ") Then
                 Dim FORMAt As String = "Quad"
-                If (Value.StartsWith("4x HD ")) Then FORMAt = "HD"
-                If (Value.StartsWith("4x 3G ")) Then FORMAt = "3G"
+                If (Value.Substring(3).StartsWith("HD ")) Then FORMAt = "HD"
+                If (Value.Substring(3).StartsWith("3G ")) Then FORMAt = "3G"
 
                 Select Case FORMAt
                     Case "Quad"

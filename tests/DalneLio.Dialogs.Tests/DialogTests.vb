@@ -252,6 +252,8 @@ Public Class DialogTests
                 Nvidia.SetOutputMode("2x HD 1080i50")
                 Assert.Equal("HD_progressive", Menu.SDIProcessorMode)
                 Assert.True(Pump(Function() Logged().Contains("rundll32.exe /C NvCpl.dll,dtcfg setview 1 hspan"), 3000))
+                Nvidia.SetOutputMode("2x HD 720p60")
+                Assert.Contains("OutResMode=2x HD 720p60", Settings())
                 Nvidia.SetOutputMode("4x HD 1080i50")
                 Assert.Equal("QUAD_HD_progressive", Menu.SDIProcessorMode)
                 Assert.Equal("1920x1080Q50i", Menu.SDIEDIDMode)
