@@ -27,13 +27,16 @@ Public Class DateTimeSetupDialog
 
         End Try
         Try
-            ' An invalid day, such as 31 in April, throws here and no time is set.
+            ' An invalid day, such as 31 in April, throws here: no time is set, the error is shown and
+            ' the dialog stays open.
             Dim localTime As New DateTime(Convert.ToInt32(nYear.Value), Convert.ToInt32(nMonth.Value), Convert.ToInt32(nDay.Value), Convert.ToInt32(nHour.Value), Convert.ToInt32(nMinute.Value), Convert.ToInt32(nSec.Value))
 
             ' SetTime gets UTC: 10:00 entered at UTC+2 passes 08:00.
             Dim utcTime As DateTime = localTime.ToUniversalTime()
             TimeZoneInfo.SetTime(CUShort(utcTime.Year), CUShort(utcTime.Month), CUShort(utcTime.Day), CUShort(utcTime.Hour), CUShort(utcTime.Minute), CUShort(utcTime.Second))
         Catch ex As Exception
+            MessageBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
         End Try
         Me.Close()
     End Sub

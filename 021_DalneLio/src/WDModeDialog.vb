@@ -47,6 +47,7 @@ Public Class WDModeDialog
                 Me.rb4.Checked = True
         End Select
         Me.lblPath.Text = DalneLio.Menu.cooluxlocation
+        TempCooluxlocation = DalneLio.Menu.cooluxlocation
     End Sub
 
     Private Sub btnApply_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnApply.Click
@@ -54,8 +55,8 @@ Public Class WDModeDialog
     End Sub
     Private Sub SaveMode()
         Try
-            ' If the root was not picked in this dialog, a fixed folder under Program Files is
-            ' used.
+            ' The root the versions were listed from is kept; with no root at all, a fixed folder
+            ' under Program Files is used.
             If TempCooluxlocation = "" Then
                 DalneLio.Menu.WD_location = My.Computer.FileSystem.CombinePath(My.Computer.FileSystem.SpecialDirectories.ProgramFiles, "welnoza\")
             Else

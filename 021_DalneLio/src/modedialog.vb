@@ -42,14 +42,15 @@ Public Class ModeDialog
         End If
 
         lblPath.Text = DalneLio.Menu.cooluxlocation
+        TempCooluxlocation = DalneLio.Menu.cooluxlocation
     End Sub
     Private Sub btnApply_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnApply.Click
         SaveMode()
     End Sub
     Private Sub SaveMode()
         Try
-            ' An unset field (Nothing) also equals "" in VB, so if no root folder was browsed the
-            ' location falls back to the Program Files subfolder.
+            ' The root the versions were listed from is kept. An unset field (Nothing) also equals ""
+            ' in VB, so with no root at all the location falls back to the Program Files subfolder.
             If TempCooluxlocation = "" Then
                 DalneLio.Menu.cooluxlocation = My.Computer.FileSystem.CombinePath(My.Computer.FileSystem.SpecialDirectories.ProgramFiles, "welnoza\")
             Else

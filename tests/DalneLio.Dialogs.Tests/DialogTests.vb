@@ -165,10 +165,33 @@ Public Class DialogTests
                 Assert.Contains("# Arguments=-domain:3" & vbLf, client)
                 Assert.Contains("# TargetPath=" & player & "\PandorasBox.exe" & vbLf, File.ReadAllText(Path.Combine(here, "PandorasBox.lnk")))
                 Assert.Contains("# TargetPath=" & player & "\PB_Warp.exe" & vbLf, File.ReadAllText(Path.Combine(here, "PandorasBoxWarp.lnk")))
-                For Each line In {"PBSystemPath=" & player, "PBSystemDomain=3", "PBAutoStartEnabled=True", "PBAutoStartDelay=12", "PBAutoStartMode=False"}
+                For Each line In {"RootLocation=" & root, "PBSystemPath=" & player, "PBSystemDomain=3", "PBAutoStartEnabled=True", "PBAutoStartDelay=12", "PBAutoStartMode=False"}
                     Assert.Contains(line, Settings())
                 Next
             End Sub, "RootLocation=" & root)
+    End Sub
+
+    <Fact>
+    Public Sub DateTimeDialogSetsTheClockAndKeepsADayTheMonthLacks()
+        Run(Sub()
+                Service(Function(s) s.btnDateTime)
+                Dim d = Opened(Of DateTimeSetupDialog)()
+                d.nYear.Value = 2024 : d.nMonth.Value = 4 : d.nDay.Value = 31 : d.nHour.Value = 12
+                Using t As New Timer With {.Interval = 150}
+                    AddHandler t.Tick, Sub()
+                                           For Each box In Application.OpenForms.OfType(Of Form)().Where(Function(f) f.Modal).ToList()
+                                               box.DialogResult = DialogResult.OK
+                                           Next
+                                       End Sub
+                    t.Start()
+                    d.btnOK.PerformClick()
+                End Using
+                Assert.True(d.Visible)
+                Assert.DoesNotContain("SetSystemTime", Logged())
+                d.nDay.Value = 30
+                d.btnOK.PerformClick()
+                Assert.Contains("kernel32 SetSystemTime 2024-04-30 ", Logged())
+            End Sub)
     End Sub
 
     <Fact>
