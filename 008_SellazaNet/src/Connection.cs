@@ -61,15 +61,15 @@ namespace Sellaza.Net
         }
 
         /// <summary>
-        /// Sends new data to the remote endpoint.
+        /// Sends new data to the remote endpoint; the task ends when the send has been done.
         /// </summary>
         /// <param name="data"></param>
-        public void Send(byte[] data)
+        public Task<bool> Send(byte[] data)
         {
             try
             {
                 _semaphore.Wait();
-                _sendTarget.Send(data, CancellationToken.None);
+                return _sendTarget.Send(data, CancellationToken.None);
             }
             finally
             {
@@ -81,9 +81,9 @@ namespace Sellaza.Net
         /// Encodes the given string as UTF8 bytes and sends it to the remote endpoint.
         /// </summary>
         /// <param name="v"></param>
-        public void Send(string v)
+        public Task<bool> Send(string v)
         {
-            Send(Encoding.UTF8.GetBytes(v));
+            return Send(Encoding.UTF8.GetBytes(v));
         }
 
         private IConnector InternalProvideConnector(IConfig config)

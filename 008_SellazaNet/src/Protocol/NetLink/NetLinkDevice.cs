@@ -165,8 +165,9 @@ namespace Sellaza.Net.Protocol.NetLink
 
         public void DisconnectDevice()
         {
-            // Sent at once: the worker stops straight afterwards and would not send a queued one.
-            Connection.Send(Encoder.StopDataCommand);
+            // Sent at once, and waited for (off the caller's thread), as the worker and the
+            // connection stop straight afterwards.
+            Task.Run(() => Connection.Send(Encoder.StopDataCommand)).Wait();
 
             Decoder.Data -= NetLinkNewMessage;
             _worker.Stop();
