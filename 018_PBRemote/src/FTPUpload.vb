@@ -557,9 +557,9 @@ Public Class FTPUpload
             ' With no node selected, or the root selected, the folder is added at the project top
             ' level. Otherwise it goes under the selected node's text.
             If lastSelectedNode Is Nothing Then
-                PBAutomation.AutoAddContentFolderFromLocalNodeW(lastFolderPath)
+                PBAutomation.AutoAddContentFolderFromLocalNodeW(PB_FTP_Root & "\" & active_dir_name)
             Else
-                PBAutomation.AutoAddContentFolderFromLocalNodeToFolderW(lastFolderPath, lastSelectedNode.Text)
+                PBAutomation.AutoAddContentFolderFromLocalNodeToFolderW(PB_FTP_Root & "\" & active_dir_name, lastSelectedNode.Text)
             End If
 
             TimerPBRefresh.Start()
@@ -580,6 +580,7 @@ Public Class FTPUpload
             DMXFileNR = Convert.ToInt32(FolderIDDiag.numFile.Value)
             DMXFolderNR = Convert.ToInt32(FolderIDDiag.numFolder.Value)
 
+            GetFTPFileList()
             m_FTP_Abort = False
 
             Dim active_file_name As String
@@ -745,9 +746,9 @@ Public Class FTPUpload
 
             If lastSelectedNode Is Nothing Then
                 ' One folder and file id pair is passed for the whole folder.
-                PBAutomation.AutoAddContentFolderFromLocalNodeWithIdW(lastFolderPath, DMXFolderNR, DMXFileNR)
+                PBAutomation.AutoAddContentFolderFromLocalNodeWithIdW(PB_FTP_Root & "\" & active_dir_name, DMXFolderNR, DMXFileNR)
             Else
-                PBAutomation.AutoAddContentFolderFromLocalNodeToFolderWithIdW(lastFolderPath, lastSelectedNode.Text, DMXFolderNR, DMXFileNR)
+                PBAutomation.AutoAddContentFolderFromLocalNodeToFolderWithIdW(PB_FTP_Root & "\" & active_dir_name, lastSelectedNode.Text, DMXFolderNR, DMXFileNR)
             End If
 
             TimerPBRefresh.Start()

@@ -585,6 +585,7 @@ Public Class FtpBrowserForm
 
     Private Sub DeleteFtpToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DeleteFtpToolStripMenuItem.Click
         Dim nodeAt As TreeNode = tvFTP.GetNodeAt(mousePos)
+        If nodeAt Is Nothing Then Exit Sub
         Dim ftpPath As String = nodeAt.FullPath()
         Dim result As DialogResult = MsgBox.Show("Do your really want to delete " & ftpPath, "Delete File(s)", MessageBoxButtons.OKCancel, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
 
@@ -638,6 +639,7 @@ Public Class FtpBrowserForm
 
     Private Sub DeleteLocalToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DeleteLocalToolStripMenuItem1.Click
         Dim nodeAt As TreeNode = tvLocal.GetNodeAt(mousePos)
+        If nodeAt Is Nothing Then Exit Sub
         Dim localPath As String = nodeAt.FullPath.Replace("/\", "/")
 
         Dim result As DialogResult = MsgBox.Show("Do your really want to delete " & localPath, "Delete File(s)", MessageBoxButtons.OKCancel, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)

@@ -168,7 +168,7 @@ Public Class FtpMediaUploadForm
 
     ''' <summary>
     ''' Automation is initialised before the first deferred refresh and released again in
-    ''' FormClosing. The server listing is cached once at start.
+    ''' FormClosing. The server listing is cached at start, and again before each upload.
     ''' </summary>
     Public Sub New(ByVal IP As String, ByVal Root As String, ByVal User As String, ByVal Password As String, ByVal Port As Integer)
         InitializeComponent()
@@ -517,12 +517,12 @@ Public Class FtpMediaUploadForm
                 End Try
             End If
 
-            ' Unlike single-file upload, this adds the local folder path, not a server path, and
-            ' does not check m_FTP_Abort.
+            ' As with single-file upload, the server-side path, PB_FTP_Root plus folder name, is
+            ' added. Unlike it, m_FTP_Abort is not checked.
             If lastSelectedNode Is Nothing Then
-                PBAutomation.AutoAddContentFolderFromLocalNodeW(lastFolderPath)
+                PBAutomation.AutoAddContentFolderFromLocalNodeW(PB_FTP_Root & "\" & FolderName)
             Else
-                PBAutomation.AutoAddContentFolderFromLocalNodeToFolderW(lastFolderPath, lastSelectedNode.Text)
+                PBAutomation.AutoAddContentFolderFromLocalNodeToFolderW(PB_FTP_Root & "\" & FolderName, lastSelectedNode.Text)
             End If
 
             TimerPBRefresh.Start()
@@ -544,6 +544,7 @@ Public Class FtpMediaUploadForm
             Dim TargetFilePath As String
             Dim FileName As String
             Dim overwrite As Boolean
+            GetFTPFileList()
             m_FTP_Abort = False
             Try
                 AxFtp1.Login(PB_IP, PB_FTP_User, PB_FTP_Password, "", PB_FTP_Port)
@@ -555,7 +556,6 @@ Public Class FtpMediaUploadForm
             For Each safeFileName As String In openFileDialog.FileNames
                 TargetFilePath = Path.GetFullPath(safeFileName)
                 FileName = Path.GetFileName(safeFileName)
-                ' m_FileList is not refreshed here. It holds whatever the last listing left.
                 If m_FileList.Contains(FileName) Then
                     If overwrite = False Then
                         If Sellaza.Tools.Ui.MsgBox.Show("Do you wish to overwrite this file?" & vbNewLine & FileName, "File Exists!", MessageBoxButtons.OKCancel, MessageBoxIcon.Hand, MessageBoxDefaultButton.Button1) = DialogResult.OK Then
@@ -683,9 +683,9 @@ Public Class FtpMediaUploadForm
             End If
             If lastSelectedNode Is Nothing Then
                 ' The folder is added once, with the dialog's IDs as its only ID arguments.
-                PBAutomation.AutoAddContentFolderFromLocalNodeWithIdW(lastFolderPath, FolderId, ContentId)
+                PBAutomation.AutoAddContentFolderFromLocalNodeWithIdW(PB_FTP_Root & "\" & FolderName, FolderId, ContentId)
             Else
-                PBAutomation.AutoAddContentFolderFromLocalNodeToFolderWithIdW(lastFolderPath, lastSelectedNode.Text, FolderId, ContentId)
+                PBAutomation.AutoAddContentFolderFromLocalNodeToFolderWithIdW(PB_FTP_Root & "\" & FolderName, lastSelectedNode.Text, FolderId, ContentId)
             End If
 
             TimerPBRefresh.Start()

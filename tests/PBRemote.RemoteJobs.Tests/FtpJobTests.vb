@@ -59,12 +59,15 @@ Public Class FtpJobTests
         app.Run(Sub()
                     ' The root listing, then a file and a folder dropped onto "media".
                     Assert.Equal({"media"}, f.tvFTP.Nodes.Cast(Of TreeNode)().Select(Function(n) n.Text))
-                    ' A drop onto empty space in either tree does nothing.
+                    ' A drop onto empty space in either tree does nothing, and so does Delete there.
                     For Each tree In {f.tvFTP, f.tvLocal}
                         RemoteApp.SetField(f, "dragsource", If(tree Is f.tvFTP, 1, 2))
                         Dim p = tree.PointToScreen(New Point(2, tree.Height - 4))
                         RemoteApp.CallPrivate(f, If(tree Is f.tvFTP, "TreeFTP_DragDrop", "tvLocal_DragDrop"), tree, New DragEventArgs(New DataObject(""), 0, p.X, p.Y, DragDropEffects.Move, DragDropEffects.Move))
                     Next
+                    RemoteApp.SetField(f, "mousePos", New Point(2, f.tvFTP.Height - 4))
+                    f.DeleteFtpToolStripMenuItem.PerformClick()
+                    f.DeleteLocalToolStripMenuItem1.PerformClick()
                     Drop(f, False, Path.Combine(local, "a.txt"), True, Node(f.tvFTP.Nodes, "media"))
                     Drop(f, False, Path.Combine(local, "set"), False, Node(f.tvFTP.Nodes, "media"))
                     Assert.Equal("alpha", File.ReadAllText(Remote("media/a.txt")))

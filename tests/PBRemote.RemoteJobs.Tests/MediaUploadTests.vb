@@ -55,14 +55,18 @@ Public Class MediaUploadTests
         NewFile("show/x.bin")
         NewFile("show/y.bin")
         NewFile("deep/z.bin")
+        NewFile("dmx/w.bin")
         Dim f As FtpMediaUploadForm = app.Run(Function()
-                                                  Dim x As New FtpMediaUploadForm("127.0.0.1", "C:\welnoza", "pb", "secret", server.Port)
+                                                  Dim x As New FtpMediaUploadForm("127.0.0.1", server.Root, "pb", "secret", server.Port)
                                                   x.Show()
                                                   Return x
                                               End Function)
 
         ' A file with IDs, then a folder without, into the project root.
         app.Dialogs(Sub() f.UploadDMXFileToolStripMenuItem.PerformClick(), answer:=Answer(clip, 1, 5))
+        ' Uploading it again asks first, and a declined overwrite keeps the server's copy.
+        File.WriteAllText(clip, "changed")
+        app.Dialogs(Sub() f.UploadDMXFileToolStripMenuItem.PerformClick(), DialogResult.Cancel, Answer(clip, 1, 5))
         RemoteApp.SetField(f, "lastFolderPath", Path.Combine(local, "show"))
         app.Dialogs(Sub() f.UploadFolderToolStripMenuItem.PerformClick(), answer:=Answer("", 0, 0))
         Assert.Equal("clip.bin", File.ReadAllText(Path.Combine(server.Root, "clip.bin")))
@@ -70,12 +74,16 @@ Public Class MediaUploadTests
         Assert.Equal({"Project", "Project/clip.bin[1,5]", "Project/show", "show/x.bin[-]", "show/y.bin[-]"}, Tree(f))
         Assert.Equal({"Folder", "Media", "Folder", "Media", "Media"}, PBAutomation.PBA_ProjectItemCollection.Cast(Of PBProjectItem)().Select(Function(i) i.Type.ToString()))
 
-        ' The folder's ID numbers its media; a folder uploaded into it lands below it.
+        ' The folder's ID numbers its media; folders uploaded into it land below it, each added
+        ' from where it was uploaded to on the server.
         app.Run(Sub() f.trvProject.SelectedNode = f.trvProject.Nodes(0).Nodes(1))
         app.Dialogs(Sub() f.SetFileFolderIDToolStripMenuItem.PerformClick(), answer:=Answer("", 2, 0))
         RemoteApp.SetField(f, "lastFolderPath", Path.Combine(local, "deep"))
         app.Dialogs(Sub() f.UploadFolderToolStripMenuItem.PerformClick(), answer:=Answer("", 0, 0))
-        Assert.Equal({"Project", "Project/clip.bin[1,5]", "Project/show", "show/x.bin[2,0]", "show/y.bin[2,1]", "show/deep", "deep/z.bin[-]"}, Tree(f))
+        RemoteApp.SetField(f, "lastFolderPath", Path.Combine(local, "dmx"))
+        app.Dialogs(Sub() f.UploadDMXFolderToolStripMenuItem.PerformClick(), answer:=Answer("", 3, 0))
+        Assert.Equal({"Project", "Project/clip.bin[1,5]", "Project/show", "show/x.bin[2,0]", "show/y.bin[2,1]", "show/deep", "deep/z.bin[-]", "show/dmx", "dmx/w.bin[3,0]"}, Tree(f))
+        Assert.Equal({"show", "deep", "dmx"}.Select(Function(d) server.Root & "\" & d), File.ReadAllLines(log).Where(Function(l) l.StartsWith("AutoAddContentFolder")).Select(Function(l) l.Split(" "c)(1)))
 
         ' Delete Media removes a nested item from the project and its file from the server.
         Directory.CreateDirectory(Path.Combine(server.Root, "show/deep"))
