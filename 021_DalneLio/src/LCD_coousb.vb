@@ -959,14 +959,18 @@ Module LCD_coousb
         Dim statusByte(0) As Byte
         Dim requestByte(0) As Byte
         Dim state As Byte
+        Dim polls As Int32 = 0
 
         ' Only ports 0 to 3 are accepted; any other value returns with EDIDBuffer unchanged.
         If port > 3 Then Exit Sub
 
         coousb_dviprozessor_fpgaregister_read(myDVIProcHandle, EDIDOUT_STATUS, statusByte(0), 1)
-        ' Polls for bit &H80 to clear. There is no timeout, so this loop never returns if the bit
-        ' stays set.
+        ' Polls for bit &H80 to clear, every 10 ms for about a second. If the bit stays set, or
+        ' the reads keep failing, it returns with EDIDBuffer unchanged.
         While statusByte(0) And &H80 'Wait until inactive
+            polls += 1
+            If polls > 100 Then Exit Sub
+            System.Threading.Thread.Sleep(10)
             coousb_dviprozessor_fpgaregister_read(myDVIProcHandle, EDIDOUT_STATUS, statusByte(0), 1)
         End While
 
@@ -976,8 +980,12 @@ Module LCD_coousb
         coousb_dviprozessor_fpgaregister_write(myDVIProcHandle, EDIDOUT_CTRL, requestByte(0), 1)
 
         'Wait until active again
+        polls = 0
         coousb_dviprozessor_fpgaregister_read(myDVIProcHandle, EDIDOUT_STATUS, statusByte(0), 1)
         While statusByte(0) And &H80
+            polls += 1
+            If polls > 100 Then Exit Sub
+            System.Threading.Thread.Sleep(10)
             coousb_dviprozessor_fpgaregister_read(myDVIProcHandle, EDIDOUT_STATUS, statusByte(0), 1)
         End While
 

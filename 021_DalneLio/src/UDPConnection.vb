@@ -134,8 +134,10 @@ Public Class UDPConnection
             Try
                 ' Create the UDP Input Listener
                 m_UDPClient = New UdpClient(m_GLOInputPORT)
-                m_UDPServer = New UdpClient
-                m_UDPServer.Connect(m_GLOIP.ToString, m_GLOOutputPORT)
+                If m_GLOIP IsNot Nothing Then
+                    m_UDPServer = New UdpClient
+                    m_UDPServer.Connect(m_GLOIP.ToString, m_GLOOutputPORT)
+                End If
                 ' Create a new thread for receiving incoming UDP Messages
                 m_UDPReceiveThread = New Thread(AddressOf UDPReceiver)
                 m_UDPReceiveThread.Name = "UDPReceiverThread on InputPort " & m_GLOInputPORT.ToString & " and OutputPort " & m_GLOOutputPORT.ToString
